@@ -1,0 +1,17 @@
+Public Class clsVersionInfo
+    Private mRCIMVersion As String = ".2.15"
+    Private mRCIMBuildVersion As String = My.Application.Info.Version.Major & "." & My.Application.Info.Version.MajorRevision & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.MinorRevision & "."
+    Private bIsRCIM2011 As Boolean = False
+    Public ReadOnly Property RCIMVersion()
+        Get
+            Dim sVersion As String = "Version 2012"
+            ' Yields "Version 2012.2.15".
+            Return sVersion & mRCIMVersion
+        End Get
+    End Property
+    Public ReadOnly Property RCIMBuildVersion()
+        Get
+            Return mRCIMBuildVersion
+        End Get
+    End Property
+End Class

@@ -1,0 +1,121 @@
+Option Strict Off
+Option Explicit On
+Imports Microsoft.VisualBasic
+
+''' <summary>
+''' Collection of clsSCN records, each with 32 string fields, optionally stored under a string key.
+''' </summary>
+Public Class clsSCNs
+    Private Const MODULE_NAME As String = "clsSCNs"
+    Private mCol As Collection
+
+    ''' <summary>
+    ''' The fields are copied one to one into the new record. The record is added to the collection
+    ''' and also returned.
+    ''' </summary>
+    Public Function Add(ByVal Field1 As String, ByVal Field2 As String, ByVal Field3 As String, ByVal Field4 As String, ByVal Field5 As String, ByVal Field6 As String, ByVal Field7 As String, ByVal Field8 As String, ByVal Field9 As String, ByVal Field10 As String, ByVal Field11 As String, ByVal Field12 As String, ByVal Field13 As String, ByVal Field14 As String, ByVal Field15 As String, ByVal Field16 As String, ByVal Field17 As String, ByVal Field18 As String, ByVal Field19 As String, ByVal Field20 As String, ByVal Field21 As String, ByVal Field22 As String, ByVal Field23 As String, ByVal Field24 As String, ByVal Field25 As String, ByVal Field26 As String, ByVal Field27 As String, ByVal Field28 As String, ByVal Field29 As String, ByVal Field30 As String, ByVal Field31 As String, ByVal Field32 As String,
+                   Optional ByVal sKey As String = "") As clsSCN
+        'create a new object
+        Dim objNewMember As clsSCN
+        Try
+            objNewMember = New clsSCN
+
+
+            'set the properties passed into the method
+            objNewMember.Field1 = Field1
+            objNewMember.Field2 = Field2
+            objNewMember.Field3 = Field3
+            objNewMember.Field4 = Field4
+            objNewMember.Field5 = Field5
+            objNewMember.Field6 = Field6
+            objNewMember.Field7 = Field7
+            objNewMember.Field8 = Field8
+            objNewMember.Field9 = Field9
+            objNewMember.Field10 = Field10
+
+            objNewMember.Field11 = Field11
+            objNewMember.Field12 = Field12
+            objNewMember.Field13 = Field13
+            objNewMember.Field14 = Field14
+            objNewMember.Field15 = Field15
+            objNewMember.Field16 = Field16
+            objNewMember.Field17 = Field17
+            objNewMember.Field18 = Field18
+            objNewMember.Field19 = Field19
+            objNewMember.Field20 = Field20
+
+
+            objNewMember.Field21 = Field21
+            objNewMember.Field22 = Field22
+            objNewMember.Field23 = Field23
+            objNewMember.Field24 = Field24
+            objNewMember.Field25 = Field25
+            objNewMember.Field26 = Field26
+            objNewMember.Field27 = Field27
+            objNewMember.Field28 = Field28
+            objNewMember.Field29 = Field29
+            objNewMember.Field30 = Field30
+
+
+            objNewMember.Field31 = Field31
+            objNewMember.Field32 = Field32
+
+            ' An empty key adds the record without a key. A key already in the Collection raises
+            ' an error, which is reported here, so Add returns Nothing and nothing is added.
+            If Len(sKey) = 0 Then
+                mCol.Add(objNewMember)
+            Else
+                mCol.Add(objNewMember, sKey)
+            End If
+
+
+            'return the object created
+            Add = objNewMember
+            objNewMember = Nothing
+
+        Catch ex As Exception
+            ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name, "", "")
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' vntIndexKey is either a 1-based position or a key given to Add. Assigning to this property
+    ''' has no effect.
+    ''' </summary>
+    Public Property Item(ByVal vntIndexKey As Object) As clsSCN
+        Get
+            Item = mCol(vntIndexKey)
+        End Get
+        Set(ByVal value As clsSCN)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Assigning Count has no effect; it always reflects the collection.
+    ''' </summary>
+    Public Property Count() As Long
+        Get
+            Count = mCol.Count()
+        End Get
+        Set(ByVal value As Long)
+        End Set
+    End Property
+    Public Sub Remove(ByVal vntIndexKey As Object)
+        Try
+            ' A missing key or an out-of-range position is reported through ErrorWrapper, not
+            ' passed to the caller.
+            mCol.Remove(vntIndexKey)
+        Catch ex As Exception
+            ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name, "", "")
+        End Try
+    End Sub
+
+    Public Sub New()
+        Try
+            mCol = New Collection
+        Catch ex As Exception
+            ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name, "", "")
+        End Try
+    End Sub
+
+End Class

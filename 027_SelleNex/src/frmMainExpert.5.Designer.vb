@@ -1,0 +1,65 @@
+Partial Class frmMainExpert
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFile_New As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFile_New_Knowledge As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFile_New_Doit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFile_Open As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFile_Open_Knowledge As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFile_Open_Knowledge_Primary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFile_Open_Knowledge_Secondary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFile_Open_Doit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFile_RSelteviaSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFile_Exit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTools As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTools_GCodeScanAuto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTools_PackAndGo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTools_ClearAutoNest As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTools_RestoreStartupDrawing As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTools_CreateNewKnowledgeDrawing As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuIW As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuIW_CabinetVision As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuIW_CabinetWare As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuIW_Comma As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuIW_Excel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuIW_ExtremeSoftware As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuIW_PackAndGo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuIW_PatternSystems As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuIW_KABnx As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuIW_KCDw As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelp_Help As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelp_About As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents ImageList_Parts As System.Windows.Forms.ImageList
+    Friend WithEvents cmnuDoits As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cmnuDoits_Title As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmnuDoits_New As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuDoits_Edit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuMaterials As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cmnuMaterials_Title As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmnuMaterials_New As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuMaterials_Edit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuDgParts As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cmnuDgParts_Title As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmnuDgParts_Add As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuDgParts_CopyPart As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuDgParts_EditProperties As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuDgParts_Delete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuDgParts_EditGeometry As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuDgParts_RefreshTaggedVars As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmnuDgParts_RunJob As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuDgParts_CutSinglePart As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuDynVars As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cmnuDynVars_Title As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+
+End Class

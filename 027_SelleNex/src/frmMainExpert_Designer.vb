@@ -1,0 +1,4 @@
+Partial Class frmMainExpert
+    Inherits System.Windows.Forms.Form
+
+End Class
