@@ -17,6 +17,10 @@
         vrInteger = 2
         vrDate = 3
         vrBoolean = 4
+        vbString = 1 : cTypeString = 1 : nvString = 1 : mStr = 1 : iString = 1 : vtString = 1 : vString = 1 : nVariant_String_Type = 1 : e_string = 1
+        vbNumber = 2 : cTypeLong = 2 : NumericType = 2 : nvNumber = 2 : iByte = 2 : nvLong = 2
+        nVariant_Date_Type = 3
+        nvBoolean = 4 : nvLogical = 4 : iBol = 4 : vtBoolean = 4
     End Enum
 
     ''' <summary>
@@ -27,6 +31,12 @@
     Dim sZDim As String, sQty As String, sLabel1 As String, sLabel2 As String, sLabel3 As String
 
     Dim sLabel4 As String, sLabel5 As String, sJobName As String
+
+    Dim sFolderPath As String
+
+    Private Function GetGUID() As String
+        Return System.Guid.NewGuid().ToString()
+    End Function
 
     Public Function ReturnFolderPath() As String
 
@@ -235,7 +245,7 @@
     ''' <summary>
     ''' An empty or Nothing input leaves the return value unset, so the result is Nothing, not "".
     ''' </summary>
-    Public Function AllTrim(ByVal psString As String, ByRef psUCase As Boolean) As String
+    Public Function AllTrim(ByVal psString As String, Optional ByRef psUCase As Boolean = False) As String
 
         If Len(psString) > 0 Then
 
@@ -319,7 +329,18 @@
 
                         End If
 
-                    ' vrBoolean has no own branch, so it defaults to "", not False.
+                    Case nVarType.vrBoolean
+
+                        If IsNothing(psDefaultValue) Then
+
+                            CheckNull = False
+
+                        Else
+
+                            CheckNull = psDefaultValue
+
+                        End If
+
                     Case Else
 
                         If IsNothing(psDefaultValue) Then

@@ -625,4 +625,5 @@ Imports System.Runtime.InteropServices
             mMirrorType = value
         End Set
     End Property
+    Public ClusterName, ClusterLocationPoint, ClusterNormalVector, ClusterRotation As String
 End Class

@@ -1,0 +1,31 @@
+# Runtime setup for the programs and `dotnet test` under Mono (DESIGN.md "Running here").
+# Source it from the repo root:  . ./env.sh
+# Builds stubs/WinPaths/libwinpaths.so (the stand-in for Windows drive paths) when missing or
+# older than its source, lays out the run folder ($WINDRIVES, default ./run; drive C: is
+# run/c) from the install tree install/c (files the program changed since are kept), seeds
+# Mono's registry from install/registry/*.reg (values already there are kept;
+# REGSEED_FORCE=1 overwrites), and exports MONO_IOMAP, WINDRIVES and LD_PRELOAD.
+_wp_root=$(cd "$(dirname "${BASH_SOURCE:-./env.sh}")" && pwd)
+_wp_dir=$_wp_root/stubs/WinPaths
+WINDRIVES=${WINDRIVES:-$_wp_root/run}
+mkdir -p "$WINDRIVES/c" && WINDRIVES=$(cd "$WINDRIVES" && pwd)
+if [ ! -f "$_wp_dir/libwinpaths.so" ] || [ "$_wp_dir/winpaths.c" -nt "$_wp_dir/libwinpaths.so" ]; then
+    gcc -shared -fPIC -O2 -o "$_wp_dir/libwinpaths.so" "$_wp_dir/winpaths.c" -ldl ||
+        { echo "env.sh: building libwinpaths.so failed" >&2; return 1 2>/dev/null || exit 1; }
+fi
+(cd "$_wp_root/install/c" &&
+    find . -type d -print0 | (cd "$WINDRIVES/c" && xargs -0 mkdir -p) &&
+    find . -type f ! -name .keep -print0 | xargs -0 -r cp -u -p --parents -t "$WINDRIVES/c") ||
+    { echo "env.sh: copying install/c failed" >&2; return 1 2>/dev/null || exit 1; }
+[ -w /etc/mono/registry ] || [ -n "${MONO_REGISTRY_PATH:-}" ] || export MONO_REGISTRY_PATH="$WINDRIVES/registry"
+for _wp_reg in "$_wp_root"/install/registry/*.reg; do
+    [ -f "$_wp_reg" ] || continue
+    python3 "$_wp_dir/regseed.py" "$_wp_reg" >/dev/null ||
+        { echo "env.sh: seeding $_wp_reg failed" >&2; return 1 2>/dev/null || exit 1; }
+done
+case " ${LD_PRELOAD:-} " in
+    *" $_wp_dir/libwinpaths.so "*) ;;
+    *) LD_PRELOAD="$_wp_dir/libwinpaths.so${LD_PRELOAD:+ $LD_PRELOAD}" ;;
+esac
+export MONO_IOMAP=all WINDRIVES LD_PRELOAD
+unset _wp_root _wp_dir _wp_reg
