@@ -17,6 +17,12 @@ fi
     find . -type d -print0 | (cd "$WINDRIVES/c" && xargs -0 mkdir -p) &&
     find . -type f ! -name .keep -print0 | xargs -0 -r cp -u -p --parents -t "$WINDRIVES/c") ||
     { echo "env.sh: copying install/c failed" >&2; return 1 2>/dev/null || exit 1; }
+# The AutoCAD stand-in and the job status plug-in where the registry names them (after the build).
+_wp_acad=$_wp_root/stubs/AutoCAD/acad/bin/Debug/net48
+if [ -d "$_wp_acad" ]; then
+    mkdir -p "$WINDRIVES/c/Program Files/Autodesk/AutoCAD" && cp -u -p "$_wp_acad"/* "$WINDRIVES/c/Program Files/Autodesk/AutoCAD/"
+    cp -u -p "$_wp_root/011_AutoCAD2008Exposer/src/bin/Debug/net48/AutoCAD2008Exposer.dll" "$WINDRIVES/c/Router-SELTEVIA/Automation/bin/" 2>/dev/null || true
+fi
 [ -w /etc/mono/registry ] || [ -n "${MONO_REGISTRY_PATH:-}" ] || export MONO_REGISTRY_PATH="$WINDRIVES/registry"
 for _wp_reg in "$_wp_root"/install/registry/*.reg; do
     [ -f "$_wp_reg" ] || continue
@@ -28,4 +34,4 @@ case " ${LD_PRELOAD:-} " in
     *) LD_PRELOAD="$_wp_dir/libwinpaths.so${LD_PRELOAD:+ $LD_PRELOAD}" ;;
 esac
 export MONO_IOMAP=all WINDRIVES LD_PRELOAD
-unset _wp_root _wp_dir _wp_reg
+unset _wp_root _wp_dir _wp_reg _wp_acad

@@ -233,7 +233,7 @@ Public Class clsACAD2007
     ''' after this.
     ''' </summary>
     Public Sub KillObjectDBX()
-        Marshal.ReleaseComObject(oDBXDoc)
+        If Marshal.IsComObject(oDBXDoc) Then Marshal.ReleaseComObject(oDBXDoc)
         oDBXDoc = Nothing
     End Sub
 
@@ -704,7 +704,7 @@ aaaa:
     Public Sub Quit()
 
         ACADApp.Quit()
-        Marshal.FinalReleaseComObject(ACADApp)
+        If Marshal.IsComObject(ACADApp) Then Marshal.FinalReleaseComObject(ACADApp)
     End Sub
 
     Public Function GetVariable(ByVal var As String) As Integer
@@ -778,7 +778,11 @@ aaaa:
         ' Registers this object as the COM message filter for the calling thread, so calls AutoCAD
         ' rejects while busy are retried instead of failing. The previous filter is not kept or
         ' restored.
-        Dim stat As Integer = CoRegisterMessageFilter(Me, prevFilter)
+        ' Without COM (Mono) there is no ole32 and no filter to register.
+        Try
+            Dim stat As Integer = CoRegisterMessageFilter(Me, prevFilter)
+        Catch ex As DllNotFoundException
+        End Try
     End Sub
 
 

@@ -13,10 +13,10 @@ Public Class clsACAD2011
     Implements IDisposable
     Implements IMessageFilter
     ''' <summary>
-    ''' The version suffix selects which installed release CreateInstance starts. Keep its major
+    ''' The version suffix selects which installed release CreateObject starts. Keep its major
     ''' number in step with the ObjectDBX ProgID in InitObjectDBX.
     ''' </summary>
-    Private acType As Type = Type.GetTypeFromProgID("AutoCAD.Application.18.1")
+    Private acType As String = "AutoCAD.Application.18.1"
     '2016 = 20.1
     '2018 = 22.0
     Public Structure AcadDimension
@@ -58,7 +58,7 @@ Public Class clsACAD2011
     Public Sub KillObjectDBX()
         ' oDBXDoc must not be Nothing here. A second call without InitObjectDBX in between passes
         ' Nothing and throws.
-        Marshal.ReleaseComObject(oDBXDoc)
+        If Marshal.IsComObject(oDBXDoc) Then Marshal.ReleaseComObject(oDBXDoc)
         oDBXDoc = Nothing
     End Sub
 #Region " Events "
@@ -254,9 +254,9 @@ Public Class clsACAD2011
 
     Public Sub InitACAD()
         Try
-            ' acType is Nothing when the ProgID is not registered. CreateInstance then throws, the
-            ' message is shown, and ACADApp stays Nothing.
-            ACADApp = Activator.CreateInstance(acType)
+            ' CreateObject throws when the ProgID is not registered; the message is shown, and
+            ' ACADApp stays Nothing.
+            ACADApp = CreateObject(acType)
             ' Captures the starting size so that RestoreAcadDimensions can return to it. Both
             ' fields stay 0 if startup failed.
             objDim.nHeight = ACADApp.Height
@@ -532,8 +532,10 @@ Public Class clsACAD2011
         ACADApp.Quit()
         ' Quits AutoCAD first, then drops this wrapper's references to it. ACADApp is unusable
         ' afterwards.
-        Marshal.ReleaseComObject(ACADApp)
-        Marshal.FinalReleaseComObject(ACADApp)
+        If Marshal.IsComObject(ACADApp) Then
+            Marshal.ReleaseComObject(ACADApp)
+            Marshal.FinalReleaseComObject(ACADApp)
+        End If
     End Sub
     Public Function GetVariable(ByVal [var] As String) As Integer
 
@@ -576,7 +578,11 @@ Public Class clsACAD2011
         ' Registers this object as the COM message filter for the calling thread. COM accepts this
         ' only on a single-threaded apartment thread. The returned result and the previous filter
         ' in oFilter are not used.
-        CoRegisterMessageFilter(Me, oFilter)
+        ' Without COM (Mono) there is no ole32 and no filter to register.
+        Try
+            CoRegisterMessageFilter(Me, oFilter)
+        Catch ex As DllNotFoundException
+        End Try
     End Sub
 
     Private disposedValue As Boolean = False        ' To detect redundant calls

@@ -20,19 +20,19 @@ Public Class autoCADExposer
     Private bCutMade As Boolean
     Private strJobGUID() As String
     ''' <summary>
-    ''' The database path is read from the registry through GetSetting; if it is empty or wrong,
-    ''' Open fails silently and every later insert throws.
+    ''' The database is the default one in DBSettings.xml, the one whose SysVarChangedEntries the job
+    ''' status form polls; if it is unreachable, Open fails silently and every later insert throws.
     ''' </summary>
-    Private strConn As String = "provider=Microsoft.Jet.OLEDB.4.0;data source = " & GetSetting("Mac2Code", "Paths", "DataBasePath", "")
+    Private strConn As String = DefaultConnectionString()
     Public Delegate Sub SysVarChangedEH(ByVal sender As Object, ByVal e As EventArgs)
-    Dim da As New OleDbDataAdapter
+    Dim da As New SqlClient.SqlDataAdapter
     Dim ds As New DataSet
     Private WithEvents checkInTimer As New System.Windows.Forms.Timer
     Private Const CHECK_IN_INTERVAL As Integer = 500
 
     Public Sub Initialize() Implements IExtensionApplication.Initialize
-        da.SelectCommand = New OleDbCommand
-        da.SelectCommand.Connection = New OleDbConnection(strConn)
+        da.SelectCommand = New SqlClient.SqlCommand
+        da.SelectCommand.Connection = New SqlClient.SqlConnection(strConn)
         Try
             da.SelectCommand.Connection.Open()
         Catch ex As System.Exception
@@ -91,7 +91,7 @@ Public Class autoCADExposer
 
             If e.Name.ToString = "HYPERLINKBASE" Then
                 If acApp.GetSystemVariable("HYPERLINKBASE") = "Quit" Then
-                    Dim cmd As OleDb.OleDbCommand = da.SelectCommand
+                    Dim cmd As SqlClient.SqlCommand = da.SelectCommand
                     cmd.CommandType = CommandType.Text
                     cmd.CommandText = _
                         "INSERT INTO SysVarChangedEntries (JobGUID, Description, Entry_Date_Time, Status, Color) VALUES (" & _
@@ -134,14 +134,12 @@ Public Class autoCADExposer
     End Sub
 
     Private Sub AddItemToLstEntries(ByVal txt As String, ByVal col As Color)
-        Dim cmd As OleDb.OleDbCommand = da.SelectCommand
+        Dim cmd As SqlClient.SqlCommand = da.SelectCommand
 
         cmd.CommandType = CommandType.Text
         cmd.CommandText = _
             "INSERT INTO SysVarChangedEntries (JobGUID, Description, Entry_Date_Time, Status, Color) VALUES (" & _
-            "?, ?, ?, 0, ?)"
-        ' OLE DB binds ? parameters by position, so the AddWithValue order must match the column
-        ' order.
+            "@JobGUID, @Description, @Entry_Date_Time, 0, @Color)"
         cmd.Parameters.Clear()
         cmd.Parameters.AddWithValue("@JobGUID", strJobGUID(0))
         cmd.Parameters.AddWithValue("@Description", txt)
@@ -154,6 +152,20 @@ Public Class autoCADExposer
 
 
     End Sub
+
+    ''' <summary>
+    ''' The connection string of the row flagged IsDefaultDatabase in DBSettings.xml, read as
+    ''' alraLio.clsData reads it; empty when no row is flagged.
+    ''' </summary>
+    Private Shared Function DefaultConnectionString() As String
+        Dim dt As New DataTable
+        dt.ReadXmlSchema("C:\Router-SELTEVIA\Automation\bin\DBSettings.xsd")
+        dt.ReadXml("C:\Router-SELTEVIA\Automation\bin\DBSettings.xml")
+        For Each dr As DataRow In dt.Rows
+            If CBool(dr("IsDefaultDatabase")) Then Return CStr(dr("ConnectionString"))
+        Next
+        Return ""
+    End Function
 
     Private Declare Auto Function acedPostCommand Lib "acad.exe" Alias "?acedPostCommand@@YAHPB_W@Z" (ByVal strExpr As String) As Integer
 
