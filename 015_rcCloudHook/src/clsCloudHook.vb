@@ -45,6 +45,7 @@ Public Class clsCloudHook
 
         Dim loAuth As New Auth
         Dim loReturnStatus As New CloudHookReturnStatus
+        CurrentSerialNumber = psRCIMSerialNumber
         If psRCIMSerialNumber.Length >= 2 Then
             'by default only 30 days lock security check will actually proceed.
             If psRCIMSerialNumber.Substring(0, 2) = "82" Or psRCIMSerialNumber.Substring(0, 2) = "83" Or _
@@ -68,6 +69,13 @@ Public Class clsCloudHook
         End If
         Return loReturnStatus
 
+    End Function
+
+    ''' <summary>
+    ''' The Run Job check: CheckAuthStatus of the serial this seat was installed with (RCIMSerial).
+    ''' </summary>
+    Function CheckAuthStatus() As Boolean
+        Return CheckAuthStatus(CStr(Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "RCIMSerial", 0))).ReturnValue
     End Function
 
     Private Sub CheckRegStatus()
@@ -113,9 +121,9 @@ Public Class clsCloudHook
             liStart = loAuth.DaysLeft
             'There is no data so we will create the registry values for delta contact
             lk.SetValue("RSInit", Now.Ticks.ToString, RegistryValueKind.String)
-            lk.SetValue("RSTrack", 1, RegistryValueKind.String)
-            lk.SetValue("RSNext", 5, RegistryValueKind.String)
-            lk.SetValue("RSDAD", liStart, RegistryValueKind.String)
+            lk.SetValue("RSTrack", "1", RegistryValueKind.String)
+            lk.SetValue("RSNext", "5", RegistryValueKind.String)
+            lk.SetValue("RSDAD", CStr(liStart), RegistryValueKind.String)
             lk.SetValue("RSKey", lsCypher, RegistryValueKind.String)
         Else
             'Alright we have the data so now just update the RSTrack Value
@@ -133,7 +141,7 @@ Public Class clsCloudHook
             ElseIf generated < 0 Then  'generated is -- change in time since last launch
                 liTrack = liTrack + (generated * -1)
             End If
-            lk.SetValue("RSTrack", liTrack, RegistryValueKind.String)
+            lk.SetValue("RSTrack", CStr(liTrack), RegistryValueKind.String)
             lk.SetValue("RSInit", Now.Ticks.ToString, RegistryValueKind.String)
             If (liTrack > 29) Then
                 'This is the check window
@@ -150,7 +158,7 @@ Public Class clsCloudHook
                     Dim loResponse As New x_frmAuthCodeRequest
                     Select Case loResponse.ShowMe
                         Case 1 'Get 30 day authorization
-                            lk.SetValue("RSTrack", 3 * 5, RegistryValueKind.String)
+                            lk.SetValue("RSTrack", CStr(3 * 5), RegistryValueKind.String)
                             loAuth.Authorized = True
                             loAuth.ContactMade = True
                             loAuth.DaysLeft = 0
@@ -196,7 +204,7 @@ Public Class clsCloudHook
                                 loAuth.DaysLeft = 45 - loAuth.DaysLeft
                                 loAuth.Message = ""
                                 'fix the track day to indicate days left
-                                lk.SetValue("RSTrack", loAuth.DaysLeft, RegistryValueKind.String)
+                                lk.SetValue("RSTrack", CStr(loAuth.DaysLeft), RegistryValueKind.String)
                             ElseIf loReturnValue.DeActivateDate <= Now Then
                                 'lets deactivate the current session and we will reactivate on load if they buy for another 30 days
                                 'Make sure that RCIM is locked into 30 day deactivation
