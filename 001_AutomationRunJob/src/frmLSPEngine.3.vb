@@ -32,10 +32,9 @@ Partial Public Class frmLSPEngine
 
         Try
             Try
-                ' Strings.Left(..., 2) takes the drive, such as "C:", and assumes the program runs
-                ' from a drive-letter path. If the call fails, the current directory is left
-                ' unchanged.
-                Directory.SetCurrentDirectory(Strings.Left(Application.StartupPath, 2) & "\rseltevia_work")
+                ' The suite's folders are on drive C:, where the AutoCAD plug-in reads job.txt. If the
+                ' call fails, the current directory is left unchanged.
+                Directory.SetCurrentDirectory("C:\rseltevia_work")
             Catch exc As Exception
 
             End Try
@@ -56,13 +55,13 @@ Partial Public Class frmLSPEngine
 
             ' A new StreamWriter overwrites any existing job.txt. It gets one line,
             ' "JobGUID,FileDia,CmdDia", and is closed before the CAD application is started.
-            strmwrJob = New StreamWriter(Strings.Left(Application.StartupPath, 2) & "\Router-SELTEVIA\Automation\job.txt")
+            strmwrJob = New StreamWriter("C:\Router-SELTEVIA\Automation\job.txt")
             strmwrJob.WriteLine(Data.dvJobRecords.Item(0).Item("JobGUID") & "," & Data.Defaults.FileDia & "," & Data.Defaults.CmdDia)
             strmwrJob.Close()
 
             ' The drawing path and /nologo are passed together as one argument string. The path
             ' uses forward slashes.
-            Process.Start(AutoCADPath(), Strings.Left(Application.StartupPath, 2) & "/Router-SELTEVIA/Automation/startup.dwg /nologo")
+            Process.Start(AutoCADPath(), "C:/Router-SELTEVIA/Automation/startup.dwg /nologo")
             ' This blocks the UI thread for a fixed 5 seconds, so the form does not repaint during
             ' the wait.
             Thread.Sleep(5000)

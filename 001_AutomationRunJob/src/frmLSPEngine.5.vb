@@ -180,8 +180,8 @@ Partial Public Class frmLSPEngine
             ' Everything still in the out queue moves to the job folder, except
             ' schedule_filec.sch, which is deleted. MoveFile is called without overwrite.
             For Each s_NCCodeFile In My.Computer.FileSystem.GetFiles(Data.dvSystemDefaults(0).Item("DefaultOutQueue"))
-                SplitGCodeFilePath = s_NCCodeFile.Split("\")
-                If Utilities.GetPartNameFromPath(s_NCCodeFile) = "schedule_filec.sch" Then
+                SplitGCodeFilePath = s_NCCodeFile.Split("\"c, "/"c)
+                If SplitGCodeFilePath(SplitGCodeFilePath.Length - 1) = "schedule_filec.sch" Then
                     My.Computer.FileSystem.DeleteFile(s_NCCodeFile)
                 Else
                     My.Computer.FileSystem.MoveFile(s_NCCodeFile, Data.dvSystemDefaults(0).Item("GCodeFileDir") & "\" & sFolderJobName & "\" & SplitGCodeFilePath(SplitGCodeFilePath.Length - 1))

@@ -9,9 +9,9 @@ Module modCPUID
 
     'Variables for managing CPU-ID retrieval.
     Private asCpuPaths() As String
-    Private m_objCPUSet As WbemScripting.SWbemObjectSet
+    Private m_objCPUSet As Object
     'WMI Name space.
-    Private m_objWMINameSpace As WbemScripting.SWbemServices
+    Private m_objWMINameSpace As Object
 
 
     '**********************************************************
@@ -60,7 +60,7 @@ Module modCPUID
         Dim msg As String
         Dim szTMP As String
         Dim lNumCPU As Long
-        Dim objSWBemObj As WbemScripting.SWbemObject
+        Dim objSWBemObj As Object
         Dim szDescription As String
         ReDim asCpuPaths(0)
         msg = ""
@@ -108,7 +108,7 @@ DetectCPU_Err:
         'outputs: String representation of the CPUID
         On Error Resume Next
         Dim tmp As String
-        Dim objCPUObj As WbemScripting.SWbemObject
+        Dim objCPUObj As Object
         objCPUObj = m_objCPUSet.Item(asCpuPaths(nElement))
         tmp = objCPUObj.Properties_.Item("ProcessorID").Value
         GetCPUID = tmp

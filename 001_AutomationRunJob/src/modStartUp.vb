@@ -16,7 +16,7 @@ Module modStartUp
   Public EltavexSS As Boolean
   Public TeakSS As Boolean
   Public SparSS As Boolean
-  Private JRO As JRO.JetEngine
+  Private JRO As Object
 
   Public sImportFileName As String
 
@@ -213,6 +213,7 @@ Module modStartUp
               newLSPForm.ShowDialog()
 
               Data.SaveScrap()
+              Data.SaveLogEntry()
               Data.CloseConn()
           Else
               ' The message form is shown modelessly and refreshed by hand, because no message
@@ -229,6 +230,7 @@ Module modStartUp
               ' value is used, trimmed.
               ProcessImpWiz(sMessages, CommandLineArgs(0), "1", Data.dvSystemDefaults(0).Item("DefaultImpWizard").ToString.Trim, "", "")
               Data.SaveScrap()
+              Data.SaveLogEntry()
               Data.CloseConn()
           End If
 
@@ -328,6 +330,15 @@ Module modStartUp
                           ByVal psStackTrace As String, _
                           ByVal psFullErrorMessage As String)
 
+  End Sub
+
+  ''' <summary>
+  ''' The forms taken from SelleNex (frmMissingMaterial, frmMaterialsProperties) report errors
+  ''' with that program's arguments; they go to the same place.
+  ''' </summary>
+  Public Sub ErrorWrapper(ByVal psErrorMessage As String, ByVal psStackTrace As String, ByVal psFullErrorMessage As String, _
+                          ByVal psProcedure As String, Optional ByVal psLineNum As String = "", Optional ByVal psMyMessage As String = "")
+    ErrorWrapper(psErrorMessage, psStackTrace, psFullErrorMessage)
   End Sub
 
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''

@@ -86,6 +86,10 @@ Partial Friend Class frmMain
     ''' before any import.
     ''' </summary>
     Private Sub frmMain_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        InitialLoad()
+    End Sub
+
+    Friend Sub InitialLoad()
         LoadVarArray()
         CreateTables()
         SCN = New clsSCNs
@@ -867,12 +871,15 @@ Partial Friend Class frmMain
                 newRow = New rcNewDataLayer.WizFormat()
                 newRow.FormatName = formatName
                 newRow.FormatSpec = sSavedFormat
+                newRow.MaterialFormat = False
+                Data.Entity_List_WizFormats.Add(newRow, True)
                 cboSavedFormat.Items.Add(formatName)
             Else
                 ' Answering No leaves the existing format unchanged.
                 If MessageBox.Show("Name already exists.  Do you want to overwrite the existing format?" & vbNewLine & vbNewLine & "Click Yes to overwrite the existing format." & vbNewLine & vbNewLine & "Click No to enter another name.", "Name Exists", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                     dupCheck.FormatName = formatName
                     dupCheck.FormatSpec = sSavedFormat
+                    Data.SaveChanges(Name)
                 End If
             End If
         End If

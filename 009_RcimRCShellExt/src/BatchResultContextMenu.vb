@@ -19,7 +19,7 @@ Public Class BatchResultContextMenu
     ''' <summary>
     ''' Zero until Initialize receives a file list.
     ''' </summary>
-    Protected m_hDrop As UInt32 = 0
+    Protected m_hDrop As IntPtr = IntPtr.Zero
     Protected m_nFilesSelected As UInt32
     Dim Data As alraLio.clsData
     Dim Utilities As rcMiscFunctions.clsUtility
@@ -70,7 +70,7 @@ Public Class BatchResultContextMenu
         Return idCmd
     End Function
 
-    Public Sub GetCommandString(idCmd As Integer, uFlags As UInt32, pwReserved As Integer, commandString As StringBuilder, cchMax As Integer)
+    Public Sub GetCommandString(idCmd As Integer, uFlags As UInt32, pwReserved As Integer, commandString As StringBuilder, cchMax As Integer) Implements IContextMenu.GetCommandString
         Select Case uFlags
             Case 0
                 commandString = New StringBuilder("...")
@@ -144,7 +144,7 @@ exitTag:
                             Exit Sub
                         End If
 
-                        System.Diagnostics.Process.Start(CStr(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\NC Fenmebex\NC Polaris", "NCPLocation", "") & "\Automation\Automation_RunJob.exe"), m_fileName)
+                        System.Diagnostics.Process.Start(CStr(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\NC Fenmebex\NC Polaris", "NCPLocation", "") & "\Automation\Automation_RunJob.exe"), """" & m_fileName & """")
                         Exit Sub
                     End If
 
@@ -341,7 +341,7 @@ exitTag:
                 ' stays in m_hDrop for the DragQueryFile calls made later.
                 dataObject.GetData(format, medium)
 
-                m_hDrop = medium.unionmember.ToInt32()
+                m_hDrop = medium.unionmember
             End If
         Catch ex As Exception
 

@@ -434,5 +434,33 @@ ErrBox:
         Next i
         FileClose(FINP)
     End Sub
+    Public Sub Import_Layers_From_File(ByVal frmMain As frmMain, ByVal LangId As Integer)
+        'Read the lines "label,MAPPING" written by SaveLayers_ToFile back into the form
+        Dim FINP As Short
+        Dim i As Short
+        Dim sLine As String
+        ' Until the user saves, the labels name the seven fields LoadDXF reads from layer INFORMATION.
+        Dim sDefaults() As String = {"Job Name", "Cabinet Number", "Part Name", "Width", "Length", "Thickness", "Material"}
+        For i = 0 To 6
+            ExtSwLayers(i, 0) = sDefaults(i)
+            ExtSwLayers(i, 1) = "INFORMATION"
+        Next i
+        If Dir(rcimloc & "\automation\extsoft_layers.dat") <> "" Then
+            FINP = FreeFile()
+            FileOpen(FINP, rcimloc & "\automation\extsoft_layers.dat", OpenMode.Input)
+            For i = 0 To 6
+                If EOF(FINP) Then Exit For
+                sLine = LineInput(FINP)
+                ExtSwLayers(i, 0) = Left(sLine, InStr(sLine & ",", ",") - 1)
+                ExtSwLayers(i, 1) = Mid(sLine, InStr(sLine & ",", ",") + 1)
+            Next i
+            FileClose(FINP)
+        End If
+        For i = 0 To 6
+            ' Other languages keep the captions the form has already set.
+            If LangId <> 2 Then frmMain.lblLayers(i).Text = ExtSwLayers(i, 0)
+            frmMain.txtLayers(i).Text = ExtSwLayers(i, 1)
+        Next i
+    End Sub
 
 End Module

@@ -11,8 +11,8 @@ Module bsFunctions
 #Region "Global module level-scope objects and variables"
 
     Friend ConnectionString1 As String = "Server="
-    Friend ConnectionString2 As String = "; Database="
-    Friend ConnectionString3 As String = "; Trusted_Connection=True"
+    Friend ConnectionString2 As String = "; initial catalog="
+    Friend ConnectionString3 As String = "; user id="
     Friend bCustomConnectionString As Boolean
     Friend ConnectionString As String
     Friend reader As SqlDataReader = Nothing
@@ -24,15 +24,15 @@ Module bsFunctions
 #End Region
 
     ''' <summary>
-    ''' Always builds a Windows-authenticated string from server and catalog only, e.g. "srv " and
-    ''' "Plant" give "Server=srv; Database=Plant; Trusted_Connection=True". It also overwrites the
-    ''' module-level ConnectionString that ExecuteSQLStmt and the stored-procedure runners read.
+    ''' Builds a SQL-login string, e.g. "srv ", "sa", "pw" and "Plant" give "Server=srv; initial
+    ''' catalog=Plant; user id=sa; password=pw". It also overwrites the module-level
+    ''' ConnectionString that ExecuteSQLStmt and the stored-procedure runners read.
     ''' </summary>
     Friend Function FormatAConnectionString(sServerName As String, sUser As String, sPassword As String, sCatalog As String) As String
         ConnectionString = ""
         ConnectionString &= ConnectionString1 & sServerName.Trim
         ConnectionString &= ConnectionString2 & sCatalog
-        ConnectionString &= ConnectionString3
+        ConnectionString &= ConnectionString3 & sUser & "; password=" & sPassword
         Return ConnectionString
     End Function
 
@@ -352,7 +352,7 @@ Module bsFunctions
                 Dim x As String = dRow.Item("Database").ToString
                 Dim s As String = dRow.Item("Server").ToString
                 ' The check ignores case. Rows already using a trusted connection are kept; others
-                ' are rewritten to the trusted form.
+                ' are rewritten by FormatAConnectionString.
                 If dRow.Item("ConnectionString").ToString.ToUpper.Contains("TRUSTED_CONNECTION") Then
                 Else
                     dRow.Item("ConnectionString") = FormatAConnectionString(s, "sa", "<password>", x)

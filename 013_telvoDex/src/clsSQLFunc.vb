@@ -896,7 +896,7 @@ Public Class clsSQLFunc
             For i As Integer = 0 To DBData.Rows.Count - 1
                 ' Delete only marks the row. It leaves the table at the next AcceptChanges, and
                 ' the settings file is not rewritten here.
-                If DBData.Rows(i).Item("Database") = Database Then
+                If DBData.Rows(i).RowState <> DataRowState.Deleted AndAlso DBData.Rows(i).Item("Database") = Database Then
 
                     'delete the row accordingly 
                     DBData.Rows(i).Delete()

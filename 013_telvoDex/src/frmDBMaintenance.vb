@@ -81,7 +81,7 @@ Public Class frmDBMaintenance
             dgvtxt = New DataGridViewTextBoxColumn
             dgvtxt.HeaderText = "UID"
             dgvtxt.Name = "UID"
-            dgvtxt.Width = 0
+            dgvtxt.Width = dgvtxt.MinimumWidth
             dgvtxt.ValueType = GetType(String)
             With dgvtxt
                 .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -92,7 +92,7 @@ Public Class frmDBMaintenance
             dgvtxt = New DataGridViewTextBoxColumn
             dgvtxt.HeaderText = "PWD"
             dgvtxt.Name = "PWD"
-            dgvtxt.Width = 0
+            dgvtxt.Width = dgvtxt.MinimumWidth
             dgvtxt.ValueType = GetType(String)
             With dgvtxt
                 .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -103,7 +103,7 @@ Public Class frmDBMaintenance
             dgvtxt = New DataGridViewTextBoxColumn
             dgvtxt.HeaderText = "ConnectionString"
             dgvtxt.Name = "ConnectionString"
-            dgvtxt.Width = 0
+            dgvtxt.Width = dgvtxt.MinimumWidth
             dgvtxt.ValueType = GetType(String)
             With dgvtxt
                 .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -114,7 +114,7 @@ Public Class frmDBMaintenance
             dgvtxt = New DataGridViewTextBoxColumn
             dgvtxt.HeaderText = "IsDefaultDatabase"
             dgvtxt.Name = "IsDefaultDatabase"
-            dgvtxt.Width = 0
+            dgvtxt.Width = dgvtxt.MinimumWidth
             dgvtxt.ValueType = GetType(String)
             With dgvtxt
                 .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -293,6 +293,7 @@ Public Class frmDBMaintenance
                     If DBData.Rows(lngCtr)("Database") = mstrOrigDBName Then
                         'yes. Rename database.
                         DBData.Rows(lngCtr)("Database") = dgvDatabases.Rows(e.RowIndex).Cells("Database").FormattedValue
+                        DBData.Rows(lngCtr)("ConnectionString") = DBData.Rows(lngCtr)("ConnectionString").ToString.Replace("initial catalog=" & mstrOrigDBName, "initial catalog=" & DBData.Rows(lngCtr)("Database"))
                         Exit For
                     End If
                 Next

@@ -79,7 +79,7 @@ Friend Class frmMain
                     .Add(FileName, Material, "", "", "", Quantity, Description, "", RadiusNum, Edge1, edge2, edge3, edge4, _
                               "", "", "", "", "", "", "", "", "", "", "", _
                               "", "", "", "", "", "", "", "", "", "", _
-                              "90", "", "", "", "", "", "", "", "", _
+                              "90", "", "", "", "", "", "", "", "", "", _
                               "", "", "", "", "", "", "", "", 2, 2, "", "", 1, 0, _
                               "Same as Material", False, "0", "")
                 End With

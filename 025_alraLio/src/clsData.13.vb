@@ -95,7 +95,7 @@ Partial Public Class clsData
         ' This must come after all three passes. It clears row states and drops deleted rows,
         ' so running it earlier would leave the later filters empty. If any call throws, this
         ' line is not reached and the changes stay pending.
-        ds.Tables("MergeList").AcceptChanges()
+        ds.Tables("MergeLists").AcceptChanges()
     End Sub
 
     ''' <summary>

@@ -5,8 +5,6 @@ Partial Public Class clsData
 
 #Region "Declarations"
 
-    Private Utilities As New rcMiscFunctions.clsUtility
-    Public daMachines As New OleDb.OleDbDataAdapter
 
 #End Region
 

@@ -6,7 +6,7 @@ Imports System.Data.OleDb
 
 Imports rcMiscFunctions
 
-Partial Public Class clsData
+Partial Public Class clsData : Inherits rcNewDataLayer.clsInterface
 
     '#Region "Class Level Variables"
     Public Defaults As rcDefaults

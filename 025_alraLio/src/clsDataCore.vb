@@ -166,7 +166,7 @@ Partial Public Class clsData
                             Case 1
                                 .Item("PrintNest") = True
                             Case Else
-                                .Item("PrintNest") = dvJobRecords(0).Item("PrintNests")
+                                .Item("PrintNest") = dvJobRecords(0).Item("PrintNest")
                         End Select
                     End If
 

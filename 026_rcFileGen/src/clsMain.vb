@@ -539,7 +539,9 @@ Public Class clsMain
             Dim numParts As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
 
             ' Repeats until the in-queue is empty, since ClearInQueue does not report failed
-            ' deletes. Nothing is written before this point.
+            ' deletes; a file that still cannot be deleted after 50 tries stops the run. Nothing is
+            ' written before this point.
+            Dim nTries As Integer = 0
             While Not bDone
 
                 ClearInQueue()
@@ -547,6 +549,8 @@ Public Class clsMain
                 If numParts.Count = 0 Then
                     bDone = True
                 End If
+                nTries += 1
+                If Not bDone AndAlso nTries >= 50 Then Throw New System.IO.IOException("The in-queue cannot be emptied: " & numParts(0))
             End While
 
             ' The static queue is cleared and GenRestOfIt runs before any job file is written.
@@ -554,6 +558,8 @@ Public Class clsMain
             GenRestOfIt.GenRestOfIt()
 
             lstPartsList.Clear()
+            ' The materials of an earlier run must not reach this run's material list and scrap files.
+            bsGlobal.MatList.Clear()
 
             ' WriteJobPRN must come before WriteMaterialList, which exports only the materials
             ' recorded in MatList during the prn pass.
@@ -1714,12 +1720,15 @@ Public Class clsMain
         Dim bDone As Boolean = False
         Dim numParts As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
         ' Repeats until the in-queue is empty, the same as in GenerateSingleJobRun.
+        Dim nTries As Integer = 0
         While Not bDone
             ClearInQueue()
             numParts = My.Computer.FileSystem.GetFiles(bsGlobal.objCommonSettings.sDefaultInQueue)
             If numParts.Count = 0 Then
                 bDone = True
             End If
+            nTries += 1
+            If Not bDone AndAlso nTries >= 50 Then Throw New System.IO.IOException("The in-queue cannot be emptied: " & numParts(0))
         End While
 
         ClearStaticQueue()
@@ -1730,6 +1739,7 @@ Public Class clsMain
         'This list is sent to the macro to determine if vectorization should take place
         'clear svm is dropped to insert a partguid into the list if clear svm, or what ever setting is required is wanted for a part
         lstPartsList.Clear()
+        bsGlobal.MatList.Clear()
 
         ' The part list returned here is not stored, so the class-level list stays empty after
         ' this call.

@@ -191,7 +191,7 @@ Partial Public Class frmMainExpert
                                     Data.ReturnMaterialId(strMat), "", "", "", _
                                     Data.dvJobRecords(0)("DefaultQty"), "", False, _
                                     strNestPart, "", _
-                                    "", "", "", "", "", "", "", "", "", "", "", "", "", Data.dvJobRecords(0)("ShapeDone"), _
+                                    "", "", "", "", "", "", "", "", "", "", "", "", Data.dvJobRecords(0)("ShapeDone"), _
                                     0, Utilities.GetPartType(strPath), False, "", Data.dvJobRecords(0)("DOITFile"), _
                                     Data.dvJobRecords(0)("DOITFile"), Data.dvJobRecords(0)("PrimaryDrawing"), _
                                         Data.dvJobRecords(0)("SecondaryDrawing"), _
@@ -203,12 +203,12 @@ Partial Public Class frmMainExpert
 
                     'Following line of code was added for issue 1485
                     '"Parts added in RCBlade do not inherit specified Program Name."
-                    strPartName = Utilities.GetPartNameFromPath(Data.dvPartRecords(i)("PARTNAME"))
+                    strPartName = Utilities.GetPartNameFromPath(Data.dvPartRecords(Data.dvPartRecords.Count - 1)("PARTNAME"))
                     strPartName = Utilities.StripExtension(strPartName)
 
-                    If Utilities.CheckBooleanNull(Data.dvPartRecords(i)("IsAssembly")) = True Then
+                    If Utilities.CheckBooleanNull(Data.dvPartRecords(Data.dvPartRecords.Count - 1)("IsAssembly")) = True Then
                         bIsAssembly = True
-                        strJobName = Utilities.StripExt(Utilities.GetPartNameFromPath(Data.dvPartRecords(i)("PARTNAME")))
+                        strJobName = Utilities.StripExt(Utilities.GetPartNameFromPath(Data.dvPartRecords(Data.dvPartRecords.Count - 1)("PARTNAME")))
                     Else
                         bIsAssembly = False
                         strJobName = Data.dvJobRecords(0)("JobName")

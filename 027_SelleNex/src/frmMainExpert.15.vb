@@ -222,7 +222,7 @@ Partial Public Class frmMainExpert
             LoadCombos()
             WriteLog(Reflection.MethodInfo.GetCurrentMethod.DeclaringType.ToString, _
                      Reflection.MethodInfo.GetCurrentMethod.Name)
-            LoadlvJobsData("")
+            LoadlvJobsData("", True)
             WriteLog(Reflection.MethodInfo.GetCurrentMethod.DeclaringType.ToString, _
                      Reflection.MethodInfo.GetCurrentMethod.Name)
 

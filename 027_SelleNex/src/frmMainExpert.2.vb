@@ -129,7 +129,7 @@ Partial Public Class frmMainExpert
         Me.mnuMain.Size = New System.Drawing.Size(1008, 24)
         Me.mnuMain.TabIndex = 46
         Me.mnuMain.Text = "MenuStrip1"
-        Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile_DatabaseMaintenance, Me.mnuFile_New, Me.mnuFile_Open, Me.toolStripSeparator, Me.mnuFile_ZalreLioSettings, Me.mnuFile_Print, Me.ToolStripSeparator6, Me.mnuFile_RestoreArchivedDatabase, Me.ToolStripSeparator20, Me.mnuFile_Exit})
+        Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile_DatabaseMaintenance, Me.mnuFile_New, Me.mnuFile_Open, Me.toolStripSeparator, Me.mnuFile_RSelteviaSettings, Me.mnuFile_Print, Me.ToolStripSeparator6, Me.mnuFile_RestoreArchivedDatabase, Me.ToolStripSeparator20, Me.mnuFile_Exit})
         Me.mnuFile.Name = "mnuFile"
         Me.mnuFile.Size = New System.Drawing.Size(37, 20)
         Me.mnuFile.Text = "&File"
@@ -175,9 +175,9 @@ Partial Public Class frmMainExpert
         Me.mnuFile_Open_Doit.Visible = False
         Me.toolStripSeparator.Name = "toolStripSeparator"
         Me.toolStripSeparator.Size = New System.Drawing.Size(211, 6)
-        Me.mnuFile_ZalreLioSettings.Name = "mnuFile_ZalreLioSettings"
-        Me.mnuFile_ZalreLioSettings.Size = New System.Drawing.Size(214, 22)
-        Me.mnuFile_ZalreLioSettings.Text = "&Settings"
+        Me.mnuFile_RSelteviaSettings.Name = "mnuFile_RSelteviaSettings"
+        Me.mnuFile_RSelteviaSettings.Size = New System.Drawing.Size(214, 22)
+        Me.mnuFile_RSelteviaSettings.Text = "&Settings"
         Me.mnuFile_Print.Image = CType(resources.GetObject("mnuFile_Print.Image"), System.Drawing.Image)
         Me.mnuFile_Print.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.mnuFile_Print.Name = "mnuFile_Print"
@@ -227,7 +227,7 @@ Partial Public Class frmMainExpert
         Me.RightClickDefaultsToolStripMenuItem.Name = "RightClickDefaultsToolStripMenuItem"
         Me.RightClickDefaultsToolStripMenuItem.Size = New System.Drawing.Size(307, 22)
         Me.RightClickDefaultsToolStripMenuItem.Text = "Right Click Defaults"
-        Me.mnuIW.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuIW_CabinetWare, Me.mnuIW_CabinetVision, Me.mnuIW_Comma, Me.mnuIW_Excel, Me.mnuIW_ExtremeSoftware, Me.mnuIW_PackAndGo, Me.mnuIW_PatternSystems, Me.mnuIW_KABnx, Me.mnuIW_KCDw, Me.mnuIW_RenlaRel, Me.mnuIW_JeldWen, Me.TestToolStripMenuItem})
+        Me.mnuIW.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuIW_CabinetWare, Me.mnuIW_CabinetVision, Me.mnuIW_Comma, Me.mnuIW_Excel, Me.mnuIW_ExtremeSoftware, Me.mnuIW_PackAndGo, Me.mnuIW_PatternSystems, Me.mnuIW_KABnx, Me.mnuIW_KCDw, Me.mnuIW_RenlaRel, Me.mnuIW_EltaVex, Me.TestToolStripMenuItem})
         Me.mnuIW.Name = "mnuIW"
         Me.mnuIW.Size = New System.Drawing.Size(99, 20)
         Me.mnuIW.Text = "&Import Wizards"
@@ -263,9 +263,9 @@ Partial Public Class frmMainExpert
         Me.mnuIW_RenlaRel.Name = "mnuIW_RenlaRel"
         Me.mnuIW_RenlaRel.Size = New System.Drawing.Size(224, 22)
         Me.mnuIW_RenlaRel.Text = "&RenlaRel"
-        Me.mnuIW_JeldWen.Name = "mnuIW_JeldWen"
-        Me.mnuIW_JeldWen.Size = New System.Drawing.Size(224, 22)
-        Me.mnuIW_JeldWen.Text = "&Jeld-Wen"
+        Me.mnuIW_EltaVex.Name = "mnuIW_EltaVex"
+        Me.mnuIW_EltaVex.Size = New System.Drawing.Size(224, 22)
+        Me.mnuIW_EltaVex.Text = "&Jeld-Wen"
         Me.TestToolStripMenuItem.Name = "TestToolStripMenuItem"
         Me.TestToolStripMenuItem.Size = New System.Drawing.Size(224, 22)
         Me.TestToolStripMenuItem.Text = "test"

@@ -1,7 +1,7 @@
 Partial Public Class frmMaterialsProperties
     Inherits System.Windows.Forms.Form
 
-    Private Structure Fields
+    Friend Structure Fields
         Dim index As Integer
         Dim same As Boolean
         Dim value As Object

@@ -49,7 +49,7 @@ Partial Public Class frmPartProperties
     ''' An upper bound of 26 gives 27 elements, indexes 0 through 26, so a loop over it must run 0
     ''' To 26 or use UBound.
     ''' </summary>
-    Private arFields(26) As Fields
+    Private arFields(26) As frmMaterialsProperties.Fields
     Private partRows As DataGridViewSelectedRowCollection
     Private mstrPartGUID As String
     Private mode As Integer
@@ -106,7 +106,7 @@ Partial Public Class frmPartProperties
     ''' Created by the field initializer, which runs before the constructor body, so every instance
     ''' of this dialog builds its own preview form whether or not the preview is ever shown.
     ''' </summary>
-    Private newFrmPreview As New frmPreview
+    Private newFrmPreview As New frmSamplePreviewer
 
     ''' <summary>
     ''' The WithEvents fields stay Nothing until InitializeComponent assigns them, so no control may

@@ -185,7 +185,7 @@ Partial Public Class frmSystemSettings
             cboDefaultImpWizards.Items.Add(Data.dvWizFormats.Item(i)("FormatName"))
         Next
 
-        cboDefaultImpWizards.Text = Utilities.CheckNull(Data.dvSystemDefaults.Item(0)("DefaultImpWizard"))
+        cboDefaultImpWizards.Text = Utilities.CheckNull(Data.dvSystemDefaults.Item(0)("DefaultImpWizard"), rcMiscFunctions.clsUtility.nVarType.vString)
 
     End Sub
 

@@ -12,8 +12,8 @@ Module modCPUID
     ' machine - valid for the lifetime of the application demo.
     '
     Private asCpuPaths() As String
-    Private m_objCPUSet As WbemScripting.SWbemObjectSet
-    Private m_objWMINameSpace As WbemScripting.SWbemServices
+    Private m_objCPUSet As Object
+    Private m_objWMINameSpace As Object
 
     Private sCPUString As String
     Private bCPUStringExists As Boolean
@@ -60,7 +60,7 @@ Module modCPUID
         ReDim asCpuPaths(0)
 
         Dim lCount As Long
-        Dim m_objCPU As WbemScripting.SWbemObject
+        Dim m_objCPU As Object
         Dim sCPU As String
         Dim sCPUList As String = ""
 
@@ -126,7 +126,7 @@ NetInfo_err:
     ' we've stored in the nElement variable
     '
     Public Function GetCPUID(ByVal nElement As Integer) As String
-        Dim m_objCPU As WbemScripting.SWbemObject
+        Dim m_objCPU As Object
         Dim strcpuID As String
 
         ' A processor whose ID cannot be read adds nothing to the list instead of stopping

@@ -137,7 +137,7 @@ Module modStartUp
         System.Windows.Forms.Application.EnableVisualStyles()
         Application.DoEvents()
 
-        frmMDIMain = New frmMDIMain
+        frmMDIMain = Nothing
         Try
             ' A single comma-separated argument becomes the command-line list: "a,b" gives
             ' {"a","b"}. With no arguments, args(0) throws and the empty Catch leaves the list as

@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports Microsoft.Win32
 
-Module bsMisc
+Public Module bsMisc
     ''' <summary>
     ''' Declared without a size. GetSCNVersion writes at intArrayIndex, so the array must be ReDim'd
     ''' large enough first. intArrayIndex counts the missing files recorded so far.
@@ -20,7 +20,7 @@ Module bsMisc
 
     'made changes to macro file read/write from fixed length to comma delimited.
     Friend _RCIMROOT As String = ""
-    Friend objCommonSettings As rc_wcf_RemoteCommAPI.clsSettings = New rc_wcf_RemoteCommAPI.clsSettings()
+    Public objCommonSettings As rc_wcf_RemoteCommAPI.clsSettings = New rc_wcf_RemoteCommAPI.clsSettings()
     Public ReadOnly Property RCIMROOT() As String
         Get
             ' Cached after the first non-empty read. If the registry value is missing, the cache

@@ -3,8 +3,8 @@ Option Explicit On
 ''' <summary>
 ''' Reads macro definition files, one comma-delimited record of 32 fields per entry, into SCNs.
 ''' </summary>
-Friend Class clsMacroFunctions
-    Public SCNs As clsSCNs
+Public Class clsMacroFunctions
+    Public Property SCNs As clsSCNs
 
     Public Sub read_a_macro_from_file(ByVal InputFile As String)
 

@@ -5,7 +5,7 @@ Option Explicit On
 ''' Field32 is the last field of each record. The values are stored exactly as read, with no
 ''' trimming, padding or width check.
 ''' </summary>
-Friend Class clsSCN
+Public Class clsSCN
     ''' <summary>
     ''' The backing fields start as Nothing, not empty strings, until Add assigns them.
     ''' </summary>

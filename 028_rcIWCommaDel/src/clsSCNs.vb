@@ -4,7 +4,7 @@ Option Explicit On
 ''' Ordered collection of clsSCN records held in a Microsoft.VisualBasic.Collection, so positions
 ''' start at 1.
 ''' </summary>
-Friend Class clsSCNs
+Public Class clsSCNs
     Implements System.Collections.IEnumerable
 	Private mCol As Collection
 

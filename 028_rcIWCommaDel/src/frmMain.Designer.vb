@@ -321,17 +321,17 @@
     Friend WithEvents dg As System.Windows.Forms.DataGridView
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents gbOptions As System.Windows.Forms.GroupBox
-    Friend WithEvents btnRefresh As System.Windows.Forms.Button
+    Public WithEvents btnRefresh As System.Windows.Forms.Button
     Friend WithEvents btnDeleteFormat As System.Windows.Forms.Button
-    Friend WithEvents btnSaveFormat As System.Windows.Forms.Button
-    Friend WithEvents cboSavedFormat As System.Windows.Forms.ComboBox
+    Public WithEvents btnSaveFormat As System.Windows.Forms.Button
+    Public WithEvents cboSavedFormat As System.Windows.Forms.ComboBox
     Friend WithEvents lblSavedFormat As System.Windows.Forms.Label
     Friend WithEvents gbRequiredSteps As System.Windows.Forms.GroupBox
     Friend WithEvents lblAssignHeadings As System.Windows.Forms.Label
-    Friend WithEvents txtHeaderRows As System.Windows.Forms.TextBox
+    Public WithEvents txtHeaderRows As System.Windows.Forms.TextBox
     Friend WithEvents lblNumHeaderRows As System.Windows.Forms.Label
     Friend WithEvents btnSelectFile As System.Windows.Forms.Button
-    Friend WithEvents btnImport As System.Windows.Forms.Button
+    Public WithEvents btnImport As System.Windows.Forms.Button
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents optMatDesc As System.Windows.Forms.RadioButton

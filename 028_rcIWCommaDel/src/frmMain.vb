@@ -4,7 +4,7 @@ Imports rcIWDataCollection.RCIWGlobals
 Imports rcIWDataCollection.IWDataCollection
 Imports rcNewDataLayer
 
-Friend Class frmMain
+Public Class frmMain
     Inherits System.Windows.Forms.Form
     Public DefaultMaterial As String = ""
     Dim sJbName As String = ""
@@ -676,12 +676,15 @@ Friend Class frmMain
                 wizformat = New WizFormat
                 wizformat.FormatName = sFormatName
                 wizformat.FormatSpec = sNewFormatSpec
+                wizformat.MaterialFormat = optMatCode.Checked
+                Me.Data.Entity_List_WizFormats.Add(wizformat, True)
                 Me.cboSavedFormat.Items.Add(sFormatName)
             Else
                 ' No leaves the existing format unchanged and ends here without asking again.
                 If MessageBox.Show("Name already exists.  Do you want to overwrite the existing format?" & vbNewLine & vbNewLine & "Click Yes to overwrite the existing format." & vbNewLine & vbNewLine & "Click No to enter another name.", "Name Exists", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                     wizformat.FormatName = sFormatName
                     wizformat.FormatSpec = sNewFormatSpec
+                    Me.Data.SaveChanges(Me.Name)
                 End If
             End If
         End If

@@ -323,10 +323,9 @@ Public Class clsImportPAGDefaults
 
         Dim ba As New BitArray(23)
 
-        ' The built-in defaults apply when the value name is missing. If the key itself is absent,
-        ' GetValue yields Nothing, CInt turns that into 0, and every option reads False. A value
+        ' The built-in defaults apply when the value name or the key itself is missing. A value
         ' that is not numeric makes CInt throw, and nothing here catches it.
-        intRegKeyValue = CInt(Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "importPAGDefaultValues", intDefaults))
+        intRegKeyValue = CInt(If(Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "importPAGDefaultValues", intDefaults), intDefaults))
 
         For i As Integer = 0 To ba.Length - 1
 

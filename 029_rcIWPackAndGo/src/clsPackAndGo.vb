@@ -31,7 +31,7 @@ Public Class clsPackAndGo
     ''' Returns the last folder used and the imported job GUID. After a reported error, the caller
     ''' still gets the return object with whatever fields were already set.
     ''' </summary>
-    Public Function StartWizard(ByVal psLocation As String) As ImportWizardReturnValue
+    Public Function StartWizard(Optional ByVal psLocation As String = "") As ImportWizardReturnValue
 
         Dim objWizard As frmUnpack
         Dim installModel As ImportWizardReturnValue
@@ -83,7 +83,7 @@ Public Class clsPackAndGo
 
     Private Sub Class_Initialize_Renamed()
     End Sub
-    Public Sub New(ByVal psSerial As String, ByVal psApplicationName As String, ByVal psData As clsInterface)
+    Public Sub New(Optional ByVal psSerial As String = "", Optional ByVal psApplicationName As String = "", Optional ByVal psData As clsInterface = Nothing)
         MyBase.New()
         Class_Initialize_Renamed()
         ' These values land in shared module fields, so the newest instance replaces them for all.
@@ -91,6 +91,13 @@ Public Class clsPackAndGo
         ReturnApplicationNameAndBuildVersion = psApplicationName
         dbData = psData
     End Sub
+
+    ''' <summary>The data layer the wizard imports into (the host's Data); shared like dbData.</summary>
+    Public WriteOnly Property Data() As clsInterface
+        Set(ByVal value As clsInterface)
+            dbData = value
+        End Set
+    End Property
 
     Public Function ReturnVersion() As String
         Dim strVersion As String

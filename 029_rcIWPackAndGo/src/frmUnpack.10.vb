@@ -191,10 +191,10 @@ Partial Public Class frmUnpack
                 LoadRCIMLabelTemplates()
                 LoadProductVersionsFile()
                 LoadJobOutputFiles()
-                LoadInQueueFiles()
                 LoadIncLayerList()
                 LoadExcLayerList()
                 LoadWizFormats()
+                LoadInQueueFiles()
                 LoadImportWizardRegistrySettings()
 
                 'We were seeing ``7 pop ups of the same info, if you click the table and it says, check yes or no for each pop up.
@@ -292,10 +292,10 @@ Partial Public Class frmUnpack
     ''' </summary>
     Private Function CombineInTempFolder(ByVal folder As String, ByVal name As String) As String
         Dim combined As String = folder & "\" & name
-        Dim baseFull As String = IO.Path.GetFullPath(folder & "\")
+        Dim baseFull As String = IO.Path.GetFullPath(folder & "\").Replace("/", "\").TrimEnd("\"c)
         ' The trailing separator keeps "C:\t\10\x" from passing as inside "C:\t\1".
         If Not baseFull.EndsWith("\") Then baseFull &= "\"
-        Dim full As String = IO.Path.GetFullPath(combined)
+        Dim full As String = IO.Path.GetFullPath(combined).Replace("/", "\")
         If Not full.StartsWith(baseFull, StringComparison.OrdinalIgnoreCase) Then
             Throw New IO.IOException("The packing list entry '" & name & "' does not lie inside the extraction folder.")
         End If

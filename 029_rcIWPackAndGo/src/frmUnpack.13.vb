@@ -71,8 +71,8 @@ Partial Public Class frmUnpack
         Dim sJoined As String = sBaseFolder & "\" & sFileName
         ' The trailing "\" keeps a sibling folder from passing the prefix test. Without it, a base
         ' of "C:\t\a" would accept "C:\t\ab\x.xml".
-        Dim sBaseFull As String = System.IO.Path.GetFullPath(sBaseFolder & "\")
-        Dim sFull As String = System.IO.Path.GetFullPath(sJoined)
+        Dim sBaseFull As String = System.IO.Path.GetFullPath(sBaseFolder & "\").Replace("/", "\").TrimEnd("\"c) & "\"
+        Dim sFull As String = System.IO.Path.GetFullPath(sJoined).Replace("/", "\")
 
         If Not sFull.StartsWith(sBaseFull, System.StringComparison.OrdinalIgnoreCase) Then
             Throw New System.IO.IOException("Packed file name '" & sFileName & "' lies outside the extract folder.")

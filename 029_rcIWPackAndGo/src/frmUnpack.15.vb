@@ -256,7 +256,7 @@ Partial Public Class frmUnpack
                                 If My.Computer.FileSystem.FileExists(sTempFolder(TempFolderIndex) & Mid(dtTemp.Rows(i)(1), 3)) Then
                                     Dim f1 As New IO.FileInfo(sTempFolder(TempFolderIndex) & Mid(dtTemp.Rows(i)(1), 3)), f2 As New IO.FileInfo(targetLocation & "\ncpost\" & FileName)
                                     If f1.LastWriteTime > f2.LastWriteTime Then
-                                        f1.CopyTo(dbData.SysDef.RcimLoc & "\ncpost\" & FileName, True)
+                                        f1.CopyTo(targetLocation & "\ncpost\" & FileName, True)
                                     End If
                                 Else
                                     MessageBox.Show("Post related file " & Path.GetFileName(dtTemp.Rows(i)(1)) & " is missing from the pag.  This job will not be complete." & vbNewLine & vbNewLine & "A new Pack and Go file is needed.  The person creating the Pack and Go should confirm all files exist and are available to them.", _

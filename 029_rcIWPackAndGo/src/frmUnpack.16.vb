@@ -78,9 +78,9 @@ Partial Public Class frmUnpack
         Dim bFound As Boolean = False
         Try
             bFound = False
-            ' Matches on OutsideLayerName exactly. An exception is logged and reported as not
+            ' Matches on LayerName exactly. An exception is logged and reported as not
             ' found.
-            If dbData.Entity_List_OutsideLayers.ToList().Find(Function(p) p.OutsideLayerName = psName) IsNot Nothing Then bFound = True
+            If dbData.Entity_List_OutsideLayers.ToList().Find(Function(p) p.LayerName & "" = psName) IsNot Nothing Then bFound = True
         Catch ex As Exception
             objExceptHandle.ReportAndLogError _
                 (objExceptHandle.ReportErrorToGlobalHandler _
@@ -93,9 +93,9 @@ Partial Public Class frmUnpack
         Dim bFound As Boolean = False
         Try
             bFound = False
-            ' Include-layer sets are matched by ParameterSet. An exception is logged and reported
+            ' Included layers are matched by LayerName. An exception is logged and reported
             ' as not found.
-            If dbData.Entity_List_IncludeLayer.ToList().Find(Function(p) p.ParameterSet = psName) IsNot Nothing Then bFound = True
+            If dbData.Entity_List_IncludeLayer.ToList().Find(Function(p) p.LayerName & "" = psName) IsNot Nothing Then bFound = True
         Catch ex As Exception
             objExceptHandle.ReportAndLogError _
                 (objExceptHandle.ReportErrorToGlobalHandler _
@@ -108,9 +108,9 @@ Partial Public Class frmUnpack
         Dim bFound As Boolean = False
         Try
             bFound = False
-            ' Exclude-layer sets are matched by ParameterSet. An exception is logged and reported
+            ' Excluded layers are matched by LayerName. An exception is logged and reported
             ' as not found.
-            If dbData.Entity_List_ExcludeLayers.ToList().Find(Function(p) p.ParameterSet = psName) IsNot Nothing Then bFound = True
+            If dbData.Entity_List_ExcludeLayers.ToList().Find(Function(p) p.LayerName & "" = psName) IsNot Nothing Then bFound = True
         Catch ex As Exception
             objExceptHandle.ReportAndLogError _
                 (objExceptHandle.ReportErrorToGlobalHandler _
@@ -120,14 +120,14 @@ Partial Public Class frmUnpack
     End Function
 
     ''' <summary>
-    ''' Matches on Name only. The format spec is not compared.
+    ''' Matches on FormatName only. The format spec is not compared.
     ''' </summary>
     Private Function DoesWizFormatExist(psName As String, psFormatSpec As String) As Boolean
         Dim bFound As Boolean = False
         Try
             bFound = False
             Dim oFormat As WizFormat = Nothing
-            oFormat = dbData.Entity_List_WizFormats.ToList().Find(Function(p) p.Name = psName)
+            oFormat = dbData.Entity_List_WizFormats.ToList().Find(Function(p) p.FormatName & "" = psName)
             If oFormat IsNot Nothing Then
                 ' A successful lookup also assigns the package's format spec to the matched
                 ' entity, so this check is not free of side effects.
@@ -155,13 +155,13 @@ Partial Public Class frmUnpack
             ' The trailing separator keeps a sibling folder that shares the root's name as a
             ' prefix from matching. With root C:\Pkg, the path C:\Pkg2\a.dwg does not start with
             ' C:\Pkg\.
-            Dim sBase As String = Path.GetFullPath(sRoot & "\").TrimEnd(Path.DirectorySeparatorChar, Path.AltDirectorySeparatorChar) & Path.DirectorySeparatorChar
+            Dim sBase As String = Path.GetFullPath(sRoot & "\").Replace("/", "\").TrimEnd("\"c) & "\"
             ' The first two characters of the entry are dropped and the rest is put under the temp
             ' root. With root C:\T and entry X:\a\b.dwg, this gives C:\T\a\b.dwg.
             Dim sFull As String = Path.GetFullPath(sRoot & Mid(psEntry, 3))
             ' A resolved path that climbs out of the temp root, for example through "..", is
             ' rejected. Callers then get an empty string and report the entry as missing.
-            If sFull.StartsWith(sBase, StringComparison.OrdinalIgnoreCase) Then Return sFull
+            If sFull.Replace("/", "\").StartsWith(sBase, StringComparison.OrdinalIgnoreCase) Then Return sFull
         Catch ex As Exception
         End Try
         Return String.Empty

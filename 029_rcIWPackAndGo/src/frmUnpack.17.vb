@@ -308,7 +308,7 @@ Partial Public Class frmUnpack
 
 #Region "WinForm Events"
 
-    Private Sub btnUnPack_Click(eventSender As Object, eventArgs As EventArgs)
+    Private Sub btnUnPack_Click(eventSender As Object, eventArgs As EventArgs) Handles btnUnpack.Click
         Try
             Unpack()
         Catch ex As Exception
@@ -316,7 +316,7 @@ Partial Public Class frmUnpack
         End Try
     End Sub
 
-    Private Sub btnSelectAll_Click(eventSender As Object, eventArgs As EventArgs)
+    Private Sub btnSelectAll_Click(eventSender As Object, eventArgs As EventArgs) Handles btnSelectAll.Click
         Dim r As Integer = 0
         Try
             For r = 0 To dgPAG.RowCount - 1

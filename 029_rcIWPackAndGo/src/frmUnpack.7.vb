@@ -506,7 +506,7 @@ Partial Public Class frmUnpack
                 'We need to start at the bottom of the list because we are going to delete rows of 
                 'Parts table as we put it in the database (so we don't have to loop through a table 3 times - 
                 'once for materials, once for parts and once for dyn vars).
-                For imndex = dtPackingList.Item(PackingListIndex).Rows.Count - 1 To 0 Step -1
+                For imndex = dtPackingList(PackingListIndex).Rows.Count - 1 To 0 Step -1
 
                     ' The loop counts down, so RemoveAt on the current index never shifts a row
                     ' that has not been visited yet. Only rows typed DV with Extract ticked are

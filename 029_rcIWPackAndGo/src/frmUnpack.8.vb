@@ -187,8 +187,8 @@ Partial Public Class frmUnpack
         Catch ex As Exception
             ' Any exception ends the import of the remaining files. Variables already inserted are
             ' not removed.
-            Me.bsPublicVariables.objExceptHandle.ReportAndLogError(
-                Me.bsPublicVariables.objExceptHandle.ReportErrorToGlobalHandler(ex, "", _
+            bsPublicVariables.objExceptHandle.ReportAndLogError(
+                bsPublicVariables.objExceptHandle.ReportErrorToGlobalHandler(ex, "", _
                                                     System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.FullName, _
                                                     System.Reflection.MethodBase.GetCurrentMethod().Name, False, ""))
         End Try

@@ -301,7 +301,7 @@ Public Class frmMain
         Macros = New clsMacroFunctions
 
         txtDefaultPath.Text = Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", _
-        "RenlaRel1DefaultPath", "")
+        "RenlaRel1LastSelectedPath", "")
 
         RetrieveRegSettings()
 

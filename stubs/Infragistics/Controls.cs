@@ -20,7 +20,9 @@ namespace Infragistics.Win
     public enum AutoCompleteMode { Default, None, Append, Suggest, SuggestAppend }
 
     /// <summary>A list of values a column or editor can offer.</summary>
-    public class ValueList { }
+    public class ValueListItem { public object DataValue; public string DisplayText; }
+    public class ValueListItemsCollection : List<ValueListItem> { public ValueListItem Add(object dataValue, string displayText) { var i = new ValueListItem { DataValue = dataValue, DisplayText = displayText }; base.Add(i); return i; } }
+    public class ValueList { public ValueListItemsCollection ValueListItems { get; } = new ValueListItemsCollection(); }
 
     public class Appearance
     {

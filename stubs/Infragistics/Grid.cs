@@ -65,7 +65,10 @@ namespace Infragistics.Win.UltraWinGrid
             set { if (Bound != null) Bound.Width = value; else width = value; }
         }
         public int Index { get { return Bound != null ? Bound.Index : index; } internal set { index = value; } }
+        public object ValueList { get; set; }
     }
+    public class CellEventArgs : EventArgs { public CellEventArgs(UltraGridCell cell) { Cell = cell; } public UltraGridCell Cell { get; private set; } }
+    public delegate void CellEventHandler(object sender, CellEventArgs e);
 
     public class ColumnEnumerator : IEnumerator
     {
@@ -252,6 +255,7 @@ namespace Infragistics.Win.UltraWinGrid
     {
         private readonly DataGridViewCell cell;
         internal UltraGridCell(DataGridViewCell cell) { this.cell = cell; }
+        public UltraGridColumn Column { get { return new UltraGridColumn(cell.OwningColumn); } }
         public object Value { get { return cell.Value; } set { cell.Value = value; } }
     }
 
@@ -290,12 +294,15 @@ namespace Infragistics.Win.UltraWinGrid
         public UltraGrid()
         {
             AllowUserToAddRows = false;
+            BindingContext = new BindingContext();
             DisplayLayout = new UltraGridLayout(this);
             Rows = new RowsCollection(this);
         }
 
         public UltraGridLayout DisplayLayout { get; private set; }
         public new RowsCollection Rows { get; private set; }
+        public event CellEventHandler AfterCellUpdate;
+        protected override void OnCellValueChanged(DataGridViewCellEventArgs e) { base.OnCellValueChanged(e); if (e.RowIndex >= 0 && e.ColumnIndex >= 0) AfterCellUpdate?.Invoke(this, new CellEventArgs(new UltraGridCell(((DataGridView)this).Rows[e.RowIndex].Cells[e.ColumnIndex]))); }
 
         internal void ApplySort()
         {
@@ -341,6 +348,7 @@ namespace Infragistics.Win.UltraWinDataSource
         public UltraDataColumn Add(string key) { var c = new UltraDataColumn(key); List.Add(c); owner.Rebuild(); return c; }
     }
 
+    public class UltraDataRowsCollection { private readonly UltraDataSource o; internal UltraDataRowsCollection(UltraDataSource o) { this.o = o; } public void SetCount(int n) { while (o.Table.Rows.Count < n) o.Table.Rows.Add(o.Table.NewRow()); } }
     public class UltraDataBand
     {
         internal UltraDataBand(UltraDataSource owner) { Columns = new UltraDataColumnsCollection(owner); }
@@ -355,6 +363,8 @@ namespace Infragistics.Win.UltraWinDataSource
         public UltraDataSource(IContainer container) : this() { container?.Add(this); }
 
         public UltraDataBand Band { get; private set; }
+        public UltraDataRowsCollection Rows { get { return new UltraDataRowsCollection(this); } }
+        internal DataTable Table { get { return table; } }
 
         internal void Rebuild()
         {

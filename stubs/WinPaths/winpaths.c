@@ -124,6 +124,7 @@ static const char *find_drive(const char *s)
 /* Whether the first name of a rooted path s ("/name/...") is in "/". */
 static int on_root(const char *s)
 {
+    while (is_sep(*s)) s++;
     size_t n = strcspn(s, "/\\");
     if (n == 0) return 1;
     for (size_t i = 0; i < roots_len; i += strlen(roots + i) + 1)

@@ -1,0 +1,59 @@
+' Runs the program's own code on a UI thread the way a user meets it (shared by the 027 tests).
+Imports System.Reflection
+Imports System.Threading
+Imports Xunit
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Friend Module ProgramUi
+    Friend ReadOnly Asm As Assembly = GetType(SelleNex.frmMDIMain).Assembly
+    Private Const NonPub As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+
+    ' A Friend member of the program (field, property) read through reflection.
+    Friend Function Member(ByVal o As Object, ByVal name As String) As Object
+        Dim t As Type = If(TypeOf o Is Type, CType(o, Type), o.GetType())
+        Dim target As Object = If(TypeOf o Is Type, Nothing, o)
+        Dim f As FieldInfo = t.GetField(name, NonPub)
+        If f IsNot Nothing Then Return f.GetValue(target)
+        Return t.GetProperty(name, NonPub).GetValue(target, Nothing)
+    End Function
+
+    ' Runs body on an STA thread with a timer that answers the program's dialogs the way a user
+    ' would: Local in the lock-location question, OK in message boxes and error reports (their
+    ' texts are collected).
+    Friend Function RunWithDialogs(ByVal body As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim failure As Exception = Nothing
+        Dim th As New Thread(Sub()
+                                 Dim t As New System.Windows.Forms.Timer With {.Interval = 300}
+                                 AddHandler t.Tick, Sub()
+                                                        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                                            Select Case f.GetType().Name
+                                                                Case "frmLockLocation"
+                                                                    CType(f.Controls.Find("optLocal", True)(0), RadioButton).Checked = True
+                                                                    CType(f.Controls.Find("btnOk", True)(0), Button).PerformClick()
+                                                                Case "MessageBoxForm"
+                                                                    texts.Add(CStr(f.GetType().GetField("msgbox_text", NonPub).GetValue(f)))
+                                                                    f.Close()
+                                                                Case "frmError"
+                                                                    texts.Add(f.Controls.Find("lblFullErrorMessage", True)(0).Text)
+                                                                    f.Close()
+                                                            End Select
+                                                        Next
+                                                    End Sub
+                                 t.Start()
+                                 Try
+                                     body()
+                                 Catch ex As Exception
+                                     failure = ex
+                                 End Try
+                                 t.Dispose()
+                             End Sub)
+        th.SetApartmentState(ApartmentState.STA)
+        th.Start()
+        Assert.True(th.Join(120000), "the program did not finish")
+        If failure IsNot Nothing Then Throw New Exception("run failed", failure)
+        Return texts
+    End Function
+
+End Module
