@@ -88,6 +88,7 @@ Partial Public Class frmLSPEngine
         oBatchLabelStream.Close()
 
     End Sub
+    Delegate Sub SetCallback(ByVal txt As String, ByVal col As Color)
     Private Sub AddItemToLstEntries(ByVal txt As String, ByVal col As Color)
         ' Invoke blocks until the UI thread has added the entry, so the entries keep their call
         ' order.

@@ -102,7 +102,8 @@ Module modImportWiz
 #Region "Option#1 - Input Data: DataCollection Class"
 	Public Function ImportData(ByRef psDataCollection As rcIWDataCollection.clsDataCollection, _
 								ByVal psProductName As String, _
-								ByVal psTemplate As String) As String
+								Optional ByVal psTemplate As String = "", _
+								Optional ByVal pbSubmitJob As Boolean = False) As String
 		On Error GoTo ImportData_Error
 
 		Dim nRow As Integer
@@ -265,6 +266,8 @@ Module modImportWiz
 		frmSplashScreen.Refresh()
 		Data.dvTagVars.RowFilter = ""
 		Data.SaveTagVars(False)
+		' pbSubmitJob sends the imported job to the engine, as ProcessImpWiz does after the call.
+		If pbSubmitJob Then SubmitJob(sJobGUID)
 
 		Return sJobGUID
 
@@ -290,7 +293,7 @@ ImportData_Error:
 			End If
 			EngineForm = Nothing
 		Catch ex As Exception
-			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
+			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
 		End Try
 
 	End Sub
@@ -619,7 +622,7 @@ ImportData_Error:
 				System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 			End If
 		Catch ex As Exception
-			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
+			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
 		End Try
 	End Function
 	''' <summary>
@@ -636,7 +639,7 @@ ImportData_Error:
 				End If
 			Next N
 		Catch ex As Exception
-			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
+			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
 		End Try
 
 	End Function
@@ -664,7 +667,7 @@ ImportData_Error:
 					Return "0"
 			End Select
 		Catch ex As Exception
-			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
+			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
 		End Try
 	End Function
 	''' <summary>
@@ -689,7 +692,7 @@ ImportData_Error:
 					Return False
 			End Select
 		Catch ex As Exception
-			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
+			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
 		End Try
 	End Function
 
@@ -715,7 +718,7 @@ ImportData_Error:
 					Return False
 			End Select
 		Catch ex As Exception
-			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
+			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
 		End Try
 	End Function
 
@@ -728,7 +731,8 @@ ImportData_Error:
 	''' </summary>
 	Public Function ImportData(ByRef ds As DataSet, _
 								ByVal psProductName As String, _
-								ByVal psTemplate As String) As String
+								Optional ByVal psTemplate As String = "", _
+								Optional ByVal pbSubmitJob As Boolean = False) As String
 		On Error GoTo ImportData_Error
 
 		Dim nRow As Integer
@@ -861,6 +865,8 @@ ImportData_Error:
 		newMainMessage.Refresh()
 		Data.dvTagVars.RowFilter = ""
 		Data.SaveTagVars(False)
+		' pbSubmitJob sends the imported job to the engine, as ProcessImpWiz does after the call.
+		If pbSubmitJob Then SubmitJob(sJobGUID)
 
 		Return sJobGUID
 
@@ -1159,7 +1165,7 @@ ImportData_Error:
 
 			Exit Function
 		Catch ex As Exception
-			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
+			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
 		End Try
 	End Function
 	''' <summary>

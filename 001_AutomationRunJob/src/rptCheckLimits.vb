@@ -34,9 +34,9 @@ Public Class rptCheckLimits
 
     Public Overrides Property FullResourceName() As String
         Get
-            ' This must match the embedded resource name, which is the root namespace plus the
-            ' file name. Renaming the .rpt file needs this string changed too.
-            Return "Automation_RunJob.rptCheckLimits.rpt"
+            ' This must match the embedded resource name: the root namespace of the program that
+            ' compiles this file plus the file name, so the .rpt keeps the class's name.
+            Return Me.GetType.FullName & ".rpt"
         End Get
         Set(ByVal value As String)
             ' Do nothing

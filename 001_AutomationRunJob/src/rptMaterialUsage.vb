@@ -17,7 +17,7 @@ Public Class rptMaterialUsage
 
     Public Overrides Property FullResourceName() As String
         Get
-            Return "Automation_RunJob.rptMaterialUsage.rpt"
+            Return Me.GetType.FullName & ".rpt"
         End Get
         Set(ByVal value As String)
         End Set

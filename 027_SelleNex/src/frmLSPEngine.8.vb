@@ -8,8 +8,9 @@ Partial Public Class frmLSPEngine
     ''' Subfolders for the following files", asks for (the ones Load empties before a rerun):
     ''' drawings named after a part of the job (its PassedPartName, as the nesting program names
     ''' single-part output) go into CodeSingleDWGs, the other drawings (the nested sheets) into
-    ''' NestedDWGs, and the printed reports (.pdf) into SummaryReport. A setting that is off leaves
-    ''' those files in the code folder. Labels are placed by clsPostProcessing.CreateLabelFile; NC
+    ''' NestedDWGs, the printed reports (.pdf) into SummaryReport; a setting that is off leaves
+    ''' those files in the code folder. The engine's sheet files (.sym), once read for scrap, go
+    ''' into Misc. Labels are placed by clsPostProcessing.CreateLabelFile; NC
     ''' programs and the schedule stay where they are.
     ''' </summary>
     Private Sub OrganizeCodeFolderFiles(ByVal psFolder As String)
@@ -35,6 +36,8 @@ Partial Public Class frmLSPEngine
                     End If
                 Case ".PDF"
                     If bReports Then sSubfolder = "SummaryReport"
+                Case ".SYM"
+                    sSubfolder = "Misc"
             End Select
             If sSubfolder <> "" Then
                 My.Computer.FileSystem.MoveFile(sFile, psFolder & "\" & sSubfolder & "\" & Path.GetFileName(sFile), True)

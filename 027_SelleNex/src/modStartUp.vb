@@ -47,6 +47,18 @@ Module modStartUp
     Public newFrmSplash As frmSplashScreen
     Public pubJobGUID As String
 
+    ''' <summary>The command-line list and message form as the import wizard (001's modImportWiz) names them.</summary>
+    Public ReadOnly Property CommandLineArgs As String()
+        Get
+            Return My.Application.CommandLineArgs
+        End Get
+    End Property
+    Public ReadOnly Property newMainMessage As frmMainMessage
+        Get
+            Return frmMainMessage
+        End Get
+    End Property
+
     Const MODULE_NAME As String = "modStartUp"
 
     Public bFirstTime As Boolean = True

@@ -137,13 +137,13 @@ Partial Public Class frmUnpack
 
                                 Dim newWizard As New WizFormat
 
-                                newWizard.FormatID = CLng(rsWizFormats.Fields.Item(1).Value)
-                                newWizard.FormatName = CStr(rsWizFormats.Fields.Item(2).Value)
+                                newWizard.FormatName = CStr(rsWizFormats.Fields.Item(1).Value)
+                                newWizard.FormatSpec = CStr(rsWizFormats.Fields.Item(2).Value)
 
-                                If IsDBNull(Me.dtWizFormats.Rows(Row).Item("MaterialFormat")) Then
+                                If rsWizFormats.Fields.Count < 4 OrElse IsDBNull(rsWizFormats.Fields.Item(3).Value) Then
                                     newWizard.MaterialFormat = True
                                 Else
-                                    newWizard.MaterialFormat = Me.dtWizFormats.Rows(Row).Item(3)
+                                    newWizard.MaterialFormat = rsWizFormats.Fields.Item(3).Value
                                 End If
 
                                 Dim retVal As clsReturnValueBase = bsPublicVariables.dbData.InsertNewWizFormat(newWizard)

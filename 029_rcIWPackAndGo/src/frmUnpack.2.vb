@@ -368,6 +368,7 @@ Partial Public Class frmUnpack
                                 sTempFile = Mid(.Fields("FileName").Value, 4)
                                 sTempFile = sTempFolder(TempFolderIndex) & "\" & sTempFile
                                 rsJobFile.Open(sTempFile)
+                                mstrOrigJobName = rsJobFile.Fields("JobName").Value
                                 Dim jobs As New List(Of JobRecord)
                                 ' Unlike the XML path, the suffix here is the total number of job
                                 ' records, not the number of matching names.
@@ -425,9 +426,6 @@ Partial Public Class frmUnpack
                                     JobRec.NestPart = True
                                 End If
                                 JobRec.DefaultACADPrinter = dbData.SysDef.DefaultPrinter
-                                ' NewJobName replaces the recordset's name, while lastLoadedJob
-                                ' keeps the name read from the file.
-                                JobRec.JobName = NewJobName
                                 JobRec.JobName = dbData.ReturnIncrementedJobName(JobRec.JobName, "root")
 
                                 Dim rv = dbData.Job_Function_InsertNewJobRecord(JobRec)

@@ -708,11 +708,11 @@ Partial Public Class frmUnpack
         Dim columncount As New clsColumnCounter
         ' The first call starts the counter with nColumnCountAdjustment, as in the DataRow
         ' overload, so both overloads shift the same way.
-        dynvar.DynGUID = dynvar.DynGUID_(row(columncount.ColumnCounter(True, nColumnCountAdjustment, False)))
-        dynvar.JobGUID = dynvar.JobGUID_(If(columncount.ColumnCounter(False, 0, True) + 2 <= row.Count, row(columncount.ColumnCounter(False, 0, False)), Nothing))
-        dynvar.DynVarName = dynvar.DynVarName_(If(columncount.ColumnCounter(False, 0, True) + 2 <= row.Count, row(columncount.ColumnCounter(False, 0, False)), Nothing))
-        dynvar.VarValue = dynvar.VarValue_(If(columncount.ColumnCounter(False, 0, True) + 2 <= row.Count, row(columncount.ColumnCounter(False, 0, False)), Nothing))
-        dynvar.SortID = dynvar.SortID_(If(columncount.ColumnCounter(False, 0, True) + 2 <= row.Count, row(columncount.ColumnCounter(False, 0, False)), Nothing))
+        dynvar.DynGUID = dynvar.DynGUID_(row(columncount.ColumnCounter(True, nColumnCountAdjustment, False)).Value)
+        dynvar.JobGUID = dynvar.JobGUID_(If(columncount.ColumnCounter(False, 0, True) + 2 <= row.Count, row(columncount.ColumnCounter(False, 0, False)).Value, Nothing))
+        dynvar.DynVarName = dynvar.DynVarName_(If(columncount.ColumnCounter(False, 0, True) + 2 <= row.Count, row(columncount.ColumnCounter(False, 0, False)).Value, Nothing))
+        dynvar.VarValue = dynvar.VarValue_(If(columncount.ColumnCounter(False, 0, True) + 2 <= row.Count, row(columncount.ColumnCounter(False, 0, False)).Value, Nothing))
+        dynvar.SortID = dynvar.SortID_(If(columncount.ColumnCounter(False, 0, True) + 2 <= row.Count, row(columncount.ColumnCounter(False, 0, False)).Value, Nothing))
 
 
     End Sub

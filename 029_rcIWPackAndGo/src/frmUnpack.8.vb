@@ -217,12 +217,12 @@ Partial Public Class frmUnpack
     ''' </summary>
     Private Sub GetTagVarFromDataRow(ByRef tagVarItem As TagVar, ByRef row As Fields)
         Dim colcounter As New clsColumnCounter
-        tagVarItem.TaggedVarGUID = tagVarItem.TaggedVarGUID_(row.Item(colcounter.ColumnCounter(True, Me.nColumnCountAdjustment, False)))
-        tagVarItem.PartGUId = tagVarItem.PartGUId_(If(colcounter.ColumnCounter(False, 0, True) + 2 <= row.Count, row.Item(colcounter.ColumnCounter(False, 0, False)), Nothing))
-        tagVarItem.VarName = tagVarItem.VarName_(If(colcounter.ColumnCounter(False, 0, True) + 2 <= row.Count, row.Item(colcounter.ColumnCounter(False, 0, False)), Nothing))
-        tagVarItem.VarValue = tagVarItem.VarValue_(If(colcounter.ColumnCounter(False, 0, True) + 2 <= row.Count, row.Item(colcounter.ColumnCounter(False, 0, False)), Nothing))
-        tagVarItem.VarFormula = tagVarItem.VarFormula_(If(colcounter.ColumnCounter(False, 0, True) + 2 <= row.Count, row.Item(colcounter.ColumnCounter(False, 0, False)), Nothing))
-        tagVarItem.SortID = tagVarItem.SortID_(If(colcounter.ColumnCounter(False, 0, True) + 2 <= row.Count, row.Item(colcounter.ColumnCounter(False, 0, False)), Nothing))
+        tagVarItem.TaggedVarGUID = tagVarItem.TaggedVarGUID_(row.Item(colcounter.ColumnCounter(True, Me.nColumnCountAdjustment, False)).Value)
+        tagVarItem.PartGUId = tagVarItem.PartGUId_(If(colcounter.ColumnCounter(False, 0, True) + 2 <= row.Count, row.Item(colcounter.ColumnCounter(False, 0, False)).Value, Nothing))
+        tagVarItem.VarName = tagVarItem.VarName_(If(colcounter.ColumnCounter(False, 0, True) + 2 <= row.Count, row.Item(colcounter.ColumnCounter(False, 0, False)).Value, Nothing))
+        tagVarItem.VarValue = tagVarItem.VarValue_(If(colcounter.ColumnCounter(False, 0, True) + 2 <= row.Count, row.Item(colcounter.ColumnCounter(False, 0, False)).Value, Nothing))
+        tagVarItem.VarFormula = tagVarItem.VarFormula_(If(colcounter.ColumnCounter(False, 0, True) + 2 <= row.Count, row.Item(colcounter.ColumnCounter(False, 0, False)).Value, Nothing))
+        tagVarItem.SortID = tagVarItem.SortID_(If(colcounter.ColumnCounter(False, 0, True) + 2 <= row.Count, row.Item(colcounter.ColumnCounter(False, 0, False)).Value, Nothing))
     End Sub
 
 End Class

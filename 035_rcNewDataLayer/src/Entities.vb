@@ -1,7 +1,8 @@
 ' Entity classes of the data layer. Each field F has property F and converter F_ (a raw cell value
 ' to the property's type). Text columns read as String (Nothing when null), or as Object (DBNull
 ' when null) where the callers test for DBNull; value columns read as Nullable (or Object where
-' tested for DBNull); fields with no column in the program's database are plain values (False/0).
+' tested for DBNull); fields with no column in the program's database, or whose readers take .Value,
+' convert a null cell to False/0.
 
 ''' <summary>A job (JobRecord row; the default job is a JobDefaults row).</summary>
 Public Class JobRecord
@@ -46,19 +47,19 @@ Public Class JobRecord
     Public Property empty As String
     Public Shared ReadOnly empty_ As Func(Of Object, String) = AddressOf CvStr
     Public Property PrintNest As Boolean?
-    Public Shared ReadOnly PrintNest_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly PrintNest_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property PrintSingleParts As Boolean?
-    Public Shared ReadOnly PrintSingleParts_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly PrintSingleParts_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property PartNameRecNum As Boolean?
-    Public Shared ReadOnly PartNameRecNum_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly PartNameRecNum_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property MeasurementSystem As Integer?
     Public Shared ReadOnly MeasurementSystem_ As Func(Of Object, Integer?) = AddressOf CvInt
     Public Property NCCodeExtension As String
     Public Shared ReadOnly NCCodeExtension_ As Func(Of Object, String) = AddressOf CvStr
     Public Property PrimaryDrawingScrap As Boolean?
-    Public Shared ReadOnly PrimaryDrawingScrap_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly PrimaryDrawingScrap_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property SecondaryDrawingScrap As Boolean?
-    Public Shared ReadOnly SecondaryDrawingScrap_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly SecondaryDrawingScrap_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property DefaultACADPrinter As String
     Public Shared ReadOnly DefaultACADPrinter_ As Func(Of Object, String) = AddressOf CvStr
     Public Property DefaultMaterial As String
@@ -80,15 +81,15 @@ Public Class JobRecord
     Public Property NameSpace5 As Long?
     Public Shared ReadOnly NameSpace5_ As Func(Of Object, Long?) = AddressOf CvLong
     Public Property Imported As Boolean?
-    Public Shared ReadOnly Imported_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly Imported_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property DXFLaser As Boolean?
-    Public Shared ReadOnly DXFLaser_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly DXFLaser_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property DontInventoryScrap As Boolean?
-    Public Shared ReadOnly DontInventoryScrap_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly DontInventoryScrap_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property SaveNest As Boolean?
-    Public Shared ReadOnly SaveNest_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly SaveNest_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property SaveAnestParts As Boolean?
-    Public Shared ReadOnly SaveAnestParts_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly SaveAnestParts_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property Delimiter2 As String
     Public Shared ReadOnly Delimiter2_ As Func(Of Object, String) = AddressOf CvStr
     Public Property Delimiter3 As String
@@ -128,21 +129,21 @@ Public Class JobRecord
     Public Property SPCNCNameSpace5 As Long?
     Public Shared ReadOnly SPCNCNameSpace5_ As Func(Of Object, Long?) = AddressOf CvLong
     Public Property UsePrimaryKnowDrawing As Boolean?
-    Public Shared ReadOnly UsePrimaryKnowDrawing_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly UsePrimaryKnowDrawing_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property UsePrimaryPost As Boolean?
-    Public Shared ReadOnly UsePrimaryPost_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly UsePrimaryPost_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property Template As Boolean?
-    Public Shared ReadOnly Template_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly Template_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property SaveGeometry As Boolean?
-    Public Shared ReadOnly SaveGeometry_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly SaveGeometry_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property RepeatedLayout As Object = DBNull.Value
-    Public Shared ReadOnly RepeatedLayout_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly RepeatedLayout_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property QtyPrintLabel As Boolean?
-    Public Shared ReadOnly QtyPrintLabel_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly QtyPrintLabel_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property PrintSingleBarCode As Boolean?
-    Public Shared ReadOnly PrintSingleBarCode_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly PrintSingleBarCode_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property UseAnestDefaults As Boolean?
-    Public Shared ReadOnly UseAnestDefaults_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly UseAnestDefaults_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property SecondShiftName As String
     Public Shared ReadOnly SecondShiftName_ As Func(Of Object, String) = AddressOf CvStr
     Public Property PackingDirection As Long?
@@ -150,13 +151,13 @@ Public Class JobRecord
     Public Property NestingStart As Object = DBNull.Value
     Public Shared ReadOnly NestingStart_ As Func(Of Object, Object) = AddressOf CvObj
     Public Property LabelParts As Boolean?
-    Public Shared ReadOnly LabelParts_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly LabelParts_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property LabelRepParts As Boolean?
-    Public Shared ReadOnly LabelRepParts_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly LabelRepParts_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property LabelTextSize As String
     Public Shared ReadOnly LabelTextSize_ As Func(Of Object, String) = AddressOf CvStr
     Public Property SummaryReport As Boolean?
-    Public Shared ReadOnly SummaryReport_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly SummaryReport_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property SummaryTextSize As String
     Public Shared ReadOnly SummaryTextSize_ As Func(Of Object, String) = AddressOf CvStr
     Public Property Accuracy As Long?
@@ -164,19 +165,19 @@ Public Class JobRecord
     Public Property FileFormat As String
     Public Shared ReadOnly FileFormat_ As Func(Of Object, String) = AddressOf CvStr
     Public Property ShapeDone As Boolean?
-    Public Shared ReadOnly ShapeDone_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly ShapeDone_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property SheetOrgin As Long?
     Public Shared ReadOnly SheetOrgin_ As Func(Of Object, Long?) = AddressOf CvLong
     Public Property PartShapeDone As Boolean?
-    Public Shared ReadOnly PartShapeDone_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly PartShapeDone_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property SheetNumberPersist As Boolean?
-    Public Shared ReadOnly SheetNumberPersist_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly SheetNumberPersist_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property PrintJobReports As Boolean?
-    Public Shared ReadOnly PrintJobReports_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly PrintJobReports_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property StartPointLong As Boolean?
-    Public Shared ReadOnly StartPointLong_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly StartPointLong_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property Bridge As Boolean?
-    Public Shared ReadOnly Bridge_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly Bridge_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property BridgeWidth As Double?
     Public Shared ReadOnly BridgeWidth_ As Func(Of Object, Double?) = AddressOf CvDbl
     Public Property MinCornerOffset As Long?
@@ -186,27 +187,27 @@ Public Class JobRecord
     Public Property MinBridgePerPart As Long?
     Public Shared ReadOnly MinBridgePerPart_ As Func(Of Object, Long?) = AddressOf CvLong
     Public Property CodeAsSinglePart As Object = DBNull.Value
-    Public Shared ReadOnly CodeAsSinglePart_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly CodeAsSinglePart_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property NestPart As Object = DBNull.Value
-    Public Shared ReadOnly NestPart_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly NestPart_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property CommonLine As Object = DBNull.Value
-    Public Shared ReadOnly CommonLine_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly CommonLine_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property NestAndCodeSinglePart As Object = DBNull.Value
-    Public Shared ReadOnly NestAndCodeSinglePart_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly NestAndCodeSinglePart_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property RenameLayers As Boolean?
-    Public Shared ReadOnly RenameLayers_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly RenameLayers_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property SmallArea As Object = DBNull.Value
     Public Shared ReadOnly SmallArea_ As Func(Of Object, Long?) = AddressOf CvLong
     Public Property SequenceSort As Object = DBNull.Value
     Public Shared ReadOnly SequenceSort_ As Func(Of Object, Long?) = AddressOf CvLong
     Public Property CreateSummaryReport As Object = DBNull.Value
-    Public Shared ReadOnly CreateSummaryReport_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly CreateSummaryReport_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property DefaultFillerQty As Long?
     Public Shared ReadOnly DefaultFillerQty_ As Func(Of Object, Long?) = AddressOf CvLong
     Public Property IsIrregularPart As Object = DBNull.Value
-    Public Shared ReadOnly IsIrregularPart_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly IsIrregularPart_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property HasBacksidePart As Object = DBNull.Value
-    Public Shared ReadOnly HasBacksidePart_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly HasBacksidePart_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property LabelInfo5 As String
     Public Shared ReadOnly LabelInfo5_ As Func(Of Object, String) = AddressOf CvStr
     Public Property LabelInfo6 As String
@@ -216,7 +217,7 @@ Public Class JobRecord
     Public Property LabelInfo8 As String
     Public Shared ReadOnly LabelInfo8_ As Func(Of Object, String) = AddressOf CvStr
     Public Property AssemblyUseMasterSettings As Boolean?
-    Public Shared ReadOnly AssemblyUseMasterSettings_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly AssemblyUseMasterSettings_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property NestHorzSpacing As String
     Public Shared ReadOnly NestHorzSpacing_ As Func(Of Object, String) = AddressOf CvStr
     Public Property NestVertSpacing As String
@@ -228,7 +229,7 @@ Public Class JobRecord
     Public Property NestSummaryLength As String
     Public Shared ReadOnly NestSummaryLength_ As Func(Of Object, String) = AddressOf CvStr
     Public Property BacksideNesting As Object = DBNull.Value
-    Public Shared ReadOnly BacksideNesting_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly BacksideNesting_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property OpenCartControlCBOKey As String
     Public Shared ReadOnly OpenCartControlCBOKey_ As Func(Of Object, String) = AddressOf CvStr
     Public Property AssemblyLabelsInheritSetting As Long?
@@ -304,7 +305,7 @@ Public Class PartRecord
     Public Property Description As String
     Public Shared ReadOnly Description_ As Func(Of Object, String) = AddressOf CvStr
     Public Property IgnorePanel As Boolean?
-    Public Shared ReadOnly IgnorePanel_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly IgnorePanel_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property Backside As Object = DBNull.Value
     Public Shared ReadOnly Backside_ As Func(Of Object, Object) = AddressOf CvObj
     Public Property LabelInfo1 As String
@@ -340,7 +341,7 @@ Public Class PartRecord
     Public Property PartType As String
     Public Shared ReadOnly PartType_ As Func(Of Object, String) = AddressOf CvStr
     Public Property IsAssembly As Boolean?
-    Public Shared ReadOnly IsAssembly_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly IsAssembly_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property AssemblyGUID As String
     Public Shared ReadOnly AssemblyGUID_ As Func(Of Object, String) = AddressOf CvStr
     Public Property DOITFilePrimary As Object = DBNull.Value
@@ -356,13 +357,13 @@ Public Class PartRecord
     Public Property PostSec As Object = DBNull.Value
     Public Shared ReadOnly PostSec_ As Func(Of Object, Object) = AddressOf CvObj
     Public Property RotatePart As Boolean?
-    Public Shared ReadOnly RotatePart_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly RotatePart_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property RotateAngle As Integer?
     Public Shared ReadOnly RotateAngle_ As Func(Of Object, Integer?) = AddressOf CvInt
     Public Property PassedPartName As String
     Public Shared ReadOnly PassedPartName_ As Func(Of Object, String) = AddressOf CvStr
     Public Property PartNum As Long?
-    Public Shared ReadOnly PartNum_ As Func(Of Object, Long?) = AddressOf CvLong
+    Public Shared ReadOnly PartNum_ As Func(Of Object, Long?) = Function(v) CType(CvLong(v).GetValueOrDefault, Long?)
     Public Property OrginX As String
     Public Shared ReadOnly OrginX_ As Func(Of Object, String) = AddressOf CvStr
     Public Property OrginY As String
@@ -370,35 +371,35 @@ Public Class PartRecord
     Public Property OrginZ As String
     Public Shared ReadOnly OrginZ_ As Func(Of Object, String) = AddressOf CvStr
     Public Property UseSecKnow As Boolean?
-    Public Shared ReadOnly UseSecKnow_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly UseSecKnow_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property UseSecPost As Boolean?
-    Public Shared ReadOnly UseSecPost_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly UseSecPost_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property UseSecDOIT As Boolean?
-    Public Shared ReadOnly UseSecDOIT_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly UseSecDOIT_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property InheritJobKnw As Boolean?
-    Public Shared ReadOnly InheritJobKnw_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly InheritJobKnw_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property StartPointLong As Boolean?
-    Public Shared ReadOnly StartPointLong_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly StartPointLong_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property InheritLabelData As Boolean?
-    Public Shared ReadOnly InheritLabelData_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly InheritLabelData_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property CNCFileNameComponent As String
     Public Shared ReadOnly CNCFileNameComponent_ As Func(Of Object, String) = AddressOf CvStr
     Public Property InheritPrimDOIT As Boolean?
-    Public Shared ReadOnly InheritPrimDOIT_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly InheritPrimDOIT_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property InheritPrimKnow As Boolean?
-    Public Shared ReadOnly InheritPrimKnow_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly InheritPrimKnow_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property InheritPrimPost As Boolean?
-    Public Shared ReadOnly InheritPrimPost_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly InheritPrimPost_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property InheritSecDOIT As Boolean?
-    Public Shared ReadOnly InheritSecDOIT_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly InheritSecDOIT_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property InheritSecKnow As Boolean?
-    Public Shared ReadOnly InheritSecKnow_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly InheritSecKnow_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property InheritSecPost As Boolean?
-    Public Shared ReadOnly InheritSecPost_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly InheritSecPost_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property times As Date?
     Public Shared ReadOnly times_ As Func(Of Object, Date?) = AddressOf CvDate
     Public Property ShapeDone As Boolean?
-    Public Shared ReadOnly ShapeDone_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly ShapeDone_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property LabelInfo5 As String
     Public Shared ReadOnly LabelInfo5_ As Func(Of Object, String) = AddressOf CvStr
     Public Property LabelInfo6 As String
@@ -416,7 +417,7 @@ Public Class PartRecord
     Public Property OpenCartControlKey As String
     Public Shared ReadOnly OpenCartControlKey_ As Func(Of Object, String) = AddressOf CvStr
     Public Property Mirror As Object = DBNull.Value
-    Public Shared ReadOnly Mirror_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly Mirror_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property MirrorType As Object = DBNull.Value
     Public Shared ReadOnly MirrorType_ As Func(Of Object, Object) = AddressOf CvObj
     Public Property ClusterName As Object = DBNull.Value
@@ -474,11 +475,11 @@ Public Class Material
     Public Property Attribute5 As String
     Public Shared ReadOnly Attribute5_ As Func(Of Object, String) = AddressOf CvStr
     Public Property DisableScrap As Boolean?
-    Public Shared ReadOnly DisableScrap_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly DisableScrap_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property MaterialHandlingCode As String
     Public Shared ReadOnly MaterialHandlingCode_ As Func(Of Object, String) = AddressOf CvStr
     Public Property Deleted As Boolean?
-    Public Shared ReadOnly Deleted_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly Deleted_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property LEdgeAllowance As String
     Public Shared ReadOnly LEdgeAllowance_ As Func(Of Object, String) = AddressOf CvStr
     Public Property REdgeAllowance As String
@@ -488,15 +489,15 @@ Public Class Material
     Public Property BEdgeAllowance As String
     Public Shared ReadOnly BEdgeAllowance_ As Func(Of Object, String) = AddressOf CvStr
     Public Property CutScrap As Boolean?
-    Public Shared ReadOnly CutScrap_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly CutScrap_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property UseScrap As Object = DBNull.Value
-    Public Shared ReadOnly UseScrap_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly UseScrap_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property InventoryScrap As Boolean?
-    Public Shared ReadOnly InventoryScrap_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly InventoryScrap_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property ScrapCutDistFromPart As String
     Public Shared ReadOnly ScrapCutDistFromPart_ As Func(Of Object, String) = AddressOf CvStr
     Public Property Z0IsTop As Boolean?
-    Public Shared ReadOnly Z0IsTop_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly Z0IsTop_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property Cost As Object = DBNull.Value
     Public Shared ReadOnly Cost_ As Func(Of Object, Object) = AddressOf CvObj
     Public Property NestType As Object = DBNull.Value
@@ -512,7 +513,7 @@ Public Class Material
     Public Property Priority As Object = DBNull.Value
     Public Shared ReadOnly Priority_ As Func(Of Object, Object) = AddressOf CvObj
     Public Property AltMatDecreaseQty As Boolean?
-    Public Shared ReadOnly AltMatDecreaseQty_ As Func(Of Object, Boolean?) = AddressOf CvBool
+    Public Shared ReadOnly AltMatDecreaseQty_ As Func(Of Object, Boolean?) = AddressOf CvBoolOr
     Public Property ScrapCutDistFromPartY As Object = DBNull.Value
     Public Shared ReadOnly ScrapCutDistFromPartY_ As Func(Of Object, Object) = AddressOf CvObj
     Public Property ScrapCutDefinition As Object = DBNull.Value

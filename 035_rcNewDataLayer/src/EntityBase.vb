@@ -77,7 +77,7 @@ Public MustInherit Class EntityBase
     Public Shared Function CvDate(ByVal v As Object) As Date?
         Return ToFieldType(v, GetType(Date?))
     End Function
-    ''' <summary>Converters of fields with no column: a null cell gives False/0.</summary>
+    ''' <summary>Converters of fields with no column, or whose readers take .Value: a null cell gives False/0.</summary>
     Public Shared Function CvBoolOr(ByVal v As Object) As Boolean?
         Return CvBool(v).GetValueOrDefault
     End Function

@@ -485,7 +485,7 @@ public sealed class Session
         var s = new Session(srv, Stream.Null) { ScriptMode = true };
         int errors = 0;
         s.Log = m => { if (m.StartsWith("Msg ")) errors++; if (!m.StartsWith("batch:")) Console.Error.WriteLine(m); };
-        s.Open(srv.Find(db) ?? srv.Create(db, db, db + "_log"));
+        s.Open(srv.Find(db) ?? srv.Create(db, db + "_data", db + "_log"));
         s.I.RunText(text ?? File.ReadAllText(file), new Frame());
         if (s.TranCount > 0) s.Commit(true);
         s.Conn.Dispose();

@@ -57,6 +57,7 @@ Public Class JobRunTests
             r.Delete()
         Next
         Dim m As DataRow = d.dvMachines.Table.NewRow()
+        m("MachineGUID") = Guid.NewGuid.ToString : m("MachineName") = "Router " & t
         m("PostName") = "post1.$PP" : m("LimitsChecking") = True : m("XEnable") = 3 : m("XLower") = 0 : m("XUpper") = 50
         For Each c As String In {"YEnable", "YLower", "YUpper", "ZEnable", "ZLower", "ZUpper"}
             m(c) = 0
@@ -64,7 +65,8 @@ Public Class JobRunTests
         d.dvMachines.Table.Rows.Add(m)
         d.SaveInstalledMachines()
         d.CloseConn()
-        ' The host: AutoCAD with the plug-in, and the engine's script reporting as it works.
+        ' The host: AutoCAD with the plug-in (the release AutoCADPath asks the registry for), and the engine's script reporting as it works.
+        SaveSetting("Mac2Code", "ACADVersion", "CurVer", "6")
         InstallHost()
         For Each q As String In {"In", "Out", "Static"}
             Directory.CreateDirectory(Root & "Queues\" & q)

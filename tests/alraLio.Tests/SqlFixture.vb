@@ -30,7 +30,10 @@ Public Class SqlFixture
         Do
             Try
                 mLock = New FileStream(lockPath, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.None)
+                mLock.Lock(0, 1)    ' Mono keeps FileShare within one process; the record lock holds across processes
             Catch ex As IOException
+                If mLock IsNot Nothing Then mLock.Dispose()
+                mLock = Nothing
                 If Now > giveUp Then Throw New TimeoutException("Another test run has held " & lockPath & " for 30 minutes.")
                 Threading.Thread.Sleep(500)
             End Try

@@ -157,6 +157,32 @@ Public Class PackAndGoTests
         Return sJobGUID
     End Function
 
+    ''' <summary>027's old-format packing of a record set: the first cols columns as a recordset (ConvertToRecordset) saved as .drs, and its packing-list row.</summary>
+    Private Shared Sub PackRecordset(rows As DataRow(), cols As Integer, file As String, fileType As String, list As ADODB.Recordset)
+        Dim rs As New ADODB.Recordset
+        For Each c As DataColumn In rows(0).Table.Columns.Cast(Of DataColumn).Take(cols)
+            Dim ty As ADODB.DataTypeEnum = ADODB.DataTypeEnum.adVarChar
+            Select Case Type.GetTypeCode(c.DataType)
+                Case TypeCode.Boolean : ty = ADODB.DataTypeEnum.adBoolean
+                Case TypeCode.Int32 : ty = ADODB.DataTypeEnum.adInteger
+                Case TypeCode.Int64 : ty = ADODB.DataTypeEnum.adBigInt
+                Case TypeCode.Double : ty = ADODB.DataTypeEnum.adDouble
+                Case TypeCode.DateTime : ty = ADODB.DataTypeEnum.adDate
+            End Select
+            rs.Fields.Append(c.ColumnName, ty, 0, ADODB.FieldAttributeEnum.adFldIsNullable)
+        Next
+        rs.Open()
+        For Each r As DataRow In rows
+            rs.AddNew()
+            For i As Integer = 0 To cols - 1
+                rs.Fields(i).Value = r(i)
+            Next
+        Next
+        rs.Update()
+        rs.Save(file, ADODB.PersistFormatEnum.adPersistADTG)
+        list.AddNew() : list.Fields("FileName").Value = file : list.Fields("FileType").Value = fileType : list.Fields("Delete").Value = False : list.Update()
+    End Sub
+
     Private Shared Function KnowledgeRows(f As Form) As IEnumerable(Of DataGridViewRow)
         Return DirectCast(f.Controls("dgPAG"), DataGridView).Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(3).Value) = "Knowledge Drawings").ToList
     End Function
@@ -187,6 +213,56 @@ Public Class PackAndGoTests
                             Assert.Equal("part 2", File.ReadAllText("C:\parts\J" & t & "_2.dxf"))
                             Assert.Equal("knowledge 1", File.ReadAllText(Know & "K" & t & "1.dwg"))
                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UnpacksAnOldFormatRecordsetPackage()
+        Dim src As New alraLio.clsData()
+        Dim job As JobRecord = MakeJob(src, t)
+        src.InsertNewWizFormat(New WizFormat With {.FormatName = "WF" & t, .FormatSpec = "S" & t, .MaterialFormat = False})
+        src.SaveChanges("test")
+        Dim temp As String = "C:\Router-SELTEVIA\Automation\_~" & NewTag(), g As String = CStr(job.JobGUID)
+        Directory.CreateDirectory(temp)
+        Dim list As New ADODB.Recordset
+        For Each f As String In {"Id", "FileName", "FileType", "Delete"}
+            list.Fields.Append(f, If(f = "Delete", ADODB.DataTypeEnum.adBoolean, ADODB.DataTypeEnum.adVarChar), 200, ADODB.FieldAttributeEnum.adFldIsNullable)
+        Next
+        list.Open()
+        Dim parts As DataRow() = src.ds.Tables("PartRecords").Select("JobGUID = '" & g & "'")
+        PackRecordset(src.ds.Tables("JobRecords").Select("JobGUID = '" & g & "'"), 86, temp & "\J.drs", "JF", list)
+        PackRecordset(parts, 61, temp & "\Jparts.drs", "PR", list)
+        PackRecordset(src.ds.Tables("DynVars").Select("JobGUID = '" & g & "'"), 5, temp & "\JDynVars.drs", "DV", list)
+        PackRecordset(src.ds.Tables("TagVars").Select("PartGUID = '" & CStr(parts(0)("PartGUID")) & "'"), 6, temp & "\TaggedVar1.drs", "TV", list)
+        PackRecordset(src.ds.Tables("WizFormats").Select("FormatName = 'WF" & t & "'"), 3, temp & "\JWizFormats.drs", "IW", list)
+        src.CloseConn()
+        Dim zip As New rcZip.ZipFile(PagDir & "J" & t & ".pag", True, True)
+        For Each f As String In Directory.GetFiles(temp)
+            zip.Add(temp & "\" & Path.GetFileName(f), True)
+        Next
+        list.Save(temp & "\PackingList.drs", ADODB.PersistFormatEnum.adPersistADTG)
+        zip.Add(temp & "\PackingList.drs", False)
+        zip.Close()
+        Directory.Delete(temp, True)
+        Dim saved As Object = Registry.GetValue(AppKey, "importPAGDefaultValues", Nothing)
+        Registry.SetValue(AppKey, "importPAGDefaultValues", (1 << 23) - 1)   ' every kind ticked
+        Try
+            InEmptyDatabase(Sub()
+                                Dim m As New alraLio.clsData()   ' this format takes parts' materials from the database only
+                                NewMaterial(m, "Oak " & t, "O" & t)
+                                m.CloseConn()
+                                Dim sJobGUID As String = StartWizard(PagDir & "J" & t & ".pag")
+                                Dim r As New alraLio.clsData()
+                                Assert.Equal("J" & t, r.Job_Function_GetJobRecordByGUID(sJobGUID).JobName)
+                                r.Job_Function_GetJobRecordAndAllChildRecords(sJobGUID, False)
+                                Assert.Equal({"W" & t & "=12"}, r.Entity_List_DynamicVariables.Select(Function(v) v.DynVarName & "=" & v.VarValue).ToArray)
+                                Dim p0 As PartRecord = r.PartRecord_Function_GetAllPartsByJobGUID_InCartKeyOrder(sJobGUID, "PartNum")(0)
+                                Assert.Equal({"EDGE" & t}, r.TagVar_Functions_GetTaggedVarsByPart(p0.PartGUID).Select(Function(v) CStr(v.VarName)).ToArray)
+                                Assert.Contains(r.Entity_List_WizFormats, Function(w) w.FormatName & "|" & w.FormatSpec = "WF" & t & "|S" & t)
+                                r.CloseConn()
+                            End Sub)
+        Finally
+            Registry.SetValue(AppKey, "importPAGDefaultValues", If(saved, 1434623))
+        End Try
     End Sub
 
     <Fact>

@@ -109,8 +109,8 @@ CREATE TABLE [dbo].[JobRecord] (
     [NestLayoutsPerRow] varchar(5) NULL,
     [NestSummaryLocation] varchar(5) NULL,
     [NestSummaryLength] varchar(5) NULL,
-    [BacksideNesting] bit NULL,
     [OpenCartControlCBOKey] varchar(2) NULL,
+    [BacksideNesting] bit NULL,
     [AssemblyLabelsInheritSetting] bigint NULL
 )
 CREATE TABLE [dbo].[JobDefaults] (
@@ -209,8 +209,8 @@ CREATE TABLE [dbo].[JobDefaults] (
     [NestLayoutsPerRow] varchar(5) NULL,
     [NestSummaryLocation] varchar(5) NULL,
     [NestSummaryLength] varchar(5) NULL,
-    [BacksideNesting] bit NULL,
     [OpenCartControlCBOKey] varchar(2) NULL,
+    [BacksideNesting] bit NULL,
     [AssemblyLabelsInheritSetting] bigint NULL
 )
 CREATE TABLE [dbo].[PartRecord] (
@@ -559,11 +559,12 @@ CREATE TABLE [dbo].[SysVarChangedEntries] (
     [Status] int NULL,
     [Color] varchar(20) NULL
 )
--- Seed rows: one SystemDefaults and one JobDefaults row (the code reads row 0 of each), the user buttons.
+-- Seed rows: one SystemDefaults, one JobDefaults and one LabelCaptions row (the code reads row 0 of each), the user buttons.
 INSERT INTO [dbo].[SystemDefaults] ([AcadLoc], [RcimLoc], [KnwDwgDir], [DOITFileDir], [GCodeFileDir], [DefaultSCNDir], [DefaultDWGDir], [DefaultDXFDir], [OutsideNestLayers], [DOITLayers], [StartPointShiftLayers], [ZALNENIXPath], [ZALNENIXVersion], [ZALNENIXFullVersion], [DataBasePath], [LabelFile], [SmallArea], [GCodeExt], [IsOldFormat], [ScrapManagement], [WmfFile], [RenameLayers], [MeasurementSystem], [DefaultMaterial], [DefaultInQueue], [DefaultOutQueue], [DefaultStaticQueue], [DefaultQty], [NameSpace1], [NameSpace2], [NameSpace3], [NameSpace4], [NameSpace5], [AxesIdentifier], [UseDelimiter], [DelimiterStandard], [DelimiterOther], [MatAttrib1], [MatAttrib2], [MatAttrib3], [MatAttrib4], [MatAttrib5], [MatAttrib6], [MatAttrib7], [MatAttrib8], [MatAttrib9], [MatAttrib10], [TurnOffThoughtBubbleHelp], [ShapeDoneFolder], [ShapeDone], [AutoNestPartsPath], [OutsideLayerPrefix], [EnableTiaraSS], [EnableMaterialHandling], [EnableGCodeScanning], [DefaultPrinter], [AutoPrintLimitCheckRpt], [IncludeDynVars], [EnablePartPreview], [MatDescCode], [WindowWidth], [WindowHeight], [lvJobsHeight], [dgPartsHeight], [SplitContainerDistance], [PAGMaterials], [ContinuousJobId], [SubfolderCodeSingleDWGs], [SubfolderLabels], [SubfolderNestedDWGs], [SubfolderReports], [DefaultImpWizard], [ShowPartProperties], [TouchNPrintLabel])
 VALUES ('', 'C:\Router-SELTEVIA', 'C:\Router-SELTEVIA\Automation\Knowledge', 'C:\Router-SELTEVIA\Automation\DOIT', 'C:\Router-SELTEVIA\Automation\GCode', 'C:\Router-SELTEVIA\Automation\Samples\SCNs', 'C:\Router-SELTEVIA\Automation\Samples\DWGs', 'C:\Router-SELTEVIA\Automation\Samples\DXFs', '', '', '', 'C:\Router-SELTEVIA\Automation', '', '', '', '', '200', 'nc', 0, 0, 0, 0, 0, '', 'C:\Router-SELTEVIA\Queues\In', 'C:\Router-SELTEVIA\Queues\Out', 'C:\Router-SELTEVIA\Queues\Static', 1, 0, 0, 0, 0, 0, 0, 0, 0, '', 'Attribute 1', 'Attribute 2', 'Attribute 3', 'Attribute 4', 'Attribute 5', '', '', '', '', '', 0, 'C:\Router-SELTEVIA\Automation\ShapeDone', 0, '', 0, 0, 0, 0, '', 0, 0, 1, 0, 1000, 662, 215, 363, 390, 0, 0, 0, 0, 0, 0, '', 0, 'C:\Router-SELTEVIA\Automation\bin\routercim_sml.lwl')
 INSERT INTO [dbo].[JobDefaults] ([JobGUID], [JobName], [PrimaryDrawing], [PrimaryPost], [SecondaryDrawing], [SecondaryPost], [DOITFile], [PrintNest], [PrintSingleParts], [PartNameRecNum], [MeasurementSystem], [NCCodeExtension], [PrimaryDrawingScrap], [SecondaryDrawingScrap], [DefaultMaterial], [DefaultQty], [NameSpace1], [NameSpace2], [NameSpace3], [NameSpace4], [NameSpace5], [DXFLaser], [DontInventoryScrap], [SaveNest], [SaveAnestParts], [Delimiter2], [Delimiter3], [Delimiter4], [Delimiter5], [LabelInfo1], [LabelInfo2], [LabelInfo3], [LabelInfo4], [CNCNameSpace1], [CNCNameSpace2], [CNCNameSpace3], [CNCNameSpace4], [CNCNameSpace5], [JobDescription], [SPCNCNameSpace1], [SPCNCNameSpace2], [SPCNCNameSpace3], [SPCNCNameSpace4], [SPCNCNameSpace5], [UsePrimaryKnowDrawing], [UsePrimaryPost], [Template], [SaveGeometry], [RepeatedLayout], [QtyPrintLabel], [PrintSingleBarCode], [UseAnestDefaults], [SecondShiftName], [PackingDirection], [NestingStart], [LabelParts], [LabelRepParts], [LabelTextSize], [SummaryReport], [SummaryTextSize], [Accuracy], [FileFormat], [ShapeDone], [SheetOrgin], [PartShapeDone], [SheetNumberPersist], [PrintJobReports], [StartPointLong], [Bridge], [BridgeWidth], [MinCornerOffset], [MinAngle], [MinBridgePerPart], [CodeAsSinglePart], [NestPart], [CommonLine], [NestAndCodeSinglePart], [RenameLayers], [SmallArea], [SequenceSort], [CreateSummaryReport], [DefaultFillerQty], [IsIrregularPart], [HasBacksidePart], [LabelInfo5], [LabelInfo6], [LabelInfo7], [LabelInfo8], [AssemblyUseMasterSettings], [NestHorzSpacing], [NestVertSpacing], [NestLayoutsPerRow], [NestSummaryLocation], [NestSummaryLength], [BacksideNesting], [OpenCartControlCBOKey], [AssemblyLabelsInheritSetting])
-VALUES ('00000000-0000-0000-0000-000000000001', 'NewJob', '', '', '', '', '', 1, 1, 0, 0, 'nc', 0, 0, '', 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, '', '', '', '', '', '', '', '', 0, 0, 0, 0, 0, '', 0, 0, 0, 0, 0, 1, 1, 0, 1, 0, 1, 1, 1, '', 3, '1', 1, 1, '.75', 1, '.75', 1, 'DXF', 0, 1, 0, 0, 0, 0, 0, 0, 90, 50, 2, 0, 1, 0, 0, 0, 200, 3, 0, 0, 0, 0, '', '', '', '', 0, '1.1', '1.2', '0', '1', '40', 0, '0', 0)
+VALUES ('00000000-0000-0000-0000-000000000001', 'NewJob', '', '', '', '', '', 1, 1, 0, 0, 'nc', 0, 0, '', 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, '', '', '', '', '', '', '', '', 1, 2, 6, 6, 6, '', 1, 2, 6, 6, 6, 1, 1, 0, 1, 0, 1, 1, 1, '', 3, '1', 1, 1, '.75', 1, '.75', 1, 'DXF', 0, 1, 0, 0, 0, 0, 0, 0, 90, 50, 2, 0, 1, 0, 0, 0, 200, 3, 0, 0, 0, 0, '', '', '', '', 0, '1.1', '1.2', '0', '1', '40', 0, '0', 0)
+INSERT INTO [dbo].[LabelCaptions] ([PartName], [PartMaterial], [Quantity], [XDIM], [YDIM], [ZDIM], [PartDesc], [JobInfo1], [JobInfo2], [JobInfo3], [JobInfo4], [JobInfo5], [JobInfo6], [JobInfo7], [JobInfo8]) VALUES ('Path to Part', 'Part Material', 'Quantity', 'Generic Record XDim', 'Generic Record YDim', 'Generic Record ZDim', 'Part Description', 'Generic Label 1', 'Generic Label 2', 'Generic Label 3', 'Generic Label 4', 'Generic Label 5', 'Generic Label 6', 'Generic Label 7', 'Generic Label 8')
 INSERT INTO [dbo].[UserButtons] ([Description], [Path]) VALUES ('rcim_work', 'C:\Router-SELTEVIA')
 INSERT INTO [dbo].[UserButtons] ([Description], [Path]) VALUES ('Router-SELTEVIA', 'C:\Router-SELTEVIA')
 INSERT INTO [dbo].[UserButtons] ([Description], [Path]) VALUES ('Samples', 'C:\Router-SELTEVIA\Automation\Samples')
