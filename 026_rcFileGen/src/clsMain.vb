@@ -539,9 +539,7 @@ Public Class clsMain
             Dim numParts As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
 
             ' Repeats until the in-queue is empty, since ClearInQueue does not report failed
-            ' deletes; a file that still cannot be deleted after 50 tries stops the run. Nothing is
-            ' written before this point.
-            Dim nTries As Integer = 0
+            ' deletes. Nothing is written before this point.
             While Not bDone
 
                 ClearInQueue()
@@ -549,8 +547,6 @@ Public Class clsMain
                 If numParts.Count = 0 Then
                     bDone = True
                 End If
-                nTries += 1
-                If Not bDone AndAlso nTries >= 50 Then Throw New System.IO.IOException("The in-queue cannot be emptied: " & numParts(0))
             End While
 
             ' The static queue is cleared and GenRestOfIt runs before any job file is written.
@@ -1720,15 +1716,12 @@ Public Class clsMain
         Dim bDone As Boolean = False
         Dim numParts As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
         ' Repeats until the in-queue is empty, the same as in GenerateSingleJobRun.
-        Dim nTries As Integer = 0
         While Not bDone
             ClearInQueue()
             numParts = My.Computer.FileSystem.GetFiles(bsGlobal.objCommonSettings.sDefaultInQueue)
             If numParts.Count = 0 Then
                 bDone = True
             End If
-            nTries += 1
-            If Not bDone AndAlso nTries >= 50 Then Throw New System.IO.IOException("The in-queue cannot be emptied: " & numParts(0))
         End While
 
         ClearStaticQueue()
