@@ -565,8 +565,9 @@
     End Function
 
     ''' <summary>
-    ''' With no backslash or colon, liLoc stays 0 and the whole string is returned. "C:abc" gives
-    ''' "abc". The length passed to Mid$ overshoots by one, and Mid$ clips it.
+    ''' With no backslash, slash or colon, liLoc stays 0 and the whole string is returned. "C:abc"
+    ''' gives "abc". A slash ends the folder too, as in the names Mono's file lists give
+    ''' ("C:\a/b.dwg"). The length passed to Mid$ overshoots by one, and Mid$ clips it.
     ''' </summary>
     Public Function GetPartNameFromPath(ByVal psPath As String) As String
 
@@ -576,15 +577,15 @@
 
         liLen = Len(psPath)                           'get length of string
 
-        'read backwards for the last backslash or colon
+        'read backwards for the last backslash, slash or colon
 
         For liCount = liLen To 1 Step -1
 
             lsChar = Mid$(psPath, liCount, 1)
 
-            'see if it is a backslash or colon
+            'see if it is a backslash, slash or colon
 
-            If lsChar = "\" Or lsChar = ":" Then
+            If lsChar = "\" Or lsChar = "/" Or lsChar = ":" Then
 
                 liLoc = liCount
 
