@@ -118,9 +118,6 @@ Public Class frmFileOpen
     ''' or "File", which the click, key and selection handlers test.
     ''' </summary>
     Private Sub LoaddgLocalDrawings()
-        Dim strFileName As String
-        Dim strtemp As String
-        Dim strTemp2 As String
         Dim i As Integer
         Dim strType As String
         Try
@@ -133,27 +130,10 @@ Public Class frmFileOpen
                 .Columns.Add("Size", 50, HorizontalAlignment.Left)
                 .Columns.Add("Type", 45, HorizontalAlignment.Left)
                 .Columns.Add("DateModified", 120, HorizontalAlignment.Left)
-                ' The name is cut from the full path by removing the current folder in upper case,
-                ' then taking that many characters from the right of the original to keep its
-                ' case. Example: "C:\Work\Parts" in "C:\Work" leaves "PARTS", 5 characters, so
-                ' "Parts" is shown. The third branch adds the separator the folder text lacks.
+                ' The name is the last part of the full path the file system gives, cut by the
+                ' shared GetPartNameFromPath: "C:\Work\Parts" shows "Parts".
                 For Each folder As String In My.Computer.FileSystem.GetDirectories(cboLocalDrives.Text)
-                    strFileName = folder
-                    strtemp = folder
-                    If cboLocalDrives.Text = "C:\" Then
-                        strtemp = strtemp.ToUpper().Replace(cboLocalDrives.Text.ToUpper(), "")
-                        strFileName = Microsoft.VisualBasic.Right(strFileName, strtemp.Length)
-                        .Items.Add(strFileName, 1)
-                    ElseIf Microsoft.VisualBasic.Right(cboLocalDrives.Text, 1) = "\" Then
-                        strtemp = strtemp.ToUpper().Replace(cboLocalDrives.Text.ToUpper(), "")
-                        strFileName = Microsoft.VisualBasic.Right(strFileName, strtemp.Length)
-                        .Items.Add(strFileName, 1)
-                    Else
-                        strtemp = strtemp.ToUpper().Replace(cboLocalDrives.Text.ToUpper() & "\", "")
-                        strFileName = Microsoft.VisualBasic.Right(strFileName, strtemp.Length)
-                        .Items.Add(strFileName, 1)
-                    End If
-
+                    .Items.Add(Utilities.GetPartNameFromPath(folder), 1)
                     .Items(.Items.Count - 1).SubItems.Add("Folder")
                 Next
 
@@ -167,17 +147,7 @@ Public Class frmFileOpen
                     dt.Columns.Add("Date", GetType(System.DateTime))
                     For Each filTemp As String In My.Computer.FileSystem.GetFiles(cboLocalDrives.Text)
                         dt.Rows.Add()
-                        If Microsoft.VisualBasic.Right(cboLocalDrives.Text, 1) = "\" Then
-                            strFileName = filTemp
-                            strTemp2 = filTemp.ToUpper().Replace(cboLocalDrives.Text.ToUpper(), "")
-                            strFileName = Microsoft.VisualBasic.Right(strFileName, strTemp2.Length)
-                            dt.Rows(dt.Rows.Count - 1)("FileName") = strFileName
-                        Else
-                            strFileName = filTemp
-                            strTemp2 = filTemp.ToUpper().Replace(cboLocalDrives.Text.ToUpper() & "\", "")
-                            strFileName = Microsoft.VisualBasic.Right(strFileName, strTemp2.Length)
-                            dt.Rows(dt.Rows.Count - 1)("FileName") = strFileName
-                        End If
+                        dt.Rows(dt.Rows.Count - 1)("FileName") = Utilities.GetPartNameFromPath(filTemp)
                         ' Size is bytes divided by 1000, rounded by CInt to the nearest even
                         ' number on a tie. 1500 bytes shows 2 KB, 2500 bytes also shows 2 KB, and
                         ' under 500 bytes shows 0 KB.
