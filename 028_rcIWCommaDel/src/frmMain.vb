@@ -267,14 +267,14 @@ Public Class frmMain
 
 
     ''' <summary>
-    ''' Returns psPath up to and including its last backslash: "C:\Jobs\a.csv" gives "C:\Jobs\".
-    ''' With no backslash the result is Nothing.
+    ''' Returns psPath up to and including its last backslash or slash: "C:\Jobs\a.csv" gives
+    ''' "C:\Jobs\" (a slash as in the names Mono's file dialog gives). With neither the result is Nothing.
     ''' </summary>
     Function GetPath(ByVal psPath As String) As String
         Dim ext As String
         Dim x As Short
         For x = Len(psPath) To 1 Step -1
-            If Mid(psPath, x, 1) = "\" Then
+            If Mid(psPath, x, 1) = "\" Or Mid(psPath, x, 1) = "/" Then
                 Dim intLen As Short
                 intLen = Len(psPath) - x
                 ext = Mid(psPath, 1, Len(psPath) - intLen)
