@@ -466,6 +466,40 @@ Partial Public Class frmLSPEngine
 
     End Sub
 
+    ''' <summary>
+    ''' Cancels an automated run (the only runs that show the button): the polling, finish, batch
+    ''' and run-time timers stop, so nothing more of the job is done, and Showme returns True.
+    ''' </summary>
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Try
+            bCancelAutomated = True
+            tmModeMacro.Enabled = False
+            tmFinishJob.Enabled = False
+            tmBatchTimer.Enabled = False
+            tmACADEventTimer.Enabled = False
+            tmDuration.Enabled = False
+            Me.Close()
+        Catch ex As Exception
+            Call ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The end time shows the time of day; a click shows the day too, for runs that end on a later
+    ''' day than they started.
+    ''' </summary>
+    Private Sub lblEndTime_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblEndTime.Click
+        If tEndTime <> Nothing Then lblEndTime.Text = tEndTime.ToString("g")
+    End Sub
+
+    ''' <summary>
+    ''' The trace window shows only when chosen in the settings; the newest of its lines
+    ''' (UpdateStatusBox puts it first) also goes into the status line under the times.
+    ''' </summary>
+    Private Sub txtStatusBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtStatusBox.TextChanged
+        txtStatus.Text = Split(txtStatusBox.Text, vbNewLine)(0)
+    End Sub
+
     Private Sub btnOpenResultsFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenResultsFolder.Click
         Try
             If My.Computer.FileSystem.DirectoryExists(Data.dvSystemDefaults.Item(0)("GCodeFileDir") & "\" & sFolderJobName) Then

@@ -99,7 +99,7 @@ Public Class frmMDIMain
     End Sub
 
     Private Sub tsbCAD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbCAD.Click
-
+        newFrmMain.StartAutoCAD()
     End Sub
 
     Private Sub tsbTouchAndCut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbTouchAndCut.Click

@@ -104,9 +104,9 @@ Public Class frmTouchAndCut
                 ' runs.
                 WriteDOITLOCDAT(psDOITFile)
                 sw.Close()
-                ' Ordinary parts are opened directly; the SCN branch starts CAD with no drawing
-                ' and passes the name through tac.txt.
-                System.Diagnostics.Process.Start(AutoCADPath, psFileName & " /nologo")
+                ' Ordinary parts are opened directly, the path quoted as one argument; the SCN
+                ' branch starts CAD with no drawing and passes the name through tac.txt.
+                System.Diagnostics.Process.Start(AutoCADPath, Chr(34) & psFileName & Chr(34) & " /nologo")
             Else
                 Dim strFileNameNoExt As String
                 Dim strFileDate As String
