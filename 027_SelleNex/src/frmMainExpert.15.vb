@@ -156,23 +156,7 @@ Partial Public Class frmMainExpert
     ByVal sender As Object,
     ByVal e As System.Windows.Forms.KeyEventArgs) Handles lvJobs.KeyDown
         If e.KeyValue = Keys.Delete Then
-            If lvJobs.SelectedItems.Count = 0 Then
-                Exit Sub
-            End If
-            ' The ".." entry stands for the parent folder and is never deleted. Only the first
-            ' selected item is checked.
-            If lvJobs.SelectedItems.Item(0).Text = ".." Then
-                Exit Sub
-            End If
-            Cursor.Current = Cursors.WaitCursor
-
-            'delete key
-            If tslJob.Text = "\Job Library\BatchJobs" Then
-                Call RemoveJobsFromBatchedJob()
-            Else
-                Delete()
-            End If
-            Cursor.Current = Cursors.Default
+            cmnu_Delete_Click(sender, e)
         ElseIf e.KeyCode = Keys.Enter Then
             OpenFolderJob()
         End If

@@ -31,7 +31,7 @@ Partial Public Class frmMainExpert
                             ' The cut flag is cleared once the last item starts, and both flags
                             ' are also reset after the loop.
                             If iCnt = lvItems.Length - 1 Then bCut = False
-                            If lvJobs.SelectedItems.Count = 1 Then
+                            If lvJobs.SelectedItems.Count = 1 AndAlso lvJobs.SelectedItems(0).SubItems(4).Text = "Folder" Then
                                 If lvJobs.SelectedItems(0).SubItems(3).Text = data.Defaults.BatchJobFolderGUID Then
                                     AddToBatchJob(lvItems(iCnt).Text, lvItems(iCnt).SubItems(3).Text)
                                     ' Exit Try skips the filter reset, the saves and the reload
@@ -84,8 +84,8 @@ Partial Public Class frmMainExpert
                                 sNewJobGUID = Utilities.ReturnGUID()
                                 drNew = data.ds.Tables("JobRecords").NewRow
                                 ' The target folder is chosen by the same rules as for a cut: the
-                                ' single selected entry, otherwise the open folder level.
-                                If lvJobs.SelectedItems.Count = 1 Then
+                                ' single selected folder, otherwise the open folder level.
+                                If lvJobs.SelectedItems.Count = 1 AndAlso lvJobs.SelectedItems(0).SubItems(4).Text = "Folder" Then
                                     If lvJobs.SelectedItems(0).SubItems(3).Text = data.Defaults.BatchJobFolderGUID Then
                                         AddToBatchJob(lvItems(iCnt).Text, lvItems(iCnt).SubItems(3).Text)
                                         Exit Try
@@ -343,30 +343,14 @@ Partial Public Class frmMainExpert
                     data.SaveTagVars(False)
                     data.SaveBatchedJobs()
                     data.SaveBatchList()
-                    ' In VB an empty string compares equal to Nothing here. For a cut, sNewJobGUID
-                    ' holds the moved job's own GUID, so either branch filters on the pasted job.
-                    If sNewJobGUID = Nothing Then
-                        data.dvJobRecords.RowFilter = "JobGUID = '" & lvItems(iCnt).SubItems(3).Text & "'"
-                    Else
-                        data.dvJobRecords.RowFilter = "JobGUID = '" & sNewJobGUID & "'"
-                    End If
                     ' The grids are reloaded once, after the last item, rather than after every
-                    ' pasted job.
+                    ' pasted job. In VB an empty string compares equal to Nothing here. For a cut,
+                    ' sNewJobGUID holds the moved job's own GUID, so either branch opens the pasted job.
                     If iCnt = lvItems.Length - 1 Then
                         lblProgress.Text = "Loading job..."
                         Windows.Forms.Cursor.Current = Cursors.WaitCursor
                         Me.Refresh()
-                        LoadDgParts()
-                        LoadDynamicVars()
-                        LoadDgLogEntries()
-                        LoadData()
-                        If data.dvPartRecords.Count > 0 Then
-                            ' The tagged variables shown are those of the first row in the parts
-                            ' grid. With no parts, the tagged grid is emptied.
-                            LoadDgTaggedVars(dgParts.Rows(0).Cells("PartGUID").Value)
-                        Else
-                            dgTaggedVars.Rows.Clear()
-                        End If
+                        LoadJob(IIf(sNewJobGUID = Nothing, lvItems(iCnt).SubItems(3).Text, sNewJobGUID))
                     End If
                 Catch ex As Exception
                     ' Errors go to ErrorWrapper with this method's name, and the loop then

@@ -442,7 +442,7 @@ Partial Public Class frmMainExpert
 
     End Sub
 
-    Private Sub tsbNewFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbNewFolder.Click
+    Private Sub tsbNewFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbNewFolder.Click, cmnu_NewFolder.Click
 
         ' Cursor.Current reverts once the message loop resumes, so it only covers the synchronous
         ' NewFolder call.
@@ -457,7 +457,7 @@ Partial Public Class frmMainExpert
     ''' <summary>
     ''' Every job is deselected first so no existing job stays selected when NewJob(False) runs.
     ''' </summary>
-    Private Sub tsbNewJob_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbNewJob.Click
+    Private Sub tsbNewJob_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbNewJob.Click, cmnu_NewJob.Click
 
         Cursor.Current = Cursors.WaitCursor
 

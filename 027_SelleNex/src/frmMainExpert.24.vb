@@ -69,8 +69,6 @@ Partial Public Class frmMainExpert
                     lvJobs.SelectedItems(0).Text = "MergedJob_" & strSelectItemCaption & "_" & Data.dvJobRecords.Count
                 End If
 
-                ' This filter stays on dvJobRecords after the handler ends. Any code that reads
-                ' dvJobRecords.Item(0) afterwards sees the first job of this folder.
                 Data.dvJobRecords.RowFilter() = "FolderGUID = '" & strFolderGUID & "'"
                 For intJobCntr = 0 To Data.dvJobRecords.Count - 1
                     With Data.dvPartRecords
@@ -132,13 +130,18 @@ Partial Public Class frmMainExpert
                                     Next
                                 End If
 
-                                ' The grid is reloaded after each added part because the next
-                                ' part's number is read from the grid's last row.
+                                ' The grid is reloaded with the merged job's parts after each
+                                ' added part because the next part's number is read from the
+                                ' grid's last row.
+                                .RowFilter() = "JobGUID = '" & strMergeJobGUID & "'"
                                 LoadDgParts()
                             End If
                         End If
                     End With
                 Next
+
+                ' Saves the merged job under the name shown and opens it.
+                LoadJob(strMergeJobGUID)
             End If
         End If
 

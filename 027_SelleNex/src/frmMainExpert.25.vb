@@ -248,17 +248,20 @@ Partial Public Class frmMainExpert
     Private Sub cmnu_CopyJobSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnu_CopyJobSettings.Click
 
         ' NewRow gives a row with the table's columns that is not added to the table. Values are
-        ' copied by column index, so the copy holds the current job's settings until they are
+        ' copied by column index, so the copy holds the selected job's settings until they are
         ' pasted.
         drJobRecordSettings_CopyJobSettings = Data.dvJobRecords.Table.NewRow()
         Dim j As Integer
+        Dim drSource As DataRow = Data.dvJobRecords.Table.Select("JobGUID = '" & lvJobs.SelectedItems(0).SubItems(3).Text & "'")(0)
 
         For j = 0 To Data.dvJobRecords.Table.Columns.Count - 1
-            drJobRecordSettings_CopyJobSettings.Item(j) = Data.dvJobRecords(0).Item(j)
+            drJobRecordSettings_CopyJobSettings.Item(j) = drSource.Item(j)
         Next
 
-        ' Marks that a copied settings row is waiting to be used.
+        ' Marks that a copied settings row is waiting to be used; Paste now pastes it.
         mbCopyJobSettings = True
+        bCut = False
+        bCopy = False
 
     End Sub
 

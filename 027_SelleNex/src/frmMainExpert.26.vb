@@ -174,7 +174,7 @@ Partial Public Class frmMainExpert
     ''' <summary>Fills dgTaggedVars with the tagged variables of one part.</summary>
     Private Sub LoadDgTaggedVars(ByVal psPartGUID As String)
         dgTaggedVars.Rows.Clear()
-        For Each drv As DataRowView In New DataView(Data.dvTagVars.Table, "PartGUID = '" & CStr(psPartGUID).Replace("'", "''") & "'", "", DataViewRowState.CurrentRows)
+        For Each drv As DataRowView In New DataView(Data.dvTagVars.Table, "PartGUID = '" & Replace(psPartGUID, "'", "''") & "'", "", DataViewRowState.CurrentRows)
             Dim r As Integer = dgTaggedVars.Rows.Add()
             dgTaggedVars.Item("VarName", r).Value = CStr(Utilities.CheckNull(drv("VarName"), rcMiscFunctions.clsUtility.nVarType.vString, ""))
             dgTaggedVars.Item("VarValue", r).Value = CStr(Utilities.CheckNull(drv("VarValue"), rcMiscFunctions.clsUtility.nVarType.vString, ""))
@@ -309,11 +309,10 @@ Partial Public Class frmMainExpert
                 End If
             Next
             SaveJobAndRelatedInfo(False)
+            ' The filter holds the folder shown; cleared, the save also sees the deleted subfolders.
+            Data.dvFolderStructures.RowFilter = ""
             Data.SaveFolderStructure()
-            dgParts.Rows.Clear()
-            dgTaggedVars.Rows.Clear()
-            dgDynamicVars.Rows.Clear()
-            dgLogEntries.Rows.Clear()
+            LoadJob("")
             LoadlvJobsData(arrayFolderLevels(mintArrayIndex), False)
         Catch ex As Exception
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name, "", "")

@@ -102,15 +102,18 @@ Partial Public Class frmMainExpert
                 ' The "before|" and "After|" log entries bracket the job loop, including any saves
                 ' done in it.
                 Call WriteLog("before|" & System.Reflection.MethodBase.GetCurrentMethod.DeclaringType.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
-                For i = 0 To Data.dvJobRecords.Count - 1
-                    objItem = .Items.Add(CStr(Data.dvJobRecords.Item(i).Item("JobName")), 0)
-                    .Items.Item(.Items.Count - 1).SubItems.Add(CStr(Data.dvJobRecords.Item(i).Item("DateCreated")))
-                    .Items.Item(.Items.Count - 1).SubItems.Add(CStr(Data.dvJobRecords.Item(i).Item("DateUpdated")))
-                    .Items.Item(.Items.Count - 1).SubItems.Add(CStr(Data.dvJobRecords.Item(i).Item("JobGUID")))
+                ' The folder's jobs are read from their own view: selecting a job below narrows
+                ' dvJobRecords to that job.
+                Dim dvJobs As New DataView(Data.dvJobRecords.Table, Data.dvJobRecords.RowFilter, Data.dvJobRecords.Sort, DataViewRowState.CurrentRows)
+                For i = 0 To dvJobs.Count - 1
+                    objItem = .Items.Add(CStr(dvJobs.Item(i).Item("JobName")), 0)
+                    .Items.Item(.Items.Count - 1).SubItems.Add(CStr(dvJobs.Item(i).Item("DateCreated")))
+                    .Items.Item(.Items.Count - 1).SubItems.Add(CStr(dvJobs.Item(i).Item("DateUpdated")))
+                    .Items.Item(.Items.Count - 1).SubItems.Add(CStr(dvJobs.Item(i).Item("JobGUID")))
                     .Items.Item(.Items.Count - 1).SubItems.Add("Job")
 
                     ' Each job is selected just before GenName and SaveJobAndRelatedInfo run, so
-                    ' they act on that job while it is selected.
+                    ' they act on that job while it is selected (the selection opens it).
                     If bSave = True Then
                         objItem.Selected = True
                         GenName()
@@ -121,6 +124,9 @@ Partial Public Class frmMainExpert
                 Call WriteLog("After|" & System.Reflection.MethodBase.GetCurrentMethod.DeclaringType.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
             End If
         End With
+
+        ' The job view goes back to the open job (none when strJobGUID is empty).
+        Data.dvJobRecords.RowFilter = "JobGUID = '" & strJobGUID & "'"
     End Sub
 
     Private Sub lvJobs_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.LabelEditEventArgs) Handles lvJobs.AfterLabelEdit

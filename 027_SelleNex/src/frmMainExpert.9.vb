@@ -157,6 +157,9 @@ Partial Public Class frmMainExpert
     End Sub
 
     Private Sub dgParts_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgParts.SelectionChanged
+        ' Mono's grid raises this while the closed window is disposed and while its rows or
+        ' columns are cleared, with no current row or no columns.
+        If Disposing OrElse dgParts.CurrentRow Is Nothing OrElse dgParts.Columns.Count = 0 Then Exit Sub
         Cursor.Current = Cursors.WaitCursor
 
         If bTmpPreview Then
@@ -224,12 +227,12 @@ Partial Public Class frmMainExpert
         End If
 
         If tcPreview_Know.Tabs(0).Active = True Then
-            PictureBox1.ImageLocation = "c:\JalreMex\Automation\Blank.wmf"
+            ShowPreview("c:\JalreMex\Automation\Blank.wmf")
             Exit Sub
         End If
 
         If My.Settings.PreviewOff Then
-            PictureBox1.ImageLocation = "c:\JalreMex\Automation\Blank.wmf"
+            ShowPreview("c:\JalreMex\Automation\Blank.wmf")
             Exit Sub
         End If
 
@@ -245,7 +248,7 @@ Partial Public Class frmMainExpert
 
         If dgParts.CurrentRow.Cells("PartGUID").Value Is Nothing Then Exit Sub
         If dgParts.CurrentRow.Cells("PartGUID").Value.ToString.Length = 0 Then Exit Sub
-        PictureBox1.ImageLocation = Nothing
+        ShowPreview(Nothing)
 
         'Get File extension
         strPartFileType = Path.GetExtension(strPath)
@@ -410,7 +413,7 @@ Partial Public Class frmMainExpert
         Do While timer1.ElapsedMilliseconds < 2500 And blWaitForPreview = False
             intUserI3 = My.Application.objAcad.GetVar("USERI3")
             If intUserI3 = 1 Then
-                PictureBox1.ImageLocation = "c:\zalrelio_work\rcimimage.wmf"
+                ShowPreview("c:\zalrelio_work\rcimimage.wmf")
                 blWaitForPreview = True
             End If
 
@@ -422,7 +425,7 @@ Partial Public Class frmMainExpert
 
         ' On timeout the blank image is shown instead of a stale preview.
         If blWaitForPreview = False Then
-            PictureBox1.ImageLocation = "c:\JalreMex\Automation\Blank.wmf"
+            ShowPreview("c:\JalreMex\Automation\Blank.wmf")
         End If
 
         My.Application.objAcad.HideACAD()

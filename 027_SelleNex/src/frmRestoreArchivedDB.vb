@@ -105,6 +105,17 @@ LoadDates_ErrorHandler:
 
         If lvDates.SelectedItems.Count > 0 Then
             lvDatabases.Items.Clear()
+            ' The parts are the files of the selected date's archive, unpacked beside it into a
+            ' folder of the archive's name; FileName is each file's full path.
+            Dim sArchive As String = "C:\ZALRELIOArchive\" & lvDates.SelectedItems(0).SubItems(1).Text
+            Dim sFolder As String = Replace(sArchive, ".zip", "")
+            Dim objZip As New rcZip.ZipFile(sArchive, False, True)
+            objZip.ExtractAll(sFolder)
+            objZip.Close()
+            colZipParts = New Collection
+            For Each sFile As String In System.IO.Directory.GetFiles(sFolder, "*", System.IO.SearchOption.AllDirectories)
+                colZipParts.Add(New With {.FileName = sFolder & Replace(Mid(sFile, Len(sFolder) + 1), "/", "\")})
+            Next
             For Each objZipPart In colZipParts
                 If UCase(Utilities.GetPartType(objZipPart.FileName)) = "MDB" Then
                     lvDatabases.Items.Add(Utilities.GetPartNameFromPath(objZipPart.FileName))

@@ -19,9 +19,9 @@ Friend Module ProgramUi
     End Function
 
     ' Runs body on an STA thread with a timer that answers the program's dialogs the way a user
-    ' would: Local in the lock-location question, OK in message boxes and error reports (their
-    ' texts are collected).
-    Friend Function RunWithDialogs(ByVal body As Action) As List(Of String)
+    ' would: Local in the lock-location question, OK in message boxes (Yes when answerYes) and
+    ' error reports (their texts are collected).
+    Friend Function RunWithDialogs(ByVal body As Action, Optional ByVal answerYes As Boolean = False) As List(Of String)
         Dim texts As New List(Of String)
         Dim failure As Exception = Nothing
         Dim th As New Thread(Sub()
@@ -34,7 +34,7 @@ Friend Module ProgramUi
                                                                     CType(f.Controls.Find("btnOk", True)(0), Button).PerformClick()
                                                                 Case "MessageBoxForm"
                                                                     texts.Add(CStr(f.GetType().GetField("msgbox_text", NonPub).GetValue(f)))
-                                                                    f.Close()
+                                                                    If answerYes Then f.DialogResult = DialogResult.Yes Else f.Close()
                                                                 Case "frmError"
                                                                     texts.Add(f.Controls.Find("lblFullErrorMessage", True)(0).Text)
                                                                     f.Close()

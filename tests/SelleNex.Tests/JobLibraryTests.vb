@@ -1,0 +1,185 @@
+' Behind the gate: the job library of the main window (issue 14) on folders and jobs made in the database.
+Imports System.Data.SqlClient
+Imports System.IO
+Imports Xunit
+
+<Collection("sql")>
+Public Class JobLibraryTests
+    Implements IDisposable
+    Private Const AutomationDb As String = "data source=.\RCIMSQLDATA2012;initial catalog=Automation;user id=sa;password=<sa_password>"
+    Private ReadOnly mTag As String = Guid.NewGuid.ToString("N").Substring(0, 8)
+    Private ReadOnly mFolders As New List(Of String), mJobs As New List(Of String)
+
+    <Fact>
+    Public Sub SelectingAJobLoadsItsPartsVariablesLogAndSettings()
+        Dim top As String = AddFolder("Sel" & mTag, "")
+        Dim jobA As String = AddJob("A" & mTag, top, 3, "PA1", "PA2")
+        Dim jobB As String = AddJob("B" & mTag, top, 7, "PB1")
+        Dim seen As New List(Of String)
+        Dim texts = RunMain(Sub(main)
+                                Choose(main, "Sel" & mTag, "cmnu_Open")
+                                For Each name As String In {"A" & mTag, "B" & mTag, ".."}
+                                    SelectItem(main, name)
+                                    seen.Add(String.Join("|", Member(main, "strJobGUID"), Cells(main, "dgParts", "PartName"), Cells(main, "dgTaggedVars", "VarName"),
+                                                         Cells(main, "dgDynamicVars", "DynVarName"), Cells(main, "dgLogEntries", "EntryText"), CType(Member(main, "TabControl1"), Control).Enabled) &
+                                             "|" & CType(Member(main, "txtDefaultQuantity"), Control).Text)
+                                Next
+                            End Sub)
+        Assert.Empty(texts)
+        Assert.Equal(jobA & "|PA1,PA2|PA1tag|" & jobA & "dyn|log " & jobA & "|True|3", seen(0))
+        Assert.Equal(jobB & "|PB1|PB1tag|" & jobB & "dyn|log " & jobB & "|True|7", seen(1))
+        Assert.StartsWith("|||||False|", seen(2))
+    End Sub
+
+    <Fact>
+    Public Sub CutAndPasteMovesAJobIntoAFolder()
+        Dim top As String = AddFolder("Cut" & mTag, "")
+        Dim target As String = AddFolder("Into" & mTag, top)
+        Dim job As String = AddJob("C" & mTag, top, 1, "PC1")
+        Dim shown As String = ""
+        Dim texts = RunMain(Sub(main)
+                                Choose(main, "Cut" & mTag, "cmnu_Open")
+                                Choose(main, "C" & mTag, "cmnu_Cut")
+                                Choose(main, "Into" & mTag, "cmnu_Paste")
+                                shown = String.Join(",", Lv(main).Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                            End Sub)
+        Assert.Empty(texts)
+        Assert.Equal("..,Into" & mTag, shown)
+        Assert.Equal({target}, Query("SELECT FolderGUID FROM JobRecord WHERE JobGUID = @g", job))
+    End Sub
+
+    <Fact>
+    Public Sub DeletingAFolderDeletesItsSubfoldersAndJobs()
+        Dim top As String = AddFolder("Del" & mTag, "")
+        Dim inner As String = AddFolder("Sub" & mTag, top)
+        Dim job As String = AddJob("D" & mTag, inner, 1, "PD1")
+        Dim texts = RunMain(Sub(main) Choose(main, "Del" & mTag, "cmnu_Delete"), True)
+        Assert.Equal({"Are you sure you want to delete the selected item(s)?"}, texts)
+        Assert.Empty(Query("SELECT FolderName FROM FolderStructure WHERE FolderGUID IN (@g, @h)", top, inner))
+        Assert.Empty(Query("SELECT JobName FROM JobRecord WHERE JobGUID = @g", job))
+        Assert.Empty(Query("SELECT PartName FROM PartRecord WHERE JobGUID = @g", job))
+    End Sub
+
+    ' Opens the main window as Sub Main does behind the gate, runs steps on it once shown and closes it.
+    Private Function RunMain(ByVal steps As Action(Of Object), Optional ByVal answerYes As Boolean = False) As List(Of String)
+        Return RunWithDialogs(Sub()
+                                  Dim mdi As Form = CType(Member(Member(Asm.GetType("SelleNex.My.MyProject"), "Forms"), "frmMDIMain"), Form)
+                                  AddHandler mdi.Shown, Sub()
+                                                            steps(Member(Asm.GetType("SelleNex.modStartUp"), "newFrmMain"))
+                                                            mdi.Close()
+                                                        End Sub
+                                  Application.Run(mdi)
+                              End Sub, answerYes)
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each g As String In mJobs
+            Exec("DELETE FROM TagVars WHERE PartGUID IN (SELECT PartGUID FROM PartRecord WHERE JobGUID = @g)", g)
+            For Each t As String In {"PartRecord", "DynVars", "LogEntry", "JobRecord"}
+                Exec("DELETE FROM " & t & " WHERE JobGUID = @g", g)
+            Next
+        Next
+        For Each g As String In mFolders
+            Exec("DELETE FROM FolderStructure WHERE FolderGUID = @g", g)
+        Next
+    End Sub
+
+    Private Shared Function Lv(ByVal main As Object) As ListView
+        Return CType(Member(main, "lvJobs"), ListView)
+    End Function
+
+    ' Selects the one list entry with this text, as a click does.
+    Private Shared Sub SelectItem(ByVal main As Object, ByVal text As String)
+        For Each it As ListViewItem In Lv(main).Items
+            it.Selected = False
+        Next
+        Lv(main).Items.Cast(Of ListViewItem).Single(Function(i) i.Text = text).Selected = True
+    End Sub
+
+    ' Selects an entry, opens the job list's context menu on it and chooses the item.
+    Private Shared Sub Choose(ByVal main As Object, ByVal text As String, ByVal item As String)
+        SelectItem(main, text)
+        Dim menu As ContextMenuStrip = CType(Member(main, "ContextMenuStrip1"), ContextMenuStrip)
+        menu.Show(Lv(main), New Point(10, 10))
+        Dim mi As ToolStripItem = CType(Member(main, item), ToolStripItem)
+        Assert.True(mi.Enabled, item & " is disabled on " & text)
+        mi.PerformClick()
+        menu.Close()
+    End Sub
+
+    Private Shared Function Cells(ByVal main As Object, ByVal grid As String, ByVal column As String) As String
+        Return String.Join(",", CType(Member(main, grid), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(column).Value)))
+    End Function
+
+    Private Function AddFolder(ByVal name As String, ByVal parent As String) As String
+        Dim g As String = Guid.NewGuid.ToString
+        Exec("INSERT INTO FolderStructure (FolderGUID, FolderName, FolderDesc, CreateDate, SubordinateTo, [Level]) VALUES (@g, @h, '', GETDATE(), @i, 1)", g, name, parent)
+        mFolders.Add(g)
+        Return g
+    End Function
+
+    ' A job made from the job defaults row (as New Job makes one) with an existing post and DOIT
+    ' file, its parts (each with one tagged variable), one dynamic variable and one log entry.
+    Private Function AddJob(ByVal name As String, ByVal folder As String, ByVal qty As Integer, ByVal ParamArray parts() As String) As String
+        Dim g As String = Guid.NewGuid.ToString
+        mJobs.Add(g)
+        Using cn As New SqlConnection(AutomationDb)
+            cn.Open()
+            Dim defaults As New DataTable, jobs As New DataTable, places As New DataTable
+            Call New SqlDataAdapter("SELECT * FROM JobDefaults", cn).Fill(defaults)
+            Call New SqlDataAdapter("SELECT * FROM JobRecord WHERE JobGUID = ''", cn).Fill(jobs)
+            Call New SqlDataAdapter("SELECT RcimLoc, DOITFileDir FROM SystemDefaults", cn).Fill(places)
+            File.WriteAllText(places.Rows(0)(0) & "\ncpost\T14.pst", "")
+            File.WriteAllText(places.Rows(0)(1) & "\T14.doit", "")
+            Dim cols = defaults.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).Where(Function(c) jobs.Columns.Contains(c) AndAlso c <> "JobGUID" AndAlso c <> "JobName").ToList()
+            Using cmd As New SqlCommand("INSERT INTO JobRecord (JobGUID, JobName, FolderGUID, DateCreated, DateUpdated, DefaultACADPrinter, [" & String.Join("], [", cols) & "]) VALUES (@JobGUID, @JobName, @FolderGUID, GETDATE(), GETDATE(), '', @" & String.Join(", @", cols) & ")", cn)
+                For Each c As String In cols
+                    cmd.Parameters.AddWithValue("@" & c, defaults.Rows(0)(c))
+                Next
+                cmd.Parameters("@PrimaryPost").Value = "T14.pst"
+                cmd.Parameters("@SecondaryPost").Value = "T14.pst"
+                cmd.Parameters("@DOITFile").Value = "T14.doit"
+                cmd.Parameters("@DefaultQty").Value = qty
+                cmd.Parameters.AddWithValue("@JobGUID", g)
+                cmd.Parameters.AddWithValue("@JobName", name)
+                cmd.Parameters.AddWithValue("@FolderGUID", folder)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        For n As Integer = 1 To parts.Length
+            Dim p As String = Guid.NewGuid.ToString
+            Exec("INSERT INTO PartRecord (PartGUID, JobGUID, PartName, PartNum, Qty) VALUES (@g, @h, @i, " & n & ", '1')", p, g, "C:\Temp\" & parts(n - 1))
+            Exec("INSERT INTO TagVars (TaggedVarGUID, PartGUID, VarName, VarValue, VarFormula) VALUES (@g, @h, @i, '1', '')", Guid.NewGuid.ToString, p, parts(n - 1) & "tag")
+        Next
+        Exec("INSERT INTO DynVars (DynGUID, JobGUID, DynVarName, VarValue) VALUES (@g, @h, @i, '1')", Guid.NewGuid.ToString, g, g & "dyn")
+        Exec("INSERT INTO LogEntry (LogGUID, JobGUID, LogType, LogDate, LogText) VALUES (@g, @h, 1, GETDATE(), @i)", Guid.NewGuid.ToString, g, "log " & g)
+        Return g
+    End Function
+
+    ' Runs sql with the values as @g, @h, @i.
+    Private Shared Sub Exec(ByVal sql As String, ByVal ParamArray values() As String)
+        Using cn As New SqlConnection(AutomationDb), cmd As New SqlCommand(sql, cn)
+            cn.Open()
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@" & ChrW(AscW("g"c) + i), values(i))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Shared Function Query(ByVal sql As String, ByVal ParamArray values() As String) As List(Of String)
+        Dim rows As New List(Of String)
+        Using cn As New SqlConnection(AutomationDb), cmd As New SqlCommand(sql, cn)
+            cn.Open()
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@" & ChrW(AscW("g"c) + i), values(i))
+            Next
+            Using r = cmd.ExecuteReader()
+                While r.Read()
+                    rows.Add(CStr(r(0)))
+                End While
+            End Using
+        End Using
+        Return rows
+    End Function
+End Class
