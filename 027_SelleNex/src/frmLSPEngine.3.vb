@@ -428,7 +428,7 @@ Partial Public Class frmLSPEngine
                     Else '' we ARE a touch-n-cut part, which dictates which folder we should be deleting.
 
                         'now create the part based folder name for nested touch and cut parts
-                        sFolderJobName = sJobName & "_" & Utilities.AllTrim(Data.dvJobRecords.Item(0).Item("JobName"), False)
+                        sFolderJobName = sJobName & "_" & Utilities.AllTrim(Data.dvPartRecords.Table.Select("PartGUID = '" & sPartGUID & "'")(0).Item("PassedPartName"), False)
                         '' Delete ALL existing JOB-related folders
                         If (My.Computer.FileSystem.DirectoryExists(CStr(Data.dvSystemDefaults.Item(0).Item("GCodeFileDir") & "\" & sFolderJobName))) Then
                             Try

@@ -473,9 +473,9 @@ Partial Public Class frmMainExpert
                     lvItems(iRC) = lvi
                 Next
             Else
-                ' The current job is saved before its row is copied into the batch.
+                ' The current job is saved before its row is copied into the batch, and stays open.
                 GenName()
-                SaveJobAndRelatedInfo(False)
+                SaveJobAndRelatedInfo(True)
                 ReDim lvItems(lvJobs.SelectedItems.Count - 1)
                 For iRC = 0 To lvJobs.SelectedItems.Count - 1
                     lvItems(iRC) = lvJobs.SelectedItems.Item(iRC)

@@ -66,7 +66,7 @@ Public Class JobRunTests
         d.SaveInstalledMachines()
         d.CloseConn()
         ' The host: AutoCAD with the plug-in (the release AutoCADPath asks the registry for), and the engine's script reporting as it works.
-        SaveSetting("Mac2Code", "ACADVersion", "CurVer", "6")
+        SaveSetting("Mac2Code", "ACADVersion", "CurVer", "5")
         InstallHost()
         For Each q As String In {"In", "Out", "Static"}
             Directory.CreateDirectory(Root & "Queues\" & q)
