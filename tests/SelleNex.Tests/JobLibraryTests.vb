@@ -148,7 +148,7 @@ Public Class JobLibraryTests
         End Using
         For n As Integer = 1 To parts.Length
             Dim p As String = Guid.NewGuid.ToString
-            Exec("INSERT INTO PartRecord (PartGUID, JobGUID, PartName, PartNum, Qty) VALUES (@g, @h, @i, " & n & ", '1')", p, g, "C:\Temp\" & parts(n - 1))
+            Exec("INSERT INTO PartRecord (PartGUID, JobGUID, PartName, PartNum, Qty, InheritPrimDOIT, InheritSecDOIT) VALUES (@g, @h, @i, " & n & ", '1', 0, 0)", p, g, "C:\Temp\" & parts(n - 1))
             Exec("INSERT INTO TagVars (TaggedVarGUID, PartGUID, VarName, VarValue, VarFormula) VALUES (@g, @h, @i, '1', '')", Guid.NewGuid.ToString, p, parts(n - 1) & "tag")
         Next
         Exec("INSERT INTO DynVars (DynGUID, JobGUID, DynVarName, VarValue) VALUES (@g, @h, @i, '1')", Guid.NewGuid.ToString, g, g & "dyn")
