@@ -79,7 +79,7 @@ Partial Public Class frmPartProperties
                 SetScreenStatus(System.IO.Path.GetExtension(dv(0)("PartName")).Replace(".", "").ToUpper)
                 txtPartPath.Text = dv(0)("PartName")
                 txtPartDesc.Text = dv(0)("Description")
-                cboMaterials.Text = Data.ReturnMaterialDesc(dv(0)("MaterialId"))
+                cboMaterials.Text = Data.ReturnMaterialDesc(CInt(dv(0)("MaterialId")))
                 txtQty.Text = dv(0)("Qty")
                 If IsNumeric(dv(0)("Qty")) Then
                     If dv(0)("Qty") = -1 Then chkMaxQty.Checked = True

@@ -573,4 +573,85 @@ Partial Public Class frmPartProperties
         mbInheritDoit_primChanged = True
         mbInheritPost_primChanged = True
     End Sub
+    Private Sub btnRestore_sec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRestore_sec.Click
+        cboKnowledges_sec.Text = CStr(Data.dvJobRecords(0)("SecondaryDrawing"))
+        cboDoitFiles_sec.Text = CStr(Data.dvJobRecords(0)("DOITFile"))
+        cboPosts_sec.Text = CStr(Data.dvJobRecords(0)("SecondaryPost"))
+        chkInherit_Know_sec.Checked = True
+        chkInherit_Doit_sec.Checked = True
+        chkInherit_Post_sec.Checked = True
+        mbKnowledge_secChanged = True
+        mbDoit_secChanged = True
+        mbPost_secChanged = True
+        mbInheritKnowledge_secChanged = True
+        mbInheritDoit_secChanged = True
+        mbInheritPost_secChanged = True
+    End Sub
+    Private Sub txtRotateAngle_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtRotateAngle.TextChanged
+        If mbDoneLoading Then mbRotateAngleChanged = True
+    End Sub
+    Private Sub txtRotateAngle_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtRotateAngle.Validated
+        ' RotateAngle is a number column: other text goes back to the part's stored angle.
+        If mbDoneLoading And Not IsNumeric(txtRotateAngle.Text) Then
+            MessageBox.Show("Rotate Angle must be numeric.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            txtRotateAngle.Text = Utilities.CheckNull(Data.dvPartRecords(0)("RotateAngle"), rcMiscFunctions.clsUtility.nVarType.nvLong)
+        End If
+    End Sub
+    Private Sub chkRotatePart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkRotatePart.Click
+        txtRotateAngle.Enabled = chkRotatePart.Checked
+        lblRotateAngle.Enabled = chkRotatePart.Checked
+    End Sub
+    ''' <summary>
+    ''' A pick from the list, or a key typed into the box, changes the rotations that OK saves.
+    ''' </summary>
+    Private Sub cboNestRotations_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboNestRotations.SelectedValueChanged, cboNestRotations.KeyDown
+        If mbDoneLoading Then mbNestRotationChanged = True
+    End Sub
+    Private Sub chkMirror_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkMirror.CheckedChanged
+        cboMirrorAxis.Enabled = chkMirror.Checked
+        lblMirrorAxis.Enabled = chkMirror.Checked
+    End Sub
+    Private Sub cboMirrorAxis_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboMirrorAxis.SelectedIndexChanged
+        If mbDoneLoading Then mbMirrorAxisChanged = True
+    End Sub
+    Private Sub txtFillerQty_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFillerQty.TextChanged
+        ' As txtQty_TextChanged: the scrollbar follows the typed number, so its arrows count on
+        ' from it.
+        If mbDoneLoading Then
+            mbFillerQtyChanged = True
+            If IsNumeric(txtFillerQty.Text) Then vsbFillerQty.Value = CInt(txtFillerQty.Text)
+        End If
+    End Sub
+    ''' <summary>
+    ''' Ticked, the quantity becomes −1 (as many parts as fit the sheet) and cannot be typed;
+    ''' unticked, the quantity from before comes back, or the job's default quantity when the part
+    ''' had none.
+    ''' </summary>
+    Private Sub chkMaxQty_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkMaxQty.CheckStateChanged
+        If chkMaxQty.Checked Then
+            If txtQty.Text <> "-1" Then msQtyBeforeMax = txtQty.Text
+            txtQty.Text = "-1"
+        ElseIf txtQty.Text = "-1" Then
+            If msQtyBeforeMax = "" Then msQtyBeforeMax = Utilities.CheckNull(Data.dvJobRecords(0)("DefaultQty"), rcMiscFunctions.clsUtility.nVarType.nvLong)
+            txtQty.Text = msQtyBeforeMax
+        End If
+        txtQty.Enabled = Not chkMaxQty.Checked
+        vsbQty.Enabled = Not chkMaxQty.Checked
+    End Sub
+    Private Sub chkInheritLabelData_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkInheritLabelData.CheckStateChanged
+        ' Label data inherited from the job is not typed per part.
+        For Each txt As TextBox In New TextBox() {txtGenLabel1, txtGenLabel2, txtGenLabel3, txtGenLabel4, txtGenLabel5, txtGenLabel6, txtGenLabel7, txtGenLabel8}
+            txt.Enabled = (chkInheritLabelData.CheckState <> CheckState.Checked)
+        Next
+    End Sub
+    ''' <summary>
+    ''' Every option but Code as Single Part nests the part: no part knowledge, filler quantity on,
+    ''' as loading does. Nest and Code as Single Part also rules out ShapeDone.
+    ''' </summary>
+    Private Sub optNestPart_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optNestPart.CheckedChanged, optBoth.CheckedChanged, optHasBacksideMacro.CheckedChanged, optIrregularStock.CheckedChanged
+        If CType(sender, RadioButton).Checked Then
+            DisablePartKnowledge()
+            If optBoth.Checked Then chkUseShapeDonePart.Checked = False
+        End If
+    End Sub
 End Class

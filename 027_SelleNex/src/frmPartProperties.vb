@@ -95,6 +95,8 @@ Partial Public Class frmPartProperties
     Dim mbFillerQtyChanged As Boolean
     Dim mbMirrorAxisChanged As Boolean
     Dim mbFromItemSelectionChanged As Boolean
+    ''' <summary>The quantity shown before "Maximize parts" was ticked, given back when it is unticked.</summary>
+    Dim msQtyBeforeMax As String
 
     ''' <summary>
     ''' A literal copy of the class name; it does not follow a rename of the class and must be

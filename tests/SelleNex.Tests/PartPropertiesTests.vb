@@ -1,0 +1,91 @@
+' Behind the gate: a part's properties dialog, opened from the main window's Part Properties button.
+Imports System.Data.SqlClient
+Imports Xunit
+
+<Collection("sql")>
+Public Class PartPropertiesTests
+    Private Const AutomationDb As String = "data source=.\RCIMSQLDATA2012;initial catalog=Automation;user id=sa;password=<sa_password>"
+
+    <Fact>
+    Public Sub PartPropertiesLoadThePartAndSaveEveryChange()
+        Dim jobGUID As String = Guid.NewGuid.ToString, partGUID As String = Guid.NewGuid.ToString
+        Dim matCode As String = "M" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using cn As New SqlConnection(AutomationDb)
+            cn.Open()
+            Exec(cn, "INSERT INTO Materials (MatDesc, MatCode) VALUES (@c, @c)", "@c", matCode)
+            Dim matId As String = CStr(New SqlCommand("SELECT MaterialID FROM Materials WHERE MatCode = '" & matCode & "'", cn).ExecuteScalar())
+            Exec(cn, "INSERT INTO JobRecord (JobGUID, FolderGUID, JobName, DateCreated, DateUpdated, DefaultQty, PrimaryDrawing, SecondaryDrawing, DOITFile, PrimaryPost, SecondaryPost, UsePrimaryKnowDrawing, UsePrimaryPost) VALUES (@g, '', 'Kitchen', GETDATE(), GETDATE(), 2, 'Front.dwg', 'Back.dwg', 'Cab.doit', 'Mill3.pst', 'Mill5.pst', 0, 0)", "@g", jobGUID)
+            ' A DWG part as the main window adds one (Data.AddPart), coded as a single part with its own secondary post.
+            Exec(cn, "INSERT INTO PartRecord (PartGUID, JobGUID, PartName, MaterialID, XDim, YDim, ZDim, Qty, Description, IgnorePanel, Backside, ManualOrgin, ShapeDone, PartType, DOITFilePrimary, DOITFileSEcondary, KnowDrawPrim, KnowDrawSec, PostPrim, PostSec, RotatePart, RotateAngle, PartNum, StartPointLong, InheritLabelData, InheritPrimDOIT, InheritPrimKnow, InheritPrimPost, InheritSecDOIT, InheritSecKnow, InheritSecPost, NestPartRotation, FillerQty, Mirror, MirrorType) " &
+                 "VALUES (@g, @j, 'C:\Work\Door.dwg', @m, '', '', '', '2', '', 0, '2', '', 0, 'DWG', 'Cab.doit', 'Cab.doit', 'Front.dwg', 'Back.dwg', 'Mill3.pst', 'Mill3.pst', 0, 90, 1, 0, 0, 1, 1, 1, 1, 1, 0, 'Same as Material', 0, 0, '0')",
+                 "@g", partGUID, "@j", jobGUID, "@m", matId)
+        End Using
+        Dim loaded As String = "", maxQty As String = ""
+        Try
+            Dim texts = RunWithDialogs(
+                Sub()
+                    Dim mdi As Form = CType(Member(Member(Asm.GetType("SelleNex.My.MyProject"), "Forms"), "frmMDIMain"), Form)
+                    Dim driver As New System.Windows.Forms.Timer With {.Interval = 300}
+                    AddHandler driver.Tick, Sub()
+                                                Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = "frmPartProperties" AndAlso x.Visible AndAlso x.Enabled)
+                                                If f Is Nothing Then Return
+                                                driver.Stop()
+                                                Dim c = Function(n As String) f.Controls.Find(n, True)(0)
+                                                loaded = c("cboMaterials").Text & "|" & c("txtQty").Text & "|" & c("txtFillerQty").Text
+                                                ' Knowledge Information: restore the job's secondary settings.
+                                                CType(c("tcMain"), TabControl).SelectedIndex = 1
+                                                CType(c("btnRestore_sec"), Button).PerformClick()
+                                                CType(c("tcMain"), TabControl).SelectedIndex = 0
+                                                CType(c("optHasBacksideMacro"), RadioButton).Checked = True
+                                                c("txtQty").Text = "7"
+                                                c("txtRotateAngle").Text = "45"
+                                                CType(c("cboNestRotations"), ComboBox).SelectedIndex = 3
+                                                CType(c("chkMirror"), CheckBox).Checked = True
+                                                CType(c("cboMirrorAxis"), ComboBox).SelectedIndex = 1
+                                                c("txtFillerQty").Text = "3"
+                                                CType(c("chkMaxQty"), CheckBox).CheckState = CheckState.Checked
+                                                maxQty = c("txtQty").Text
+                                                CType(c("chkMaxQty"), CheckBox).CheckState = CheckState.Unchecked
+                                                maxQty &= "|" & c("txtQty").Text
+                                                CType(c("btnOk"), Button).PerformClick()
+                                            End Sub
+                    AddHandler mdi.Shown, Sub()
+                                              Dim main As SelleNex.frmMainExpert = CType(Member(Asm.GetType("SelleNex.modStartUp"), "newFrmMain"), SelleNex.frmMainExpert)
+                                              main.ShowMe(jobGUID, False)
+                                              main.LoadDgParts()
+                                              CType(Member(main, "dgParts"), DataGridView).Rows(0).Selected = True
+                                              driver.Start()
+                                              CType(Member(main, "tsbEditPart"), ToolStripButton).PerformClick()
+                                              mdi.Close()
+                                          End Sub
+                    Application.Run(mdi)
+                End Sub)
+            Assert.Empty(texts)
+            Assert.Equal(matCode & "|2|0", loaded)
+            Assert.Equal("-1|7", maxQty)
+            Using cn As New SqlConnection(AutomationDb)
+                cn.Open()
+                Using r = New SqlCommand("SELECT Qty, RotateAngle, NestPartRotation, Mirror, MirrorType, FillerQty, Backside, PostSec, InheritSecPost FROM PartRecord WHERE PartGUID = '" & partGUID & "'", cn).ExecuteReader()
+                    Assert.True(r.Read())
+                    Assert.Equal("7|45|0 90|True|1|3|1|Mill5.pst|True", String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(i) r(i).ToString())))
+                End Using
+            End Using
+        Finally
+            Using cn As New SqlConnection(AutomationDb)
+                cn.Open()
+                Exec(cn, "DELETE FROM PartRecord WHERE JobGUID = @g", "@g", jobGUID)
+                Exec(cn, "DELETE FROM JobRecord WHERE JobGUID = @g", "@g", jobGUID)
+                Exec(cn, "DELETE FROM Materials WHERE MatCode = @c", "@c", matCode)
+            End Using
+        End Try
+    End Sub
+
+    Private Shared Sub Exec(ByVal cn As SqlConnection, ByVal sql As String, ByVal ParamArray nameValues() As String)
+        Using cmd As New SqlCommand(sql, cn)
+            For i As Integer = 0 To nameValues.Length - 1 Step 2
+                cmd.Parameters.AddWithValue(nameValues(i), nameValues(i + 1))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+End Class
