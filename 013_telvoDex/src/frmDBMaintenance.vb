@@ -324,11 +324,10 @@ Public Class frmDBMaintenance
 
             For x As Integer = 0 To dgvDatabases.SelectedRows.Count - 1
 
-                ' A default database in the selection stops the loop with Exit Sub. Rows earlier
-                ' in SelectedRows have already been passed to Delete, but the settings are not
-                ' written, the grid is not reloaded and msAction is not set. Only rows on exactly
-                ' ".\RCIMSQLDATA2012" are deleted; other servers raise the notice shown after the
-                ' loop.
+                ' A default database in the selection stops the loop. Rows earlier in SelectedRows
+                ' have already been passed to Delete, so the settings are still written and the
+                ' grid reloaded below. Only rows on exactly ".\RCIMSQLDATA2012" are deleted; other
+                ' servers raise the notice shown after the loop.
                 If Convert.ToBoolean(dgvDatabases.SelectedRows(x).Cells("IsDefaultDatabase").Value) = False Then
                     'Determine that database is on the same computer
                     If dgvDatabases.SelectedRows(x).Cells("Server").Value = ".\RCIMSQLDATA2012" Then
@@ -339,7 +338,7 @@ Public Class frmDBMaintenance
 
                 Else
                     MessageBox.Show("Can not delete the " & dgvDatabases.SelectedRows(x).Cells("Database").Value & " database because it is being used by Automation.", "Router-SELTEVIA Automation", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                    Exit Sub
+                    Exit For
                 End If
             Next
             'Get the application path.

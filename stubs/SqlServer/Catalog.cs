@@ -179,8 +179,8 @@ public sealed class Server
         Exec(c, "VACUUM INTO $p", ("$p", path));
     }
 
-    /// <summary>RESTORE DATABASE: the backup file becomes the database's file.</summary>
-    public DbEntry Restore(string name, string winPath, bool replace)
+    /// <summary>RESTORE DATABASE: the backup file becomes the database's file (at dataPath when a MOVE names one).</summary>
+    public DbEntry Restore(string name, string winPath, bool replace, string dataPath = null)
     {
         var src = MapPath(winPath);
         if (!File.Exists(src)) throw new TsqlError(3201, $"Cannot open backup device '{winPath}'. Operating system error 2(The system cannot find the file specified.).", 16);
@@ -190,11 +190,19 @@ public sealed class Server
             var d = Find(name);
             if (d != null && d.Id <= 4) throw new TsqlError(3108, "To restore the master database, the server must be running in single-user mode.");
             string file = d?.File ?? FileName(name);
+            if (dataPath != null)
+            {
+                var p = MapPath(dataPath);
+                file = Path.GetDirectoryName(p) == DataDir ? Path.GetFileName(p) : p;
+                Directory.CreateDirectory(Path.GetDirectoryName(Full(file)));
+            }
             var full = Full(file);
             var tmp = full + ".restoring";
             File.Copy(src, tmp, true);
             File.Move(tmp, full, true);
             if (!File.Exists(Path.ChangeExtension(full, ".ldf"))) File.WriteAllBytes(Path.ChangeExtension(full, ".ldf"), Array.Empty<byte>());
+            if (d != null && d.File != file)
+                using (var m = OpenMaster()) { Exec(m, "UPDATE __databases SET file = $f WHERE database_id = $id", ("$f", file), ("$id", d.Id)); Load(m); }
             if (d != null) { d.Generation++; return d; }
             Register(name, file);
             return dbs[name];
@@ -245,11 +253,12 @@ public sealed class Server
         }
     }
 
-    /// <summary>Maps a Windows path (C:\a\b) to this machine: drive letters live under DrivesRoot/&lt;letter&gt;, names are matched without case.</summary>
+    /// <summary>Maps a Windows path (C:\a\b) to this machine: drive letters live under DrivesRoot/&lt;letter&gt;, names are matched without case.
+    /// As in stubs/WinPaths, the drive is taken where a component "X:" starts (Mono clients send "/cwd/C:/a/b" for C:\a\b).</summary>
     public string MapPath(string p)
     {
         if (string.IsNullOrEmpty(p)) return p;
-        var m = Regex.Match(p, @"^([A-Za-z]):[\\/]?(.*)$");
+        var m = Regex.Match(p, @"^(?:.*?[\\/])??([A-Za-z]):(?:[\\/](.*))?$");
         if (!m.Success) return p.Replace('\\', '/');
         string cur = Path.Combine(DrivesRoot, m.Groups[1].Value.ToLowerInvariant());
         foreach (var part in m.Groups[2].Value.Split('\\', '/', StringSplitOptions.RemoveEmptyEntries))

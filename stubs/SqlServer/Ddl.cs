@@ -176,7 +176,16 @@ public static class Ddl
                         throw new TsqlError(3154, $"The backup set holds a backup of a database other than the existing '{db}' database.");
                     if (db.Equals(I.S.DbName, StringComparison.OrdinalIgnoreCase))
                         throw new TsqlError(3101, "Exclusive access could not be obtained because the database is in use.");
-                    I.S.Srv.Restore(db, shown, replace);
+                    // MOVE names the backup's logical files (those RESTORE FILELISTONLY lists); the data file goes where its MOVE says
+                    string ldata = info.GetValueOrDefault("logical_data") ?? bname, llog = info.GetValueOrDefault("logical_log") ?? bname + "_log", dataPath = null;
+                    foreach (var mv in rs.Options.OfType<MoveRestoreOption>())
+                    {
+                        var ln = Conv.Text(I.Eval(mv.LogicalFileName, f));
+                        if (ln.Equals(ldata, StringComparison.OrdinalIgnoreCase)) dataPath = Conv.Text(I.Eval(mv.OSFileName, f));
+                        else if (!ln.Equals(llog, StringComparison.OrdinalIgnoreCase))
+                            throw new TsqlError(3234, $"Logical file '{ln}' is not part of database '{db}'. Use RESTORE FILELISTONLY to list the logical file names.");
+                    }
+                    I.S.Srv.Restore(db, shown, replace, dataPath);
                     SetDbInfo(I, db, "name", db);
                     I.S.SendInfo(3014, $"RESTORE DATABASE successfully processed for database '{db}'.", null);
                     return;
