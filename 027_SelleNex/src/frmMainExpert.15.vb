@@ -83,15 +83,15 @@ Partial Public Class frmMainExpert
             For i = 0 To JobNames.Length - 2
                 Cursor.Current = Cursors.WaitCursor
                 fg.GenerateSingleJobRun(JobNames.GetValue(i), pag)
+                ' Narrows the views to this job so that row 0 supplies its JobName to Pack and to the
+                ' per-job file name JobName_JobGUID.pag, and Pack exports its dynamic variables.
+                Data.dvJobRecords.RowFilter = "JobGUID = '" & JobNames.GetValue(i) & "'"
+                Data.dvDynVars.RowFilter = "JobGUID = '" & JobNames.GetValue(i) & "'"
                 ' When Pack returns False, the run stops at this job. Later jobs are not packed,
                 ' the per-job files are not removed and no completion message is shown.
                 skip = pack.Pack(JobNames.GetValue(i), JobNames.Length - 2)
                 ProgressBar1.Visible = True
                 ProgressBar1.Value = i + 1
-
-                ' Narrows the view to this job so that row 0 supplies its JobName for the per-job
-                ' file name JobName_JobGUID.pag.
-                Data.dvJobRecords.RowFilter = "JobGUID = '" & JobNames.GetValue(i) & "'"
 
                 If skip Then
                     If JobNames.Length - 2 > 0 Then
@@ -428,7 +428,7 @@ Partial Public Class frmMainExpert
         End Try
     End Sub
 
-    Private Sub cmnu_pag_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnu_pag.Click
+    Private Sub cmnu_pag_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnu_pag.Click, mnuTools_PackAndGo.Click
         PackAndGo()
     End Sub
 

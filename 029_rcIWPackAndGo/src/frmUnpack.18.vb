@@ -92,11 +92,15 @@ Partial Public Class frmUnpack
     End Sub
 
     Private Sub btnOpen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOpen.Click
-        Using dlgOpen As New OpenFileDialog
-            dlgOpen.Filter = "Pack and Go files (*.pag)|*.pag|All files (*.*)|*.*"
-            dlgOpen.InitialDirectory = Path.GetDirectoryName(sLastPAGFileOpenLocation)
-            If dlgOpen.ShowDialog(Me) = DialogResult.OK Then cmdPackPre(dlgOpen.FileName)
-        End Using
+        Try
+            Using dlgOpen As New OpenFileDialog
+                dlgOpen.Filter = "Pack and Go files (*.pag)|*.pag|All files (*.*)|*.*"
+                dlgOpen.InitialDirectory = Path.GetDirectoryName(sLastPAGFileOpenLocation)
+                If dlgOpen.ShowDialog(Me) = DialogResult.OK Then cmdPackPre(dlgOpen.FileName)
+            End Using
+        Catch ex As Exception
+            objExceptHandle.ReportAndLogError(objExceptHandle.ReportErrorToGlobalHandler(ex, "", System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.FullName, System.Reflection.MethodBase.GetCurrentMethod().Name, True, ""))
+        End Try
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
