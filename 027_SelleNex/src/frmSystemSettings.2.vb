@@ -34,15 +34,16 @@ Partial Public Class frmSystemSettings
             End If
 
             ' An unmatched language name leaves both the registry value and
-            ' Data.Defaults.LanguageId unchanged.
+            ' Data.Defaults.LanguageId unchanged. The value is "val", the name clsData reads at start
+            ' (Mono's registry tells names apart by case).
             If cboLanguages.Text = "English" Then
-                SaveSetting("Mac2Code", "Language", "Val", "1")
+                SaveSetting("Mac2Code", "Language", "val", "1")
                 Data.Defaults.LanguageId = 1
             ElseIf cboLanguages.Text = "Simplified Chinese" Then
-                SaveSetting("Mac2Code", "Language", "Val", "2")
+                SaveSetting("Mac2Code", "Language", "val", "2")
                 Data.Defaults.LanguageId = 2
             ElseIf cboLanguages.Text = "Spanish" Then
-                SaveSetting("Mac2Code", "Language", "Val", "3")
+                SaveSetting("Mac2Code", "Language", "val", "3")
                 Data.Defaults.LanguageId = 3
             End If
 
@@ -280,7 +281,12 @@ Partial Public Class frmSystemSettings
         ' Tag holds the selected folder's GUID, matching the node keys built in
         ' LoadFolderStructure.
         SaveSetting("SelleNex", "ImportWizard", "AssemblyFolder", txtFolder.Text)
-        SaveSetting("SelleNex", "ImportWizard", "FolderGUID", txtFolder.Tag)
+        ' With no folder chosen Tag is Nothing, which SaveSetting refuses.
+        SaveSetting("SelleNex", "ImportWizard", "FolderGUID", If(txtFolder.Tag, ""))
+        ' Load finds the folder again through My.Settings.
+        My.Settings.AssemblyImportfolder = txtFolder.Text
+        My.Settings.AssemblyImportfolderGUID = If(txtFolder.Tag, "")
+        My.Settings.Save()
 
         Cursor.Current = Cursors.Default
 

@@ -37,7 +37,7 @@ Partial Public Class frmSystemSettings
         chkEnableMaterialHandling.Checked = drvSysDefaults.Item("EnableMaterialHandling")
         chkEnableScrapManagement.Checked = drvSysDefaults.Item("ScrapManagement")
 
-        chkEnableSecondShift.Checked = drvSysDefaults.Item("EnablePelratroSS")
+        chkEnableSecondShift.Checked = drvSysDefaults.Item("EnableTiaraSS")
 
         ' A LockType of 0 means network lock is on. Any other value turns it off.
         If Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Bravinor", "LockType", "0") = "0" Then
@@ -153,6 +153,7 @@ Partial Public Class frmSystemSettings
             'English  = 1, 
             'Simplified Chinese = 2
             'Spanish = 3
+            cboLanguages.Items.AddRange(New Object() {"English", "Simplified Chinese", "Spanish"})
 
             Select Case Data.Defaults.LanguageId
                 Case 1
@@ -411,7 +412,7 @@ Partial Public Class frmSystemSettings
 
     End Sub
 
-    Private Sub cmnuOutside_Add_Click(sender As System.Object, e As System.EventArgs) Handles cmnuOutside_Add.Click
+    Private Sub cmnuOutside_Add_Click(sender As System.Object, e As System.EventArgs) Handles cmnuOutside_Add.Click, tsbOutsideLayer_Add.Click
         AddOutsideLayer()
     End Sub
 
@@ -460,7 +461,7 @@ Partial Public Class frmSystemSettings
 
     End Sub
 
-    Private Sub cmnuOutside_Delete_Click(sender As System.Object, e As System.EventArgs) Handles cmnuOutside_Delete.Click
+    Private Sub cmnuOutside_Delete_Click(sender As System.Object, e As System.EventArgs) Handles cmnuOutside_Delete.Click, tsbOutsideLayer_Delete.Click
 
         Cursor.Current = Cursors.WaitCursor
 
