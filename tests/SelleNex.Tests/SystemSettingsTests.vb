@@ -69,6 +69,7 @@ Public Class SystemSettingsTests
             Assert.Equal("3", GetSetting("Mac2Code", "Language", "val", ""))
         Finally
             SaveSetting("Mac2Code", "Language", "val", oldLanguage)
+            Directory.Delete(folder)
             Using cn As New SqlConnection(AutomationDb)
                 cn.Open()
                 Dim cmd As New SqlCommand("UPDATE SystemDefaults SET KnwDwgDir = @d, EnableTiaraSS = 0; DELETE FROM OutsideLayers WHERE LayerName LIKE @t; DELETE FROM ExcLayer WHERE LayerName LIKE @t; DELETE FROM DefaultDynVars WHERE DynVarName LIKE @t", cn)
