@@ -9,6 +9,20 @@ Imports Microsoft.VisualBasic.FileIO
 ''' </summary>
 Public Class frmMaterialsImport
 
+    ''' <summary>
+    ''' What a new material gets from frmMaterialsProperties (its new-material ShowMe and AddNewRow)
+    ''' with the dialog's other boxes left blank and unchecked; a column the file names overrides it.
+    ''' </summary>
+    Private Shared ReadOnly NewMaterialDefaults(,) As Object = { _
+        {"Thickness", ""}, {"MinDropOff", ""}, {"XDim", ""}, {"YDim", ""}, {"BridgeWidth", "0.125"}, _
+        {"LEdgeAllowance", "0.125"}, {"REdgeAllowance", "0.125"}, {"TEdgeAllowance", "0.125"}, _
+        {"BEdgeAllowance", "0.125"}, {"IrEdgeAllowance", "0.125"}, {"Rotation", "ALL"}, _
+        {"Attribute1", ""}, {"Attribute2", ""}, {"Attribute3", ""}, {"Attribute4", ""}, {"Attribute5", ""}, _
+        {"CutScrap", False}, {"ScrapCutDistFromPart", ""}, {"InventoryScrap", False}, {"UseScrap", False}, _
+        {"Z0IsTop", False}, {"MaterialHandlingCode", ""}, {"Deleted", False}, {"Cost", "0.00"}, _
+        {"NestType", "0"}, {"JobsPerCart", "100"}, {"OpenCartThreshold", "95"}, {"Qty", "999"}, _
+        {"Priority", "10"}, {"AltMatDecreaseQty", False}}
+
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
         Using dlg As New OpenFileDialog With {.Filter = "CSV files (*.csv)|*.csv|All files (*.*)|*.*"}
             If dlg.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then txtFile.Text = dlg.FileName
@@ -48,13 +62,16 @@ Public Class frmMaterialsImport
                     Continue Do
                 End If
                 Dim dr As DataRow = dt.NewRow
+                ' A new material starts with the values the properties dialog gives one.
+                For i As Integer = 0 To NewMaterialDefaults.GetUpperBound(0)
+                    dr(CStr(NewMaterialDefaults(i, 0))) = NewMaterialDefaults(i, 1)
+                Next
                 For i As Integer = 0 To Math.Min(sHeader.Length, sFields.Length) - 1
                     Dim sCol As String = sHeader(i).Trim
                     If dt.Columns.Contains(sCol) AndAlso Not dt.Columns(sCol).AutoIncrement AndAlso sFields(i).Trim <> "" Then
                         dr(sCol) = sFields(i).Trim
                     End If
                 Next
-                If dt.Columns.Contains("Deleted") AndAlso IsDBNull(dr("Deleted")) Then dr("Deleted") = False
                 dt.Rows.Add(dr)
                 nAdded += 1
             Loop
