@@ -14,67 +14,169 @@ Partial Class frmGCodeScan_Auto
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.lblHint = New System.Windows.Forms.Label
-        Me.dgMachines = New System.Windows.Forms.DataGridView
-        Me.btnOk = New System.Windows.Forms.Button
-        Me.btnCancel = New System.Windows.Forms.Button
-        CType(Me.dgMachines, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.components = New System.ComponentModel.Container
+        Me.lblPartFolder = New System.Windows.Forms.Label
+        Me.txtPartFolder = New System.Windows.Forms.TextBox
+        Me.btnBrowsePart = New System.Windows.Forms.Button
+        Me.lblDesignFolder = New System.Windows.Forms.Label
+        Me.txtDesignFolder = New System.Windows.Forms.TextBox
+        Me.btnBrowseDesign = New System.Windows.Forms.Button
+        Me.lblInterval = New System.Windows.Forms.Label
+        Me.nudInterval = New System.Windows.Forms.NumericUpDown
+        Me.lstScan = New System.Windows.Forms.ListBox
+        Me.lblStatus = New System.Windows.Forms.Label
+        Me.btnStart = New System.Windows.Forms.Button
+        Me.btnStop = New System.Windows.Forms.Button
+        Me.btnClose = New System.Windows.Forms.Button
+        Me.tmScan = New System.Windows.Forms.Timer(Me.components)
+        CType(Me.nudInterval, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
-        'lblHint
+        'lblPartFolder
         '
-        Me.lblHint.Location = New System.Drawing.Point(12, 9)
-        Me.lblHint.Name = "lblHint"
-        Me.lblHint.Size = New System.Drawing.Size(660, 18)
-        Me.lblHint.TabIndex = 0
-        Me.lblHint.Text = "Limits checked after each job run, per machine post. X/Y/Z Enable: 0 = off, 1 = lower limit, 2 = upper limit, 3 = both."
+        Me.lblPartFolder.Location = New System.Drawing.Point(12, 15)
+        Me.lblPartFolder.Name = "lblPartFolder"
+        Me.lblPartFolder.Size = New System.Drawing.Size(90, 18)
+        Me.lblPartFolder.TabIndex = 0
+        Me.lblPartFolder.Text = "Part folder:"
         '
-        'dgMachines
+        'txtPartFolder
         '
-        Me.dgMachines.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
-                    Or System.Windows.Forms.AnchorStyles.Left) _
-                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.dgMachines.Location = New System.Drawing.Point(12, 30)
-        Me.dgMachines.Name = "dgMachines"
-        Me.dgMachines.Size = New System.Drawing.Size(660, 250)
-        Me.dgMachines.TabIndex = 1
+        Me.txtPartFolder.Location = New System.Drawing.Point(108, 12)
+        Me.txtPartFolder.Name = "txtPartFolder"
+        Me.txtPartFolder.Size = New System.Drawing.Size(330, 20)
+        Me.txtPartFolder.TabIndex = 1
         '
-        'btnOk
+        'btnBrowsePart
         '
-        Me.btnOk.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnOk.Location = New System.Drawing.Point(516, 290)
-        Me.btnOk.Name = "btnOk"
-        Me.btnOk.Size = New System.Drawing.Size(75, 23)
-        Me.btnOk.TabIndex = 2
-        Me.btnOk.Text = "OK"
+        Me.btnBrowsePart.Location = New System.Drawing.Point(444, 10)
+        Me.btnBrowsePart.Name = "btnBrowsePart"
+        Me.btnBrowsePart.Size = New System.Drawing.Size(68, 23)
+        Me.btnBrowsePart.TabIndex = 2
+        Me.btnBrowsePart.Text = "Browse..."
         '
-        'btnCancel
+        'lblDesignFolder
         '
-        Me.btnCancel.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnCancel.Location = New System.Drawing.Point(597, 290)
-        Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.Size = New System.Drawing.Size(75, 23)
-        Me.btnCancel.TabIndex = 3
-        Me.btnCancel.Text = "Cancel"
+        Me.lblDesignFolder.Location = New System.Drawing.Point(12, 43)
+        Me.lblDesignFolder.Name = "lblDesignFolder"
+        Me.lblDesignFolder.Size = New System.Drawing.Size(90, 18)
+        Me.lblDesignFolder.TabIndex = 3
+        Me.lblDesignFolder.Text = "Design folder:"
+        '
+        'txtDesignFolder
+        '
+        Me.txtDesignFolder.Location = New System.Drawing.Point(108, 40)
+        Me.txtDesignFolder.Name = "txtDesignFolder"
+        Me.txtDesignFolder.Size = New System.Drawing.Size(330, 20)
+        Me.txtDesignFolder.TabIndex = 4
+        '
+        'btnBrowseDesign
+        '
+        Me.btnBrowseDesign.Location = New System.Drawing.Point(444, 38)
+        Me.btnBrowseDesign.Name = "btnBrowseDesign"
+        Me.btnBrowseDesign.Size = New System.Drawing.Size(68, 23)
+        Me.btnBrowseDesign.TabIndex = 5
+        Me.btnBrowseDesign.Text = "Browse..."
+        '
+        'lblInterval
+        '
+        Me.lblInterval.Location = New System.Drawing.Point(12, 71)
+        Me.lblInterval.Name = "lblInterval"
+        Me.lblInterval.Size = New System.Drawing.Size(140, 18)
+        Me.lblInterval.TabIndex = 6
+        Me.lblInterval.Text = "Scan every (seconds):"
+        '
+        'nudInterval
+        '
+        Me.nudInterval.Location = New System.Drawing.Point(158, 68)
+        Me.nudInterval.Maximum = New Decimal(New Integer() {86400, 0, 0, 0})
+        Me.nudInterval.Minimum = New Decimal(New Integer() {5, 0, 0, 0})
+        Me.nudInterval.Name = "nudInterval"
+        Me.nudInterval.Size = New System.Drawing.Size(70, 20)
+        Me.nudInterval.TabIndex = 7
+        Me.nudInterval.Value = New Decimal(New Integer() {60, 0, 0, 0})
+        '
+        'lstScan
+        '
+        Me.lstScan.Location = New System.Drawing.Point(12, 98)
+        Me.lstScan.Name = "lstScan"
+        Me.lstScan.Size = New System.Drawing.Size(500, 134)
+        Me.lstScan.TabIndex = 8
+        '
+        'lblStatus
+        '
+        Me.lblStatus.Location = New System.Drawing.Point(12, 240)
+        Me.lblStatus.Name = "lblStatus"
+        Me.lblStatus.Size = New System.Drawing.Size(500, 18)
+        Me.lblStatus.TabIndex = 9
+        Me.lblStatus.Text = "Stopped."
+        '
+        'btnStart
+        '
+        Me.btnStart.Location = New System.Drawing.Point(275, 264)
+        Me.btnStart.Name = "btnStart"
+        Me.btnStart.Size = New System.Drawing.Size(75, 23)
+        Me.btnStart.TabIndex = 10
+        Me.btnStart.Text = "Start"
+        '
+        'btnStop
+        '
+        Me.btnStop.Enabled = False
+        Me.btnStop.Location = New System.Drawing.Point(356, 264)
+        Me.btnStop.Name = "btnStop"
+        Me.btnStop.Size = New System.Drawing.Size(75, 23)
+        Me.btnStop.TabIndex = 11
+        Me.btnStop.Text = "Stop"
+        '
+        'btnClose
+        '
+        Me.btnClose.Location = New System.Drawing.Point(437, 264)
+        Me.btnClose.Name = "btnClose"
+        Me.btnClose.Size = New System.Drawing.Size(75, 23)
+        Me.btnClose.TabIndex = 12
+        Me.btnClose.Text = "Close"
         '
         'frmGCodeScan_Auto
         '
-        Me.CancelButton = Me.btnCancel
-        Me.ClientSize = New System.Drawing.Size(684, 325)
-        Me.Controls.Add(Me.lblHint)
-        Me.Controls.Add(Me.dgMachines)
-        Me.Controls.Add(Me.btnOk)
-        Me.Controls.Add(Me.btnCancel)
+        Me.CancelButton = Me.btnClose
+        Me.ClientSize = New System.Drawing.Size(524, 299)
+        Me.Controls.Add(Me.lblPartFolder)
+        Me.Controls.Add(Me.txtPartFolder)
+        Me.Controls.Add(Me.btnBrowsePart)
+        Me.Controls.Add(Me.lblDesignFolder)
+        Me.Controls.Add(Me.txtDesignFolder)
+        Me.Controls.Add(Me.btnBrowseDesign)
+        Me.Controls.Add(Me.lblInterval)
+        Me.Controls.Add(Me.nudInterval)
+        Me.Controls.Add(Me.lstScan)
+        Me.Controls.Add(Me.lblStatus)
+        Me.Controls.Add(Me.btnStart)
+        Me.Controls.Add(Me.btnStop)
+        Me.Controls.Add(Me.btnClose)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
         Me.Name = "frmGCodeScan_Auto"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "Automatic G-Code Scanner"
-        CType(Me.dgMachines, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.nudInterval, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
+        Me.PerformLayout()
 
     End Sub
-    Friend WithEvents lblHint As System.Windows.Forms.Label
-    Friend WithEvents dgMachines As System.Windows.Forms.DataGridView
-    Friend WithEvents btnOk As System.Windows.Forms.Button
-    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents lblPartFolder As System.Windows.Forms.Label
+    Friend WithEvents txtPartFolder As System.Windows.Forms.TextBox
+    Friend WithEvents btnBrowsePart As System.Windows.Forms.Button
+    Friend WithEvents lblDesignFolder As System.Windows.Forms.Label
+    Friend WithEvents txtDesignFolder As System.Windows.Forms.TextBox
+    Friend WithEvents btnBrowseDesign As System.Windows.Forms.Button
+    Friend WithEvents lblInterval As System.Windows.Forms.Label
+    Friend WithEvents nudInterval As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lstScan As System.Windows.Forms.ListBox
+    Friend WithEvents lblStatus As System.Windows.Forms.Label
+    Friend WithEvents btnStart As System.Windows.Forms.Button
+    Friend WithEvents btnStop As System.Windows.Forms.Button
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents tmScan As System.Windows.Forms.Timer
 End Class
