@@ -218,6 +218,9 @@ Partial Public Class frmMainExpert
 
         frmGCScan.Dispose()
 
+        ' The jobs the scanner made show in the job library.
+        RefreshJobLibrary()
+
     End Sub
 
    
