@@ -1,6 +1,7 @@
 ''' <summary>
-''' Add Assembly: the job library as a tree (folders, then their jobs). The job picked is added to
-''' the current job (row 0 of Data.dvJobRecords) as an assembly part: a part named after that job,
+''' Add Assembly: the job library as a tree (folders, then their jobs; jobs at the top level after
+''' the folders). The job picked is added to the current job (row 0 of Data.dvJobRecords) as an
+''' assembly part: a part named after that job,
 ''' IsAssembly set and AssemblyGUID its JobGUID, so a job run nests that job's parts with it.
 ''' </summary>
 Public Class frmJobTree
@@ -21,11 +22,15 @@ Public Class frmJobTree
                 tvJobs.Nodes.Add(nd)
             End If
         Next
+        ' Jobs go under their folder; those at the top of the library (no folder) at the top.
         For Each dr As DataRow In Data.dvJobRecords.Table.Select("", "JobName")
-            If dr("JobGUID").ToString <> sCurrentJob AndAlso colFolders.ContainsKey(dr("FolderGUID").ToString) Then
+            If dr("JobGUID").ToString = sCurrentJob Then Continue For
+            If colFolders.ContainsKey(dr("FolderGUID").ToString) Then
                 nd = colFolders(dr("FolderGUID").ToString).Nodes.Add(dr("JobName").ToString)
-                nd.Tag = dr("JobGUID").ToString
+            Else
+                nd = tvJobs.Nodes.Add(dr("JobName").ToString)
             End If
+            nd.Tag = dr("JobGUID").ToString
         Next
         tvJobs.ExpandAll()
     End Sub

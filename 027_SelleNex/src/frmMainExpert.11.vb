@@ -479,7 +479,7 @@ Partial Public Class frmMainExpert
 
         Macro = Nothing
     End Sub
-    Private Sub tsbEditKnowledge_Primary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsbEditKnowledge_Primary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuKnowledges_Edit.Click
         Cursor.Current = Cursors.WaitCursor
         ' Only the toolbar handlers set this flag; the menu handlers below open the same drawings
         ' without it.
@@ -487,7 +487,7 @@ Partial Public Class frmMainExpert
         EditKnowledgeDrawing(Data.dvSystemDefaults(0)("KnwDwgDir") & "/" & Data.dvJobRecords(0)("PrimaryDrawing"))
         Cursor.Current = Cursors.Default
     End Sub
-    Private Sub tsbEditKnowledge_Secondary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsbEditKnowledge_Secondary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuKnowledgesSec_Edit.Click
         Cursor.Current = Cursors.WaitCursor
         mbNewEditKnowledge = True
         EditKnowledgeDrawing(Data.dvSystemDefaults(0)("KnwDwgDir") & "/" & Data.dvJobRecords(0)("SecondaryDrawing"))
@@ -553,8 +553,15 @@ Partial Public Class frmMainExpert
         End If
     End Sub
 
-    Private Sub cboMaterials_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+    ''' <summary>
+    ''' A material picked from the list is the user's choice: the job (and the selected parts)
+    ''' take it. A text the program sets (PopulateControls, LoadCombos) leaves bRefreshMaterial off
+    ''' and so changes nothing.
+    ''' </summary>
+    Private Sub cboMaterials_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboMaterials.DropDownClosed
+        bRefreshMaterial = True
+        cboMaterials_SelectedIndexChanged(sender, e)
+        bRefreshMaterial = False
     End Sub
 
 End Class

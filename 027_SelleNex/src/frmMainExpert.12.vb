@@ -52,7 +52,7 @@ Partial Public Class frmMainExpert
 
     End Sub
 
-    Private Sub tsbNewKnowledge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsbNewKnowledge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuKnowledges_New.Click
         Cursor.Current = Cursors.WaitCursor
 
         NewKnowledgeDrawing()
@@ -515,7 +515,7 @@ Partial Public Class frmMainExpert
 
     End Sub
 
-    Private Sub tsbNewDoit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsbNewDoit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuDoits_New.Click
         Cursor.Current = Cursors.WaitCursor
 
         Dim fDoit As New frmDOIT
@@ -528,7 +528,7 @@ Partial Public Class frmMainExpert
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub tsbEditDoit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsbEditDoit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuDoits_Edit.Click
         Cursor.Current = Cursors.WaitCursor
 
         Dim fDoit As New frmDOIT
@@ -540,7 +540,7 @@ Partial Public Class frmMainExpert
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub EditMaterial()
+    Private Sub EditMaterial() Handles cmnuMaterials_Edit.Click
         Dim intCounter As Integer
         Dim fMaterial As New frmMaterialsProperties
 

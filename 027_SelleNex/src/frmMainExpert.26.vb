@@ -136,35 +136,14 @@ Partial Public Class frmMainExpert
     End Sub
 
     ''' <summary>
-    ''' AddJob gives a job one dynamic variable per material, named after the material code and
-    ''' holding its thickness. This brings that variable of the given material up to date for the
-    ''' current job (adding it when the job lacks it) and reloads the dynamic-variables grid.
+    ''' Shows the open job's own dynamic variables again after its parts or their material
+    ''' changed: those AddJob gave it (one per material, named after the material code, holding
+    ''' its thickness), those its SCN parts brought and those the user added. The material the
+    ''' callers pass needs nothing more, as the job already holds a variable for every material.
     ''' </summary>
     Friend Sub RefreshDynVars(ByVal plngMaterialId As Long)
         Try
-            If Data.dvJobRecords.Count > 0 Then
-                Dim sJobGUID As String = Data.dvJobRecords(0)("JobGUID")
-                Dim dvMat As New DataView(Data.dvMaterials.Table, "MaterialId = " & plngMaterialId, "", DataViewRowState.CurrentRows)
-                If dvMat.Count > 0 Then
-                    Dim sCode As String = Trim(Utilities.CheckNull(dvMat(0)("MatCode"), rcMiscFunctions.clsUtility.nVarType.vString, ""))
-                    Dim sThickness As String = Utilities.CheckNull(dvMat(0)("Thickness"), rcMiscFunctions.clsUtility.nVarType.vString, "")
-                    If sCode <> "" Then
-                        Dim dvVar As New DataView(Data.dvDynVars.Table, "JobGUID = '" & sJobGUID & "' AND DynVarName = '" & sCode.Replace("'", "''") & "'", "", DataViewRowState.CurrentRows)
-                        If dvVar.Count > 0 Then
-                            If CStr(Utilities.CheckNull(dvVar(0)("VarValue"), rcMiscFunctions.clsUtility.nVarType.vString, "")) <> sThickness Then dvVar(0)("VarValue") = sThickness
-                        Else
-                            Dim dr As DataRow = Data.ds.Tables("DynVars").NewRow
-                            dr("DynGUID") = Utilities.ReturnGUID
-                            dr("JobGUID") = sJobGUID
-                            dr("DynVarName") = sCode
-                            dr("VarValue") = sThickness
-                            Data.ds.Tables("DynVars").Rows.Add(dr)
-                            bDynAdded = True
-                        End If
-                    End If
-                End If
-                Data.dvDynVars.RowFilter = "JobGUID = '" & sJobGUID & "'"
-            End If
+            Data.dvDynVars.RowFilter = "JobGUID = '" & strJobGUID & "'"
             LoadDynamicVars()
         Catch ex As Exception
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name, "", "")
@@ -174,7 +153,7 @@ Partial Public Class frmMainExpert
     ''' <summary>Fills dgTaggedVars with the tagged variables of one part.</summary>
     Private Sub LoadDgTaggedVars(ByVal psPartGUID As String)
         dgTaggedVars.Rows.Clear()
-        For Each drv As DataRowView In New DataView(Data.dvTagVars.Table, "PartGUID = '" & CStr(psPartGUID).Replace("'", "''") & "'", "", DataViewRowState.CurrentRows)
+        For Each drv As DataRowView In New DataView(Data.dvTagVars.Table, "PartGUID = '" & Replace(psPartGUID, "'", "''") & "'", "", DataViewRowState.CurrentRows)
             Dim r As Integer = dgTaggedVars.Rows.Add()
             dgTaggedVars.Item("VarName", r).Value = CStr(Utilities.CheckNull(drv("VarName"), rcMiscFunctions.clsUtility.nVarType.vString, ""))
             dgTaggedVars.Item("VarValue", r).Value = CStr(Utilities.CheckNull(drv("VarValue"), rcMiscFunctions.clsUtility.nVarType.vString, ""))
