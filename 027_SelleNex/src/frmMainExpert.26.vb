@@ -288,11 +288,10 @@ Partial Public Class frmMainExpert
                 End If
             Next
             SaveJobAndRelatedInfo(False)
+            ' The filter holds the folder shown; cleared, the save also sees the deleted subfolders.
+            Data.dvFolderStructures.RowFilter = ""
             Data.SaveFolderStructure()
-            dgParts.Rows.Clear()
-            dgTaggedVars.Rows.Clear()
-            dgDynamicVars.Rows.Clear()
-            dgLogEntries.Rows.Clear()
+            LoadJob("")
             LoadlvJobsData(arrayFolderLevels(mintArrayIndex), False)
         Catch ex As Exception
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name, "", "")
