@@ -56,7 +56,10 @@ Partial Public Class frmMainExpert
         If Not IsPartEditColumn(sColumn) Then Exit Sub
         Dim drParts() As DataRow = Data.dvPartRecords.Table.Select("PartGUID = '" & CStr(dgParts.Item("PartGUID", e.RowIndex).Value) & "'")
         If drParts.Length = 0 Then Exit Sub
-        Dim oValue As Object = dgParts.Item(e.ColumnIndex, e.RowIndex).Value
+        Dim cell As DataGridViewCell = dgParts.Item(e.ColumnIndex, e.RowIndex)
+        Dim oValue As Object = cell.Value
+        ' Mono raises CellValidated before it commits the edit, so the edited text is read here.
+        If cell.IsInEditMode Then oValue = cell.ParseFormattedValue(cell.EditedFormattedValue, cell.InheritedStyle, Nothing, Nothing)
         If oValue Is Nothing Then oValue = DBNull.Value
         If drParts(0)(sColumn).Equals(oValue) Then Exit Sub
         drParts(0)(sColumn) = oValue
