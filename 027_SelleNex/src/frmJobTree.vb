@@ -1,8 +1,8 @@
 ''' <summary>
 ''' Add Assembly: the job library as a tree (folders, then their jobs; jobs at the top level after
 ''' the folders). The job picked is added to the current job (row 0 of Data.dvJobRecords) as an
-''' assembly part: a part named after that job,
-''' IsAssembly set and AssemblyGUID its JobGUID, so a job run nests that job's parts with it.
+''' assembly part: a part named after that job, IsAssembly set and AssemblyGUID its JobGUID, so a
+''' job run nests that job's parts with it.
 ''' </summary>
 Public Class frmJobTree
 

@@ -481,8 +481,8 @@ Partial Public Class frmMainExpert
     End Sub
     Private Sub tsbEditKnowledge_Primary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuKnowledges_Edit.Click
         Cursor.Current = Cursors.WaitCursor
-        ' Only the toolbar handlers set this flag; the menu handlers below open the same drawings
-        ' without it.
+        ' Only these handlers (the knowledge combos' Edit menus) set this flag; the File menu
+        ' handlers below open the same drawings without it.
         mbNewEditKnowledge = True
         EditKnowledgeDrawing(Data.dvSystemDefaults(0)("KnwDwgDir") & "/" & Data.dvJobRecords(0)("PrimaryDrawing"))
         Cursor.Current = Cursors.Default
