@@ -244,17 +244,9 @@ Partial Public Class frmMainExpert
         mnuTools_TouchAndCut_Click(sender, e)
     End Sub
 
+    ''' <summary>Starts AutoCAD as frmMDIMain's CAD System button does.</summary>
     Private Sub tsbCAD_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbCAD.Click
-        StartCAD()
-    End Sub
-
-    ''' <summary>Starts the CAD system (AutoCAD where AutoCADPath finds it) on a new drawing.</summary>
-    Friend Sub StartCAD()
-        Try
-            Process.Start(AutoCADPath(), "/nologo")
-        Catch ex As Exception
-            ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name, "", "")
-        End Try
+        StartAutoCAD()
     End Sub
 
 #End Region
