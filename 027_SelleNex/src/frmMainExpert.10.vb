@@ -21,6 +21,10 @@ Partial Public Class frmMainExpert
     Private Sub PopulateControls()
         Try
             With Data.dvJobRecords.Item(0)
+                ' The checkboxes follow the record, and are set first so that the knowledge and post
+                ' combos' handlers below act on this job's choices, not on the previous job's.
+                chkUsePrimaryDrawing.Checked = .Item("UsePrimaryKnowDrawing")
+                chkUsePrimaryPost.Checked = .Item("UsePrimaryPost")
                 ' A null PrimaryDrawing marks a job whose settings were never saved, so the job
                 ' defaults are copied into the record as well as the controls.
                 If IsDBNull(.Item("PrimaryDrawing")) Then
@@ -172,10 +176,6 @@ Partial Public Class frmMainExpert
                     End If
                 End If
 
-                ' These run for both branches, so the checkboxes always follow the record even
-                ' when defaults were just applied.
-                chkUsePrimaryDrawing.Checked = .Item("UsePrimaryKnowDrawing")
-                chkUsePrimaryPost.Checked = .Item("UsePrimaryPost")
 
                 If chkUsePrimaryDrawing.Checked = True Then
                     cboSecondaryKnows.Enabled = False

@@ -601,7 +601,7 @@ Partial Public Class frmMainExpert
 
     End Sub
 
-    Private Sub cboSecondaryKnows_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboSecondaryKnowledges.SelectedIndexChanged
+    Private Sub cboSecondaryKnows_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboSecondaryKnows.SelectedIndexChanged
 
         If Data.dvJobRecords.Count > 0 Then
 

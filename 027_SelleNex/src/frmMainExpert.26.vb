@@ -243,6 +243,8 @@ Partial Public Class frmMainExpert
             Dim sFolder As String = arrayFolderLevels(mintArrayIndex)
             Dim arrReturn() As String = Split(Data.AddJob(sFolder, pbRightClick), "|")
             Data.SaveJobRecords()
+            ' The variables AddJob gave the new job are saved too, not only the open job's.
+            Data.dvDynVars.RowFilter = ""
             Data.SaveDynVars()
             LoadlvJobsData(sFolder, False)
             EditNewItem(arrReturn(1))

@@ -107,6 +107,8 @@ Public Class PartsGridTests
             mFiles.Add(f)
         Next
         Dim job As String = AddJob("A" & mTag)
+        ' B uses the primary drawing and post: switching from B to A must not carry B's ticks into A.
+        Exec("UPDATE JobRecord SET PrimaryDrawing = @h, SecondaryDrawing = @h, UsePrimaryKnowDrawing = 1, PrimaryPost = @i, SecondaryPost = @i, UsePrimaryPost = 1 WHERE JobGUID = @g", AddJob("B" & mTag), "K2" & mTag & ".dwg", "P2" & mTag & ".$PP")
         Dim shown As New List(Of String)
         Dim texts = RunMain(Sub(main)
                                 SelectItem(main, "A" & mTag)
@@ -118,7 +120,7 @@ Public Class PartsGridTests
                                 CType(Member(main, "cboSecondaryPosts"), ComboBox).SelectedItem = "P2" & mTag & ".$PP"
                                 chkDrawing.Checked = True
                                 shown.Add(chkDrawing.Checked & " " & chkPost.Checked & " " & CType(Member(main, "cboSecondaryKnows"), Control).Enabled & " " & CType(Member(main, "cboSecondaryPosts"), Control).Enabled)
-                                SelectItem(main, "..")
+                                SelectItem(main, "B" & mTag)
                                 SelectItem(main, "A" & mTag)
                                 shown.Add(chkDrawing.Checked & " " & chkPost.Checked & " " & CType(Member(main, "cboSecondaryKnows"), Control).Text & " " & CType(Member(main, "cboSecondaryPosts"), Control).Text)
                             End Sub)
