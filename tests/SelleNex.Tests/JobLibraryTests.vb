@@ -6,7 +6,6 @@ Imports Xunit
 <Collection("sql")>
 Public Class JobLibraryTests
     Implements IDisposable
-    Private Const AutomationDb As String = "data source=.\RCIMSQLDATA2012;initial catalog=Automation;user id=sa;password=<sa_password>"
     Private ReadOnly mTag As String = Guid.NewGuid.ToString("N").Substring(0, 8)
     Private ReadOnly mFolders As New List(Of String), mJobs As New List(Of String)
 
@@ -154,32 +153,5 @@ Public Class JobLibraryTests
         Exec("INSERT INTO DynVars (DynGUID, JobGUID, DynVarName, VarValue) VALUES (@g, @h, @i, '1')", Guid.NewGuid.ToString, g, g & "dyn")
         Exec("INSERT INTO LogEntry (LogGUID, JobGUID, LogType, LogDate, LogText) VALUES (@g, @h, 1, GETDATE(), @i)", Guid.NewGuid.ToString, g, "log " & g)
         Return g
-    End Function
-
-    ' Runs sql with the values as @g, @h, @i.
-    Private Shared Sub Exec(ByVal sql As String, ByVal ParamArray values() As String)
-        Using cn As New SqlConnection(AutomationDb), cmd As New SqlCommand(sql, cn)
-            cn.Open()
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@" & ChrW(AscW("g"c) + i), values(i))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    Private Shared Function Query(ByVal sql As String, ByVal ParamArray values() As String) As List(Of String)
-        Dim rows As New List(Of String)
-        Using cn As New SqlConnection(AutomationDb), cmd As New SqlCommand(sql, cn)
-            cn.Open()
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@" & ChrW(AscW("g"c) + i), values(i))
-            Next
-            Using r = cmd.ExecuteReader()
-                While r.Read()
-                    rows.Add(CStr(r(0)))
-                End While
-            End Using
-        End Using
-        Return rows
     End Function
 End Class

@@ -7,7 +7,6 @@ Imports Xunit
 <Collection("sql")>
 Public Class PartsGridTests
     Implements IDisposable
-    Private Const AutomationDb As String = "data source=.\RCIMSQLDATA2012;initial catalog=Automation;user id=sa;password=<sa_password>"
     Private ReadOnly mTag As String = Guid.NewGuid.ToString("N").Substring(0, 8)
     Private ReadOnly mFolder As String = Guid.NewGuid.ToString
     Private ReadOnly mJobs As New List(Of String), mMaterials As New List(Of String), mFiles As New List(Of String)
@@ -268,31 +267,4 @@ Public Class PartsGridTests
             If Directory.Exists(f) Then Directory.Delete(f, True) Else File.Delete(f)
         Next
     End Sub
-
-    ' Runs sql with the values as @g, @h, @i.
-    Private Shared Sub Exec(ByVal sql As String, ByVal ParamArray values() As String)
-        Using cn As New SqlConnection(AutomationDb), cmd As New SqlCommand(sql, cn)
-            cn.Open()
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@" & ChrW(AscW("g"c) + i), values(i))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    Private Shared Function Query(ByVal sql As String, ByVal ParamArray values() As String) As List(Of String)
-        Dim rows As New List(Of String)
-        Using cn As New SqlConnection(AutomationDb), cmd As New SqlCommand(sql, cn)
-            cn.Open()
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@" & ChrW(AscW("g"c) + i), values(i))
-            Next
-            Using r = cmd.ExecuteReader()
-                While r.Read()
-                    rows.Add(String.Join(" ", Enumerable.Range(0, r.FieldCount).Select(Function(i) Convert.ToString(r(i)))))
-                End While
-            End Using
-        End Using
-        Return rows
-    End Function
 End Class

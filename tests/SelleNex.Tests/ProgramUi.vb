@@ -1,4 +1,5 @@
 ' Runs the program's own code on a UI thread the way a user meets it (shared by the 027 tests).
+Imports System.Data.SqlClient
 Imports System.Reflection
 Imports System.Threading
 Imports Xunit
@@ -54,6 +55,35 @@ Friend Module ProgramUi
         Assert.True(th.Join(120000), "the program did not finish")
         If failure IsNot Nothing Then Throw New Exception("run failed", failure)
         Return texts
+    End Function
+
+    Friend Const AutomationDb As String = "data source=.\RCIMSQLDATA2012;initial catalog=Automation;user id=sa;password=<sa_password>"
+
+    ' Runs sql on the Automation database with the values as @g, @h, @i.
+    Friend Sub Exec(ByVal sql As String, ByVal ParamArray values() As String)
+        Using cn As New SqlConnection(AutomationDb), cmd As New SqlCommand(sql, cn)
+            cn.Open()
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@" & ChrW(AscW("g"c) + i), values(i))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Friend Function Query(ByVal sql As String, ByVal ParamArray values() As String) As List(Of String)
+        Dim rows As New List(Of String)
+        Using cn As New SqlConnection(AutomationDb), cmd As New SqlCommand(sql, cn)
+            cn.Open()
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@" & ChrW(AscW("g"c) + i), values(i))
+            Next
+            Using r = cmd.ExecuteReader()
+                While r.Read()
+                    rows.Add(String.Join(" ", Enumerable.Range(0, r.FieldCount).Select(Function(i) Convert.ToString(r(i)))))
+                End While
+            End Using
+        End Using
+        Return rows
     End Function
 
 End Module
