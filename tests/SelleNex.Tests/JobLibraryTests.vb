@@ -59,18 +59,6 @@ Public Class JobLibraryTests
         Assert.Empty(Query("SELECT PartName FROM PartRecord WHERE JobGUID = @g", job))
     End Sub
 
-    ' Opens the main window as Sub Main does behind the gate, runs steps on it once shown and closes it.
-    Private Function RunMain(ByVal steps As Action(Of Object), Optional ByVal answerYes As Boolean = False) As List(Of String)
-        Return RunWithDialogs(Sub()
-                                  Dim mdi As Form = CType(Member(Member(Asm.GetType("SelleNex.My.MyProject"), "Forms"), "frmMDIMain"), Form)
-                                  AddHandler mdi.Shown, Sub()
-                                                            steps(Member(Asm.GetType("SelleNex.modStartUp"), "newFrmMain"))
-                                                            mdi.Close()
-                                                        End Sub
-                                  Application.Run(mdi)
-                              End Sub, answerYes)
-    End Function
-
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each g As String In mJobs
             Exec("DELETE FROM TagVars WHERE PartGUID IN (SELECT PartGUID FROM PartRecord WHERE JobGUID = @g)", g)

@@ -167,18 +167,6 @@ Public Class PartsGridTests
         End Try
     End Function
 
-    ' Runs answer on the named dialog once it is shown (the step that opens it waits in its loop).
-    Private Shared Sub AnswerDialog(ByVal name As String, ByVal answer As Action(Of Form))
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = name AndAlso x.Visible)
-                               If f Is Nothing Then Exit Sub
-                               t.Dispose()
-                               answer(f)
-                           End Sub
-        t.Start()
-    End Sub
-
     ' Selects the one list entry with this text, as a click does.
     Private Shared Sub SelectItem(ByVal main As Object, ByVal text As String)
         Dim lv As ListView = CType(Member(main, "lvJobs"), ListView)

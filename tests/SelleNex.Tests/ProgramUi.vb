@@ -57,6 +57,30 @@ Friend Module ProgramUi
         Return texts
     End Function
 
+    ' Opens the main window as Sub Main does behind the gate, runs steps on it once shown and closes it.
+    Friend Function RunMain(ByVal steps As Action(Of Object), Optional ByVal answerYes As Boolean = False) As List(Of String)
+        Return RunWithDialogs(Sub()
+                                  Dim mdi As Form = CType(Member(Member(Asm.GetType("SelleNex.My.MyProject"), "Forms"), "frmMDIMain"), Form)
+                                  AddHandler mdi.Shown, Sub()
+                                                            steps(Member(Asm.GetType("SelleNex.modStartUp"), "newFrmMain"))
+                                                            mdi.Close()
+                                                        End Sub
+                                  Application.Run(mdi)
+                              End Sub, answerYes)
+    End Function
+
+    ' Runs answer on the named dialog once it is shown (the step that opens it waits in its loop).
+    Friend Sub AnswerDialog(ByVal name As String, ByVal answer As Action(Of Form))
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = name AndAlso x.Visible)
+                               If f Is Nothing Then Exit Sub
+                               t.Dispose()
+                               answer(f)
+                           End Sub
+        t.Start()
+    End Sub
+
     Friend Const AutomationDb As String = "data source=.\RCIMSQLDATA2012;initial catalog=Automation;user id=sa;password=<sa_password>"
 
     ' Runs sql on the Automation database with the values as @g, @h, @i.

@@ -24,7 +24,7 @@ Public Class RunJobTests
                                 Choose(main, "cmnu_AddToBatchJob")
                                 Choose(main, "cmnu_GoToBatchJobFolder")
                                 built = Shown(main)
-                                OnDialog("frmBatchSave", Sub(f)
+                                AnswerDialog("frmBatchSave", Sub(f)
                                                              f.Controls.Find("txtBatchedJobName", True)(0).Text = "Night" & mTag
                                                              CType(f.Controls.Find("btnSave", True)(0), Button).PerformClick()
                                                          End Sub)
@@ -33,7 +33,7 @@ Public Class RunJobTests
         ' The program restarted: a new main window on a new data layer.
         texts.AddRange(RunMain(Sub(main)
                                    Choose(main, "cmnu_GoToBatchJobFolder")
-                                   OnDialog("frmBatchOpen", Sub(f)
+                                   AnswerDialog("frmBatchOpen", Sub(f)
                                                                 Dim lv As ListView = CType(f.Controls.Find("lvBatchedJobs", True)(0), ListView)
                                                                 offered = String.Join(",", lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
                                                                 For Each i As ListViewItem In lv.Items
@@ -111,13 +111,13 @@ Public Class RunJobTests
                                     Dim mdi As Object = Member(Member(Asm.GetType("SelleNex.My.MyProject"), "Forms"), "frmMDIMain")
                                     CType(Member(mdi, "tsbCAD"), ToolStripItem).PerformClick()
                                     ' Touch and Cut: the drawing picked, then the knowledge drawing and DOIT file of the settings.
-                                    OnDialog("frmFileOpen", Sub(f)
+                                    AnswerDialog("frmFileOpen", Sub(f)
                                                                 CType(Member(f, "cboLocalDrives"), ToolStripComboBox).Text = folder
                                                                 f.GetType().GetMethod("LoaddgLocalDrawings", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
                                                                 CType(f.Controls.Find("lvLocalDrawings", True)(0), ListView).Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Door" & mTag & ".dwg").Selected = True
                                                                 CType(f.Controls.Find("btnSelectPart", True)(0), Button).PerformClick()
                                                             End Sub)
-                                    OnDialog("frmTouchAndCut", Sub(f)
+                                    AnswerDialog("frmTouchAndCut", Sub(f)
                                                                    f.Controls.Find("cboKnowledgeDrawings", True)(0).Text = "TnC" & mTag & ".dwg"
                                                                    f.Controls.Find("cboDOITFiles", True)(0).Text = "TnC" & mTag & ".doit"
                                                                    CType(f.Controls.Find("btnTouchAndCut", True)(0), Button).PerformClick()
@@ -199,30 +199,6 @@ Public Class RunJobTests
         Next
         Return found
     End Function
-
-    ' Opens the main window as Sub Main does behind the gate, runs steps on it once shown and closes it.
-    Private Shared Function RunMain(ByVal steps As Action(Of Object)) As List(Of String)
-        Return RunWithDialogs(Sub()
-                                  Dim mdi As Form = CType(Member(Member(Asm.GetType("SelleNex.My.MyProject"), "Forms"), "frmMDIMain"), Form)
-                                  AddHandler mdi.Shown, Sub()
-                                                            steps(Member(Asm.GetType("SelleNex.modStartUp"), "newFrmMain"))
-                                                            mdi.Close()
-                                                        End Sub
-                                  Application.Run(mdi)
-                              End Sub)
-    End Function
-
-    ' Answers the next dialog of this form class once it shows.
-    Private Shared Sub OnDialog(ByVal formClass As String, ByVal answer As Action(Of Form))
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = formClass AndAlso x.Visible)
-                               If f Is Nothing Then Exit Sub
-                               t.Dispose()
-                               answer(f)
-                           End Sub
-        t.Start()
-    End Sub
 
     Private Shared Sub SelectItems(ByVal main As Object, ByVal ParamArray names() As String)
         For Each it As ListViewItem In CType(Member(main, "lvJobs"), ListView).Items
