@@ -187,11 +187,12 @@ Partial Public Class frmMainExpert
     ''' <summary>
     ''' Ticked, the job uses its primary knowledge drawing for secondary operations: the secondary
     ''' takes the primary's name and its combo is locked. Stored as the job's UsePrimaryKnowDrawing,
-    ''' which PopulateControls reads back.
+    ''' which PopulateControls reads back. While LoadJob loads a job (bJobChange) the box only locks
+    ''' or frees the combo.
     ''' </summary>
     Private Sub chkUsePrimaryDrawing_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkUsePrimaryDrawing.CheckedChanged
         cboSecondaryKnows.Enabled = Not chkUsePrimaryDrawing.Checked
-        If Data.dvJobRecords.Count = 0 Then Exit Sub
+        If bJobChange Or Data.dvJobRecords.Count = 0 Then Exit Sub
         Data.dvJobRecords(0)("UsePrimaryKnowDrawing") = chkUsePrimaryDrawing.Checked
         If chkUsePrimaryDrawing.Checked Then
             cboSecondaryKnows.Text = cboPrimaryKnows.Text
@@ -201,11 +202,12 @@ Partial Public Class frmMainExpert
 
     ''' <summary>
     ''' Ticked, the job's primary post serves secondary operations too: the secondary post takes
-    ''' the primary's name and its combo is locked. Stored as the job's UsePrimaryPost.
+    ''' the primary's name and its combo is locked. Stored as the job's UsePrimaryPost; while a job
+    ''' loads, as above.
     ''' </summary>
     Private Sub chkUsePrimaryPost_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkUsePrimaryPost.CheckedChanged
         cboSecondaryPosts.Enabled = Not chkUsePrimaryPost.Checked
-        If Data.dvJobRecords.Count = 0 Then Exit Sub
+        If bJobChange Or Data.dvJobRecords.Count = 0 Then Exit Sub
         Data.dvJobRecords(0)("UsePrimaryPost") = chkUsePrimaryPost.Checked
         If chkUsePrimaryPost.Checked Then
             cboSecondaryPosts.Text = cboPrimaryPosts.Text

@@ -130,6 +130,31 @@ Public Class PartsGridTests
     End Sub
 
     <Fact>
+    Public Sub AJobThatUsesThePrimaryDoesNotTakeThePreviousJobsPrimaryAsItsSecondary()
+        Dim knowledge As String = Query("SELECT KnwDwgDir FROM SystemDefaults")(0), posts As String = Query("SELECT RcimLoc FROM SystemDefaults")(0) & "\ncpost"
+        Directory.CreateDirectory(posts)
+        For Each f As String In {knowledge & "\K1" & mTag & ".dwg", knowledge & "\K2" & mTag & ".dwg", posts & "\P1" & mTag & ".$PP", posts & "\P2" & mTag & ".$PP"}
+            File.WriteAllText(f, "")
+            mFiles.Add(f)
+        Next
+        ' A has both boxes unticked and its own secondary; B (the job defaults) both ticked and nothing chosen.
+        Exec("UPDATE JobRecord SET PrimaryDrawing = @h, SecondaryDrawing = @i, UsePrimaryKnowDrawing = 0, PrimaryPost = @j, SecondaryPost = @k, UsePrimaryPost = 0 WHERE JobGUID = @g",
+             AddJob("A" & mTag), "K1" & mTag & ".dwg", "K2" & mTag & ".dwg", "P1" & mTag & ".$PP", "P2" & mTag & ".$PP")
+        Dim job As String = AddJob("B" & mTag)
+        Dim shown As New List(Of String)
+        Dim texts = RunMain(Sub(main)
+                                For Each name As String In {"A", "B"}
+                                    SelectItem(main, name & mTag)
+                                    shown.Add(CType(Member(main, "cboSecondaryKnows"), Control).Enabled & " " & CType(Member(main, "cboSecondaryPosts"), Control).Enabled)
+                                Next
+                                SelectItem(main, "..")
+                            End Sub)
+        Assert.Empty(texts)
+        Assert.Equal({"True True", "False False"}, shown)
+        Assert.Equal({" True  True"}, Query("SELECT SecondaryDrawing, UsePrimaryKnowDrawing, SecondaryPost, UsePrimaryPost FROM JobRecord WHERE JobGUID = @g", job))
+    End Sub
+
+    <Fact>
     Public Sub TheMaterialsButtonOpensTheMaterialsWindow()
         Dim opened As String = ""
         Dim texts = RunMain(Sub(main)
