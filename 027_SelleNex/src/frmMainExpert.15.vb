@@ -14,7 +14,6 @@ Partial Public Class frmMainExpert
 
             Dim lsJobName As String
             Dim pag As clsShapeDoneFiles
-            ' Reading item 0 throws when nothing is selected, and the catch below reports it.
             ' lsJobName is reset before use.
             lsJobName = lvJobs.SelectedItems.Item(0).SubItems(3).Text
             pag = New clsShapeDoneFiles
@@ -413,6 +412,7 @@ Partial Public Class frmMainExpert
     End Sub
 
     Private Sub cmnu_pag_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnu_pag.Click, mnuTools_PackAndGo.Click
+        If lvJobs.SelectedItems.Count = 0 Then Exit Sub
         PackAndGo()
     End Sub
 

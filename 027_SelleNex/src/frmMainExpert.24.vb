@@ -53,7 +53,7 @@ Partial Public Class frmMainExpert
                 strMergeJobGUID = NewJob(True)
 
                 ' This counts earlier merged jobs named after this folder at the current folder
-                ' level. The count only decides whether the new name gets a suffix.
+                ' level. A count above 0 is the new name's suffix.
                 Data.dvJobRecords.RowFilter() = "JobName like 'MergedJob_" & strSelectItemCaption & "%' AND FolderGUID = '" & arrayFolderLevels(mintArrayIndex) & "'"
                 intJobCount = Data.dvJobRecords.Count
 
@@ -65,8 +65,8 @@ Partial Public Class frmMainExpert
 
                     lvJobs.SelectedItems(0).Text = "MergedJob_" & strSelectItemCaption
                 Else
-                    Data.dvJobRecords.Item(0)("JobName") = "MergedJob_" & strSelectItemCaption & "_" & Data.dvJobRecords.Count
-                    lvJobs.SelectedItems(0).Text = "MergedJob_" & strSelectItemCaption & "_" & Data.dvJobRecords.Count
+                    Data.dvJobRecords.Item(0)("JobName") = "MergedJob_" & strSelectItemCaption & "_" & intJobCount
+                    lvJobs.SelectedItems(0).Text = "MergedJob_" & strSelectItemCaption & "_" & intJobCount
                 End If
 
                 Data.dvJobRecords.RowFilter() = "FolderGUID = '" & strFolderGUID & "'"

@@ -66,10 +66,10 @@ Partial Public Class frmMainExpert
 #Region "Context menu of the job list"
 
     ''' <summary>
-    ''' Enables the items for what is selected: Open, Delete for any item but ".."; Run Job, Open
-    ''' Results Folder, Add to Batch Job, Cut and Copy for jobs, Copy Job Settings for one job;
-    ''' Merge for one folder; Paste after a cut, copy or Copy Job Settings; the batch options
-    ''' inside BatchJobs, Go to Batch Job Folder and New Folder outside it.
+    ''' Enables the items for what is selected: Open, Delete, Pack and Go for any item but ".."; Run
+    ''' Job, Open Results Folder, Add to Batch Job, Cut and Copy for jobs, Copy Job Settings for one
+    ''' job; Merge for one folder but BatchJobs; Paste after a cut, copy or Copy Job Settings; the
+    ''' batch options inside BatchJobs, Go to Batch Job Folder and New Folder outside it.
     ''' </summary>
     Private Sub ContextMenuStrip1_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
         Dim nJobs As Integer = 0, nFolders As Integer = 0
@@ -89,7 +89,8 @@ Partial Public Class frmMainExpert
         cmnu_CopyJobSettings.Enabled = (nJobs = 1 And nFolders = 0)
         cmnu_Paste.Enabled = bCut Or bCopy Or mbCopyJobSettings
         cmnu_Delete.Enabled = (nJobs + nFolders > 0)
-        cmnu_MergeJobs.Enabled = (nFolders = 1 And nJobs = 0)
+        cmnu_pag.Enabled = (nJobs + nFolders > 0)
+        cmnu_MergeJobs.Enabled = (nFolders = 1 And nJobs = 0) AndAlso lvJobs.SelectedItems(0).SubItems(3).Text <> Data.Defaults.BatchJobFolderGUID
         cmnu_NewFolder.Enabled = Not bInBatch
         cmnu_BatchJobOptions.Enabled = bInBatch
         cmnu_GoToBatchJobFolder.Enabled = Not bInBatch

@@ -59,6 +59,43 @@ Public Class JobLibraryTests
         Assert.Empty(Query("SELECT PartName FROM PartRecord WHERE JobGUID = @g", job))
     End Sub
 
+    <Fact>
+    Public Sub MergingTheSameFolderAThirdTimeGivesANewName()
+        Dim top As String = AddFolder("Mrg" & mTag, "")
+        AddJob("M" & mTag, AddFolder("Drawers" & mTag, top), 1, "PM1")
+        Dim texts = RunMain(Sub(main)
+                                Choose(main, "Mrg" & mTag, "cmnu_Open")
+                                For i As Integer = 1 To 3
+                                    Choose(main, "Drawers" & mTag, "cmnu_MergeJobs")
+                                Next
+                            End Sub)
+        mJobs.AddRange(Query("SELECT JobGUID FROM JobRecord WHERE FolderGUID = @g", top))
+        ' The new job takes the blank post and DOIT file of the job defaults, which its load notes.
+        Assert.Empty(texts.Where(Function(t) Not t.StartsWith("Specified ")))
+        Assert.Equal({"MergedJob_Drawers" & mTag, "MergedJob_Drawers" & mTag & "_1", "MergedJob_Drawers" & mTag & "_2"},
+                     Query("SELECT JobName FROM JobRecord WHERE FolderGUID = @g ORDER BY JobName", top))
+    End Sub
+
+    <Fact>
+    Public Sub PackAndGoWantsASelectionAndMergeLeavesBatchJobsAlone()
+        Dim enabled As New List(Of String)
+        ' The job list's menu with nothing selected (then Tools > Pack and Go) and on the BatchJobs folder.
+        Dim texts = RunMain(Sub(main)
+                                Dim menu As ContextMenuStrip = CType(Member(main, "ContextMenuStrip1"), ContextMenuStrip)
+                                For Each name As String In {"", "BatchJobs"}
+                                    For Each it As ListViewItem In Lv(main).Items
+                                        it.Selected = (it.Text = name)
+                                    Next
+                                    menu.Show(Lv(main), New Point(10, 10))
+                                    enabled.Add(CType(Member(main, "cmnu_pag"), ToolStripItem).Enabled & " " & CType(Member(main, "cmnu_MergeJobs"), ToolStripItem).Enabled)
+                                    menu.Close()
+                                    If name = "" Then CType(Member(main, "mnuTools_PackAndGo"), ToolStripItem).PerformClick()
+                                Next
+                            End Sub)
+        Assert.Empty(texts)
+        Assert.Equal({"False False", "True False"}, enabled)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each g As String In mJobs
             Exec("DELETE FROM TagVars WHERE PartGUID IN (SELECT PartGUID FROM PartRecord WHERE JobGUID = @g)", g)
