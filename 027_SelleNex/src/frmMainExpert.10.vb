@@ -124,7 +124,7 @@ Partial Public Class frmMainExpert
                         cboSecondaryPosts.Enabled = True
                         If My.Computer.FileSystem.FileExists(
                             Data.dvSystemDefaults(0).Item("RcimLoc") & "\ncpost\" &
-                            Data.dvJobDefaults.Item(0).Item("SecondaryPost")) Then
+                            .Item("SecondaryPost")) Then
                             cboSecondaryPosts.Text = .Item("SecondaryPost")
                             .Item("SecondaryPost") = .Item("SecondaryPost")
                         Else
