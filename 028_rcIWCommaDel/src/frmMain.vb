@@ -1184,10 +1184,10 @@ Public Class frmMain
                 If sJobName.Trim.Length = 0 Then
                     Dim sJobNameArray() As String
                     Try
-                        sJobNameArray = sJbName.Split("\")
+                        sJobNameArray = sJbName.Split("\"c, "/"c)
                     Catch ex As Exception
                         sExcelFileName = Me.FileName
-                        sJobNameArray = sJbName.Split("\")
+                        sJobNameArray = sJbName.Split("\"c, "/"c)
                     End Try
 
                     ' This falls back to the name of the file the user selected, up to its first
