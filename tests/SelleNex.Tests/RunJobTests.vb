@@ -1,5 +1,5 @@
 ' Behind the gate: running jobs from the main window (issue 18) on jobs of three parts made in the database:
-' batch jobs, a single part, Cancel, and the buttons that start AutoCAD.
+' batch jobs, a single part, Cancel, and the buttons that start AutoCAD; a single part of a job made with New Job (issue 25).
 Imports System.Data.SqlClient
 Imports System.IO
 Imports Xunit
@@ -78,6 +78,51 @@ Public Class RunJobTests
         Assert.Equal({"C:\parts\SP" & mTag & "_2.dxf"}, prn)
         Dim folder As String = Root & "Automation\GCode\SP" & mTag & "_SP" & mTag & "_2"
         Assert.True(File.Exists(folder & "\SP" & mTag & ".nc"), folder)
+    End Sub
+
+    ' New Job, its material, Add Part and Cut Single Part as a new user does: the job names its part from the
+    ' job defaults, so the part's code goes into GCode\<job>_<part>.
+    <Fact>
+    Public Sub ANewJobNamesItsPartsSoCutSinglePartCodesIntoJobUnderscorePart()
+        Exec("INSERT INTO Materials (MatDesc, MatCode, Thickness, MinDropOff, XDim, YDim, BridgeWidth, Rotation, Attribute1, Cost, Qty, Priority, Deleted, CutScrap, UseScrap, InventoryScrap, Z0IsTop, DisableScrap) " &
+             "VALUES (@g, @h, '0.75', '12', '96', '48', '0.1', '0', '', '0', '1', '5', 0, 0, 0, 0, 0, 0)", "MDF NJ" & mTag, "NJ" & mTag)
+        Directory.CreateDirectory("C:\parts")
+        File.WriteAllText("C:\parts\Shelf" & mTag & ".dxf", "x")
+        Dim oldPath As String = GetSetting("Mac2Code", "Paths", "LastSelectedPartPath", "")
+        SaveSetting("Mac2Code", "Paths", "LastSelectedPartPath", "C:\parts")
+        Dim job As String = "", prn As New List(Of String)
+        Try
+            Dim texts = RunMain(Sub(main)
+                                    CType(Member(main, "tsbNewJob"), ToolStripItem).PerformClick()
+                                    Dim it As ListViewItem = CType(Member(main, "lvJobs"), ListView).SelectedItems(0)
+                                    job = it.Text
+                                    mJobs.Add(it.SubItems(3).Text)
+                                    Dim cbo As ComboBox = CType(Member(main, "cboMaterials"), ComboBox)
+                                    cbo.SelectedItem = "MDF NJ" & mTag
+                                    GetType(ComboBox).GetMethod("OnDropDownClosed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(cbo, {EventArgs.Empty})
+                                    AnswerDialog("frmFileOpen", Sub(f)
+                                                                    CType(f.Controls.Find("lvLocalDrawings", True)(0), ListView).Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Shelf" & mTag & ".dxf").Selected = True
+                                                                    CType(f.Controls.Find("btnSelectPart", True)(0), Button).PerformClick()
+                                                                End Sub)
+                                    CType(Member(main, "tsbAddParts"), ToolStripItem).PerformClick()
+                                    Dim dg As DataGridView = CType(Member(main, "dgParts"), DataGridView)
+                                    dg.CurrentCell = dg.Rows(0).Cells("PartName")
+                                    Dim menu As ContextMenuStrip = CType(Member(main, "cmnuDgParts"), ContextMenuStrip)
+                                    menu.Show(dg, New Point(10, 10))
+                                    CType(Member(main, "cmnuDgParts_CutSinglePart"), ToolStripItem).PerformClick()
+                                    menu.Close()
+                                    Dim eng As New SelleNex.frmLSPEngine With {.bIsTouchAndCut = True, .sPartGUID = CStr(dg.Rows(0).Cells("PartGUID").Value), .sJobGUID = mJobs(0)}
+                                    RunEngine(eng, prn, Nothing)
+                                End Sub)
+            ' A new job names no post or DOIT file.
+            Assert.Equal({"Specified Post Processor Does Not Exist.  Setting Primary Post Processor to blank.", "Specified DOIT File does not exist.", LockMessage}, texts)
+        Finally
+            SaveSetting("Mac2Code", "Paths", "LastSelectedPartPath", oldPath)
+            File.Delete("C:\parts\Shelf" & mTag & ".dxf")
+        End Try
+        Assert.Equal({"C:\parts\Shelf" & mTag & ".dxf"}, prn)
+        Dim folder As String = Root & "Automation\GCode\" & job & "_Shelf" & mTag
+        Assert.True(File.Exists(folder & "\" & job & ".nc"), folder)
     End Sub
 
     <Fact>
