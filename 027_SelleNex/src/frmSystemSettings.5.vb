@@ -1,4 +1,4 @@
-' The settings window's browse buttons, layer lists, preview switch, assembly-folder drop-down and
+' The settings window's browse buttons, layer lists, assembly-folder drop-down and
 ' default dynamic variables.
 Partial Public Class frmSystemSettings
     Inherits System.Windows.Forms.Form
@@ -69,11 +69,6 @@ Partial Public Class frmSystemSettings
         txtFolder.Tag = e.Node.Tag
         bShowTree = False
         TreeView1.Visible = False
-    End Sub
-
-    Private Sub chkPreviewOff_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPreviewOff.CheckedChanged
-        My.Settings.PreviewOff = chkPreviewOff.Checked
-        My.Settings.Save()
     End Sub
 
 #End Region

@@ -80,6 +80,31 @@ Public Class SystemSettingsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PreviewOffIsStoredByOkAndLeftAsItWasByCancel()
+        Dim settings As Configuration.ApplicationSettingsBase = CType(Member(Asm.GetType("SelleNex.My.MySettings"), "Default"), Configuration.ApplicationSettingsBase)
+        Dim was As Boolean = CBool(settings("PreviewOff")), stored As New List(Of Boolean)
+        Try
+            Dim texts = RunMain(Sub(main)
+                                    For Each button As String In {"btnCancel", "btnOK"}
+                                        AnswerDialog("frmSystemSettings", Sub(f)
+                                                                              CType(Member(f, "chkPreviewOff"), CheckBox).Checked = Not was
+                                                                              CType(Member(f, button), Button).PerformClick()
+                                                                          End Sub)
+                                        CType(Member(main, "mnuFile_RSelteviaSettings"), ToolStripMenuItem).PerformClick()
+                                        ' What the next start reads.
+                                        settings.Reload()
+                                        stored.Add(CBool(settings("PreviewOff")))
+                                    Next
+                                End Sub)
+            Assert.Empty(texts)
+            Assert.Equal({was, Not was}, stored)
+        Finally
+            settings("PreviewOff") = was
+            settings.Save()
+        End Try
+    End Sub
+
     ' What a user does in the window: reads what it loaded, picks the knowledge folder, chooses
     ' Spanish, adds three outside layers (the last moved up, the first deleted), two exclude
     ' layers (the first deleted) and a default dynamic variable, then OK.
