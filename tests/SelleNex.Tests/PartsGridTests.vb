@@ -99,12 +99,7 @@ Public Class PartsGridTests
 
     <Fact>
     Public Sub UsePrimaryBoxesAndTheSecondaryPostStayWithTheJob()
-        Dim knowledge As String = Query("SELECT KnwDwgDir FROM SystemDefaults")(0), posts As String = Query("SELECT RcimLoc FROM SystemDefaults")(0) & "\ncpost"
-        Directory.CreateDirectory(posts)
-        For Each f As String In {knowledge & "\K1" & mTag & ".dwg", knowledge & "\K2" & mTag & ".dwg", posts & "\P1" & mTag & ".$PP", posts & "\P2" & mTag & ".$PP"}
-            File.WriteAllText(f, "")
-            mFiles.Add(f)
-        Next
+        MakeKnowledgeAndPosts()
         Dim job As String = AddJob("A" & mTag)
         ' B uses the primary drawing and post: switching from B to A must not carry B's ticks into A.
         Exec("UPDATE JobRecord SET PrimaryDrawing = @h, SecondaryDrawing = @h, UsePrimaryKnowDrawing = 1, PrimaryPost = @i, SecondaryPost = @i, UsePrimaryPost = 1 WHERE JobGUID = @g", AddJob("B" & mTag), "K2" & mTag & ".dwg", "P2" & mTag & ".$PP")
@@ -131,12 +126,7 @@ Public Class PartsGridTests
 
     <Fact>
     Public Sub AJobThatUsesThePrimaryDoesNotTakeThePreviousJobsPrimaryAsItsSecondary()
-        Dim knowledge As String = Query("SELECT KnwDwgDir FROM SystemDefaults")(0), posts As String = Query("SELECT RcimLoc FROM SystemDefaults")(0) & "\ncpost"
-        Directory.CreateDirectory(posts)
-        For Each f As String In {knowledge & "\K1" & mTag & ".dwg", knowledge & "\K2" & mTag & ".dwg", posts & "\P1" & mTag & ".$PP", posts & "\P2" & mTag & ".$PP"}
-            File.WriteAllText(f, "")
-            mFiles.Add(f)
-        Next
+        MakeKnowledgeAndPosts()
         ' A has both boxes unticked and its own secondary; B (the job defaults) both ticked and nothing chosen.
         Exec("UPDATE JobRecord SET PrimaryDrawing = @h, SecondaryDrawing = @i, UsePrimaryKnowDrawing = 0, PrimaryPost = @j, SecondaryPost = @k, UsePrimaryPost = 0 WHERE JobGUID = @g",
              AddJob("A" & mTag), "K1" & mTag & ".dwg", "K2" & mTag & ".dwg", "P1" & mTag & ".$PP", "P2" & mTag & ".$PP")
@@ -164,6 +154,16 @@ Public Class PartsGridTests
                             End Sub)
         Assert.Empty(texts)
         Assert.Equal("frmMainExpert=True,frmMaterials=True", opened)
+    End Sub
+
+    ' The knowledge drawings K1, K2 and the posts P1, P2 (this test's tag) where the job combos list them.
+    Private Sub MakeKnowledgeAndPosts()
+        Dim knowledge As String = Query("SELECT KnwDwgDir FROM SystemDefaults")(0), posts As String = Query("SELECT RcimLoc FROM SystemDefaults")(0) & "\ncpost"
+        Directory.CreateDirectory(posts)
+        For Each f As String In {knowledge & "\K1" & mTag & ".dwg", knowledge & "\K2" & mTag & ".dwg", posts & "\P1" & mTag & ".$PP", posts & "\P2" & mTag & ".$PP"}
+            File.WriteAllText(f, "")
+            mFiles.Add(f)
+        Next
     End Sub
 
     ' Opens the main window as Sub Main does behind the gate (part previews off), opens this
