@@ -120,7 +120,7 @@ Partial Public Class frmUnpack
         If e.ColumnIndex <> 4 OrElse e.RowIndex < 0 OrElse Not bXMLFormat Then Exit Sub
         If dgPAG.Rows(e.RowIndex).Tag Is Nothing Then Exit Sub
         For Each row As DataRow In dtPackingList(CInt(dgPAG.Rows(e.RowIndex).Tag)).Select("ID = " & CInt(dgPAG(5, e.RowIndex).Value))
-            row("Extract") = objCommonSettings.CheckBooleanNull(dgPAG(4, e.RowIndex).Value)
+            row("Extract") = CBool(dgPAG(4, e.RowIndex).Value)
         Next
     End Sub
 

@@ -335,6 +335,42 @@ Public Class PackAndGoTests
     End Sub
 
     <Fact>
+    Public Sub SelectAllOnAMultiJobPackageUnpacksTheFirstJobWhole()
+        Dim src As New alraLio.clsData()
+        Dim first As JobRecord = MakeJob(src, t & "A")
+        Dim pine As PartRecord = NewPart(src, first, 3, NewMaterial(src, "Pine " & t, "P" & t), "Pine " & t, "0")
+        pine.KnowDrawPrim = "K" & t & "A3.dwg"
+        src.SaveChanges("test")
+        File.WriteAllText(CStr(pine.PartName), "part 3") : File.WriteAllText(Know & CStr(pine.KnowDrawPrim), "knowledge 3")
+        Dim outer As New rcZip.ZipFile(PagDir & "pag_" & t & ".pag", True, False)
+        For Each job As JobRecord In {first, MakeJob(src, t & "B")}
+            outer.Add(Pack(src, job, PagDir & CStr(job.JobName) & "_" & CStr(job.JobGUID) & ".pag"), False)
+        Next
+        outer.Close()
+        src.CloseConn()
+        InEmptyDatabase(Sub()
+                            Dim m As New alraLio.clsData()   ' the target has the oak but not the pine
+                            NewMaterial(m, "Oak " & t & "A", "O" & t & "A")
+                            m.CloseConn()
+                            StartWizard(PagDir & "pag_" & t & ".pag", Sub(f)
+                                                                          DirectCast(f.Controls("btnSelectAll"), Button).PerformClick()
+                                                                          DirectCast(f.Controls("btnUnpack"), Button).PerformClick()
+                                                                      End Sub)
+                            Dim r As New alraLio.clsData()
+                            Dim top As FolderStructure = r.FolderStructure_Function_GetAllSubordinateTo("").Single(Function(f) f.FolderName & "" = "PAG_" & t)
+                            Dim job As JobRecord = r.Job_Function_GetAllJobRecordsByFolderGUID(CStr(top.FolderGUID)).Single(Function(j) j.JobName & "" = "J" & t & "A")
+                            Dim parts As PartRecord_List = r.PartRecord_Function_GetAllPartsByJobGUID_InCartKeyOrder(CStr(job.JobGUID), "PartNum")
+                            Assert.Equal({"Side 1|Oak " & t & "A", "Side 2|Oak " & t & "A", "Side 3|Pine " & t}, parts.Select(Function(p) p.Description & "|" & p.PartMaterial).ToArray)
+                            Assert.True(r.Material_Function_GetEntity_Using_MatCode("P" & t).ReturnStatus)
+                            Assert.Equal({"EDGE" & t & "A"}, r.TagVar_Functions_GetTaggedVarsByPart(parts(0).PartGUID).Select(Function(v) CStr(v.VarName)).ToArray)
+                            r.Job_Function_GetJobRecordAndAllChildRecords(CStr(job.JobGUID), False)
+                            Assert.Equal({"W" & t & "A=12"}, r.Entity_List_DynamicVariables.Select(Function(v) v.DynVarName & "=" & v.VarValue).ToArray)
+                            r.CloseConn()
+                            Assert.Equal("part 3", File.ReadAllText("C:\parts\J" & t & "A_3.dxf"))
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ExtractChoicesAreKeptInTheRegistryForTheNextPackage()
         Dim src As New alraLio.clsData()
         Dim pag As String = Pack(src, MakeJob(src, t), PagDir & "J" & t & ".pag")
