@@ -1,4 +1,4 @@
-' Runs the program's own code on a UI thread the way a user meets it (shared by the 027 tests).
+' Runs the program's own code on a UI thread the way a user meets it (shared by the 027 tests and linked into rcIWCommaDel.Tests).
 Imports System.Data.SqlClient
 Imports System.Reflection
 Imports System.Threading
