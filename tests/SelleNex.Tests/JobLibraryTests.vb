@@ -97,12 +97,7 @@ Public Class JobLibraryTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each g As String In mJobs
-            Exec("DELETE FROM TagVars WHERE PartGUID IN (SELECT PartGUID FROM PartRecord WHERE JobGUID = @g)", g)
-            For Each t As String In {"PartRecord", "DynVars", "LogEntry", "JobRecord"}
-                Exec("DELETE FROM " & t & " WHERE JobGUID = @g", g)
-            Next
-        Next
+        DeleteJobs(mJobs)
         For Each g As String In mFolders
             Exec("DELETE FROM FolderStructure WHERE FolderGUID = @g", g)
         Next

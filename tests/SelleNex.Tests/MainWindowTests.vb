@@ -4,22 +4,18 @@ Imports Xunit
 
 <Collection("sql")>
 Public Class MainWindowTests
-    Private Const AutomationDb As String = "data source=.\RCIMSQLDATA2012;initial catalog=Automation;user id=sa;password=<sa_password>"
 
     <Fact>
     Public Sub MainWindowShowsTheJobLibraryAndSavesItsLayout()
         Dim folder As String = "Folder" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Dim folderGUID As String = Guid.NewGuid.ToString
         Dim jobGUIDs As String() = {Guid.NewGuid.ToString, Guid.NewGuid.ToString}
-        Using cn As New SqlConnection(AutomationDb)
-            cn.Open()
-            Exec(cn, "INSERT INTO FolderStructure (FolderGUID, FolderName, FolderDesc, CreateDate, SubordinateTo, [Level]) VALUES (@g, @n, '', GETDATE(), '', 1)", "@g", folderGUID, "@n", folder)
-            Exec(cn, "INSERT INTO JobRecord (JobGUID, FolderGUID, JobName, DateCreated, DateUpdated) VALUES (@g, @f, @n, GETDATE(), GETDATE())", "@g", jobGUIDs(0), "@f", "", "@n", folder & "_Top")
-            Exec(cn, "INSERT INTO JobRecord (JobGUID, FolderGUID, JobName, DateCreated, DateUpdated) VALUES (@g, @f, @n, GETDATE(), GETDATE())", "@g", jobGUIDs(1), "@f", folderGUID, "@n", folder & "_Inner")
-            If CInt(New SqlCommand("SELECT COUNT(*) FROM LabelCaptions", cn).ExecuteScalar()) = 0 Then
-                Exec(cn, "INSERT INTO LabelCaptions (PartDesc, JobInfo1, JobInfo2, JobInfo3, JobInfo4, JobInfo5, JobInfo6, JobInfo7, JobInfo8) VALUES ('Part Desc', 'Info 1', 'Info 2', 'Info 3', 'Info 4', 'Info 5', 'Info 6', 'Info 7', 'Info 8')")
-            End If
-        End Using
+        Exec("INSERT INTO FolderStructure (FolderGUID, FolderName, FolderDesc, CreateDate, SubordinateTo, [Level]) VALUES (@g, @h, '', GETDATE(), '', 1)", folderGUID, folder)
+        Exec("INSERT INTO JobRecord (JobGUID, FolderGUID, JobName, DateCreated, DateUpdated) VALUES (@g, @h, @i, GETDATE(), GETDATE())", jobGUIDs(0), "", folder & "_Top")
+        Exec("INSERT INTO JobRecord (JobGUID, FolderGUID, JobName, DateCreated, DateUpdated) VALUES (@g, @h, @i, GETDATE(), GETDATE())", jobGUIDs(1), folderGUID, folder & "_Inner")
+        If CInt(Query("SELECT COUNT(*) FROM LabelCaptions")(0)) = 0 Then
+            Exec("INSERT INTO LabelCaptions (PartDesc, JobInfo1, JobInfo2, JobInfo3, JobInfo4, JobInfo5, JobInfo6, JobInfo7, JobInfo8) VALUES ('Part Desc', 'Info 1', 'Info 2', 'Info 3', 'Info 4', 'Info 5', 'Info 6', 'Info 7', 'Info 8')")
+        End If
         Dim oldOrder As String = GetSetting("Mac2Code", "Buttons", "Order", "1")
         Dim topLevel As New List(Of String), inFolder As New List(Of String)
         Dim path As String = ""
@@ -70,20 +66,8 @@ Public Class MainWindowTests
             Assert.StartsWith("tsbRunJob,tsbNewFolder,", GetSetting("Mac2Code", "Buttons", "Order", ""))
         Finally
             SaveSetting("Mac2Code", "Buttons", "Order", oldOrder)
-            Using cn As New SqlConnection(AutomationDb)
-                cn.Open()
-                Exec(cn, "DELETE FROM JobRecord WHERE JobGUID IN (@a, @b)", "@a", jobGUIDs(0), "@b", jobGUIDs(1))
-                Exec(cn, "DELETE FROM FolderStructure WHERE FolderGUID = @g", "@g", folderGUID)
-            End Using
+            Exec("DELETE FROM JobRecord WHERE JobGUID IN (@g, @h)", jobGUIDs(0), jobGUIDs(1))
+            Exec("DELETE FROM FolderStructure WHERE FolderGUID = @g", folderGUID)
         End Try
-    End Sub
-
-    Private Shared Sub Exec(ByVal cn As SqlConnection, ByVal sql As String, ByVal ParamArray nameValues() As String)
-        Using cmd As New SqlCommand(sql, cn)
-            For i As Integer = 0 To nameValues.Length - 1 Step 2
-                cmd.Parameters.AddWithValue(nameValues(i), nameValues(i + 1))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
     End Sub
 End Class

@@ -5,7 +5,6 @@ Imports Xunit
 
 <Collection("sql")>
 Public Class MaterialsAndScanTests
-    Private Const AutomationDb As String = "data source=.\RCIMSQLDATA2012;initial catalog=Automation;user id=sa;password=<sa_password>"
 
     ' Opens the main window as the program does and runs the user's steps once it is shown.
     Private Shared Function InMainWindow(ByVal steps As Action(Of Form, Object)) As List(Of String)
@@ -128,9 +127,7 @@ Public Class MaterialsAndScanTests
             File.Delete(dwgDir & "\Door" & tag & ".dwg")
             File.Delete(dwgDir & "\Shelf" & tag & ".dwg")
             If jobName <> "" Then Directory.Delete(gcodeDir & "\" & jobName, True)
-            For Each sTable As String In {"PartRecord", "DynVars", "JobRecord"}
-                Scalar("DELETE FROM " & sTable & " WHERE JobGUID = @g", "@g", jobGUID)
-            Next
+            DeleteJobs({jobGUID})
             Scalar("DELETE FROM Materials WHERE MatCode = @c", "@c", "S" & tag)
         End Try
     End Sub

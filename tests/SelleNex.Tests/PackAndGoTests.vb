@@ -10,7 +10,6 @@ Imports Xunit
 Public Class PackAndGoTests
     Implements IDisposable
 
-    Private Const AutomationDb As String = "data source=.\RCIMSQLDATA2012;initial catalog=Automation;user id=sa;password=<sa_password>"
     Private Const Bin As String = "C:\Router-SELTEVIA\Automation\bin\"
     Private Const PagDir As String = "C:\Router-SELTEVIA\Automation\PackAndGo\"
     Private Const Know As String = "C:\Router-SELTEVIA\Automation\Knowledge\"
@@ -31,16 +30,8 @@ Public Class PackAndGoTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Using cn As New SqlConnection(AutomationDb)
-            cn.Open()
-            For Each g As String In JobGUID.Values
-                Exec(cn, "DELETE FROM TagVars WHERE PartGUID IN (SELECT PartGUID FROM PartRecord WHERE JobGUID = @p0)", g)
-                For Each table As String In {"PartRecord", "DynVars", "JobRecord"}
-                    Exec(cn, "DELETE FROM " & table & " WHERE JobGUID = @p0", g)
-                Next
-            Next
-            Exec(cn, "DELETE FROM Materials WHERE MatCode IN (@p0, @p1)", "M" & A, "M" & B)
-        End Using
+        DeleteJobs(JobGUID.Values)
+        Exec("DELETE FROM Materials WHERE MatCode IN (@g, @h)", "M" & A, "M" & B)
         For Each f As String In Directory.GetFiles("C:\parts", "*" & t & "*").Concat(Directory.GetFiles(Know, "*" & t & "*")).Concat(Directory.GetFiles(PagDir, "*.pag").Except(PagsBefore))
             File.Delete(f)
         Next
@@ -206,15 +197,6 @@ Public Class PackAndGoTests
                 SqlFixture.Exec(cn, "DROP DATABASE [" & db & "]")
             End Using
         End Try
-    End Sub
-
-    Private Shared Sub Exec(ByVal cn As SqlConnection, ByVal sql As String, ByVal ParamArray values() As String)
-        Using cmd As New SqlCommand(sql, cn)
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
     End Sub
 
     ''' <summary>The rows of a query, comma-joined, each with its columns joined by |.</summary>

@@ -4,22 +4,18 @@ Imports Xunit
 
 <Collection("sql")>
 Public Class PartPropertiesTests
-    Private Const AutomationDb As String = "data source=.\RCIMSQLDATA2012;initial catalog=Automation;user id=sa;password=<sa_password>"
 
     <Fact>
     Public Sub PartPropertiesLoadThePartAndSaveEveryChange()
         Dim jobGUID As String = Guid.NewGuid.ToString, partGUID As String = Guid.NewGuid.ToString
         Dim matCode As String = "M" & Guid.NewGuid.ToString("N").Substring(0, 8)
-        Using cn As New SqlConnection(AutomationDb)
-            cn.Open()
-            Exec(cn, "INSERT INTO Materials (MatDesc, MatCode) VALUES (@c, @c)", "@c", matCode)
-            Dim matId As String = CStr(New SqlCommand("SELECT MaterialID FROM Materials WHERE MatCode = '" & matCode & "'", cn).ExecuteScalar())
-            Exec(cn, "INSERT INTO JobRecord (JobGUID, FolderGUID, JobName, DateCreated, DateUpdated, DefaultQty, PrimaryDrawing, SecondaryDrawing, DOITFile, PrimaryPost, SecondaryPost, UsePrimaryKnowDrawing, UsePrimaryPost) VALUES (@g, '', 'Kitchen', GETDATE(), GETDATE(), 2, 'Front.dwg', 'Back.dwg', 'Cab.doit', 'Mill3.pst', 'Mill5.pst', 0, 0)", "@g", jobGUID)
-            ' A DWG part as the main window adds one (Data.AddPart), coded as a single part with its own secondary post.
-            Exec(cn, "INSERT INTO PartRecord (PartGUID, JobGUID, PartName, MaterialID, XDim, YDim, ZDim, Qty, Description, IgnorePanel, Backside, ManualOrgin, ShapeDone, PartType, DOITFilePrimary, DOITFileSEcondary, KnowDrawPrim, KnowDrawSec, PostPrim, PostSec, RotatePart, RotateAngle, PartNum, StartPointLong, InheritLabelData, InheritPrimDOIT, InheritPrimKnow, InheritPrimPost, InheritSecDOIT, InheritSecKnow, InheritSecPost, NestPartRotation, FillerQty, Mirror, MirrorType) " &
-                 "VALUES (@g, @j, 'C:\Work\Door.dwg', @m, '', '', '', '2', '', 0, '2', '', 0, 'DWG', 'Cab.doit', 'Cab.doit', 'Front.dwg', 'Back.dwg', 'Mill3.pst', 'Mill3.pst', 0, 90, 1, 0, 0, 1, 1, 1, 1, 1, 0, 'Same as Material', 0, 0, '0')",
-                 "@g", partGUID, "@j", jobGUID, "@m", matId)
-        End Using
+        Exec("INSERT INTO Materials (MatDesc, MatCode) VALUES (@g, @g)", matCode)
+        Dim matId As String = Query("SELECT MaterialID FROM Materials WHERE MatCode = @g", matCode)(0)
+        Exec("INSERT INTO JobRecord (JobGUID, FolderGUID, JobName, DateCreated, DateUpdated, DefaultQty, PrimaryDrawing, SecondaryDrawing, DOITFile, PrimaryPost, SecondaryPost, UsePrimaryKnowDrawing, UsePrimaryPost) VALUES (@g, '', 'Kitchen', GETDATE(), GETDATE(), 2, 'Front.dwg', 'Back.dwg', 'Cab.doit', 'Mill3.pst', 'Mill5.pst', 0, 0)", jobGUID)
+        ' A DWG part as the main window adds one (Data.AddPart), coded as a single part with its own secondary post.
+        Exec("INSERT INTO PartRecord (PartGUID, JobGUID, PartName, MaterialID, XDim, YDim, ZDim, Qty, Description, IgnorePanel, Backside, ManualOrgin, ShapeDone, PartType, DOITFilePrimary, DOITFileSEcondary, KnowDrawPrim, KnowDrawSec, PostPrim, PostSec, RotatePart, RotateAngle, PartNum, StartPointLong, InheritLabelData, InheritPrimDOIT, InheritPrimKnow, InheritPrimPost, InheritSecDOIT, InheritSecKnow, InheritSecPost, NestPartRotation, FillerQty, Mirror, MirrorType) " &
+             "VALUES (@g, @h, 'C:\Work\Door.dwg', @i, '', '', '', '2', '', 0, '2', '', 0, 'DWG', 'Cab.doit', 'Cab.doit', 'Front.dwg', 'Back.dwg', 'Mill3.pst', 'Mill3.pst', 0, 90, 1, 0, 0, 1, 1, 1, 1, 1, 0, 'Same as Material', 0, 0, '0')",
+             partGUID, jobGUID, matId)
         Dim loaded As String = "", maxQty As String = ""
         Try
             Dim texts = RunWithDialogs(
@@ -71,21 +67,9 @@ Public Class PartPropertiesTests
                 End Using
             End Using
         Finally
-            Using cn As New SqlConnection(AutomationDb)
-                cn.Open()
-                Exec(cn, "DELETE FROM PartRecord WHERE JobGUID = @g", "@g", jobGUID)
-                Exec(cn, "DELETE FROM JobRecord WHERE JobGUID = @g", "@g", jobGUID)
-                Exec(cn, "DELETE FROM Materials WHERE MatCode = @c", "@c", matCode)
-            End Using
+            Exec("DELETE FROM PartRecord WHERE JobGUID = @g", jobGUID)
+            Exec("DELETE FROM JobRecord WHERE JobGUID = @g", jobGUID)
+            Exec("DELETE FROM Materials WHERE MatCode = @g", matCode)
         End Try
-    End Sub
-
-    Private Shared Sub Exec(ByVal cn As SqlConnection, ByVal sql As String, ByVal ParamArray nameValues() As String)
-        Using cmd As New SqlCommand(sql, cn)
-            For i As Integer = 0 To nameValues.Length - 1 Step 2
-                cmd.Parameters.AddWithValue(nameValues(i), nameValues(i + 1))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
     End Sub
 End Class

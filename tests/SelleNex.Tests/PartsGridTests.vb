@@ -266,12 +266,7 @@ Public Class PartsGridTests
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each g As String In mJobs
-            Exec("DELETE FROM TagVars WHERE PartGUID IN (SELECT PartGUID FROM PartRecord WHERE JobGUID = @g)", g)
-            For Each t As String In {"PartRecord", "DynVars", "LogEntry", "JobRecord"}
-                Exec("DELETE FROM " & t & " WHERE JobGUID = @g", g)
-            Next
-        Next
+        DeleteJobs(mJobs)
         Exec("DELETE FROM FolderStructure WHERE FolderGUID = @g", mFolder)
         For Each m As String In mMaterials
             Exec("DELETE FROM Materials WHERE MatDesc = @g", m)

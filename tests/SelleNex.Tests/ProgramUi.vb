@@ -83,6 +83,16 @@ Friend Module ProgramUi
 
     Friend Const AutomationDb As String = "data source=.\RCIMSQLDATA2012;initial catalog=Automation;user id=sa;password=<sa_password>"
 
+    ' Deletes these jobs with their parts, tagged and dynamic variables and log entries.
+    Friend Sub DeleteJobs(ByVal jobs As IEnumerable(Of String))
+        For Each g As String In jobs
+            Exec("DELETE FROM TagVars WHERE PartGUID IN (SELECT PartGUID FROM PartRecord WHERE JobGUID = @g)", g)
+            For Each t As String In {"PartRecord", "DynVars", "LogEntry", "JobRecord"}
+                Exec("DELETE FROM " & t & " WHERE JobGUID = @g", g)
+            Next
+        Next
+    End Sub
+
     ' Runs sql on the Automation database with the values as @g, @h, @i.
     Friend Sub Exec(ByVal sql As String, ByVal ParamArray values() As String)
         Using cn As New SqlConnection(AutomationDb), cmd As New SqlCommand(sql, cn)

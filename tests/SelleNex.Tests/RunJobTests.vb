@@ -301,10 +301,9 @@ Public Class RunJobTests
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each g As String In mJobs
             Exec("DELETE FROM BatchedJobs WHERE BatchGUID IN (SELECT BatchGUID FROM BatchList WHERE JobGUID = @g)", g)
-            For Each t As String In {"BatchList", "PartRecord", "DynVars", "LogEntry", "JobRecord"}
-                Exec("DELETE FROM " & t & " WHERE JobGUID = @g", g)
-            Next
+            Exec("DELETE FROM BatchList WHERE JobGUID = @g", g)
         Next
+        DeleteJobs(mJobs)
         Exec("DELETE FROM Materials WHERE MatCode LIKE @g", "%" & mTag)
         For Each d As String In Directory.GetDirectories(Root & "Automation\GCode").Where(Function(x) x.Contains(mTag))
             Directory.Delete(d, True)

@@ -6,7 +6,6 @@ Imports Xunit
 
 <Collection("sql")>
 Public Class SystemSettingsTests
-    Private Const AutomationDb As String = "data source=.\RCIMSQLDATA2012;initial catalog=Automation;user id=sa;password=<sa_password>"
     Private Const NonPub As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
     <Fact>
