@@ -140,31 +140,12 @@ Public Class JobLibraryTests
     ' A job made from the job defaults row (as New Job makes one) with an existing post and DOIT
     ' file, its parts (each with one tagged variable), one dynamic variable and one log entry.
     Private Function AddJob(ByVal name As String, ByVal folder As String, ByVal qty As Integer, ByVal ParamArray parts() As String) As String
-        Dim g As String = Guid.NewGuid.ToString
+        Dim places As New DataTable
+        Call New SqlDataAdapter("SELECT RcimLoc, DOITFileDir FROM SystemDefaults", AutomationDb).Fill(places)
+        File.WriteAllText(places.Rows(0)(0) & "\ncpost\T14.pst", "")
+        File.WriteAllText(places.Rows(0)(1) & "\T14.doit", "")
+        Dim g As String = InsertDefaultJob(name, folder, "PrimaryPost", "T14.pst", "SecondaryPost", "T14.pst", "DOITFile", "T14.doit", "DefaultQty", qty)
         mJobs.Add(g)
-        Using cn As New SqlConnection(AutomationDb)
-            cn.Open()
-            Dim defaults As New DataTable, jobs As New DataTable, places As New DataTable
-            Call New SqlDataAdapter("SELECT * FROM JobDefaults", cn).Fill(defaults)
-            Call New SqlDataAdapter("SELECT * FROM JobRecord WHERE JobGUID = ''", cn).Fill(jobs)
-            Call New SqlDataAdapter("SELECT RcimLoc, DOITFileDir FROM SystemDefaults", cn).Fill(places)
-            File.WriteAllText(places.Rows(0)(0) & "\ncpost\T14.pst", "")
-            File.WriteAllText(places.Rows(0)(1) & "\T14.doit", "")
-            Dim cols = defaults.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).Where(Function(c) jobs.Columns.Contains(c) AndAlso c <> "JobGUID" AndAlso c <> "JobName").ToList()
-            Using cmd As New SqlCommand("INSERT INTO JobRecord (JobGUID, JobName, FolderGUID, DateCreated, DateUpdated, DefaultACADPrinter, [" & String.Join("], [", cols) & "]) VALUES (@JobGUID, @JobName, @FolderGUID, GETDATE(), GETDATE(), '', @" & String.Join(", @", cols) & ")", cn)
-                For Each c As String In cols
-                    cmd.Parameters.AddWithValue("@" & c, defaults.Rows(0)(c))
-                Next
-                cmd.Parameters("@PrimaryPost").Value = "T14.pst"
-                cmd.Parameters("@SecondaryPost").Value = "T14.pst"
-                cmd.Parameters("@DOITFile").Value = "T14.doit"
-                cmd.Parameters("@DefaultQty").Value = qty
-                cmd.Parameters.AddWithValue("@JobGUID", g)
-                cmd.Parameters.AddWithValue("@JobName", name)
-                cmd.Parameters.AddWithValue("@FolderGUID", folder)
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
         For n As Integer = 1 To parts.Length
             Dim p As String = Guid.NewGuid.ToString
             Exec("INSERT INTO PartRecord (PartGUID, JobGUID, PartName, PartNum, Qty, InheritPrimDOIT, InheritSecDOIT) VALUES (@g, @h, @i, " & n & ", '1', 0, 0)", p, g, "C:\Temp\" & parts(n - 1))

@@ -1,5 +1,4 @@
 ' Behind the gate: the parts grid and the job settings of the main window (issue 15), on jobs made in the database.
-Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Reflection
 Imports Xunit
@@ -238,24 +237,8 @@ Public Class PartsGridTests
     ' (files; an SCN's tagged variable named after it) numbered in order.
     Private Function AddJob(ByVal name As String, ByVal ParamArray parts() As String) As String
         If mJobs.Count = 0 Then Exec("INSERT INTO FolderStructure (FolderGUID, FolderName, FolderDesc, CreateDate, SubordinateTo, [Level]) VALUES (@g, @h, '', GETDATE(), '', 1)", mFolder, "F" & mTag)
-        Dim g As String = Guid.NewGuid.ToString
+        Dim g As String = InsertDefaultJob(name, mFolder)
         mJobs.Add(g)
-        Using cn As New SqlConnection(AutomationDb)
-            cn.Open()
-            Dim defaults As New DataTable, jobs As New DataTable
-            Call New SqlDataAdapter("SELECT * FROM JobDefaults", cn).Fill(defaults)
-            Call New SqlDataAdapter("SELECT * FROM JobRecord WHERE JobGUID = ''", cn).Fill(jobs)
-            Dim cols = defaults.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).Where(Function(c) jobs.Columns.Contains(c) AndAlso c <> "JobGUID" AndAlso c <> "JobName").ToList()
-            Using cmd As New SqlCommand("INSERT INTO JobRecord (JobGUID, JobName, FolderGUID, DateCreated, DateUpdated, DefaultACADPrinter, [" & String.Join("], [", cols) & "]) VALUES (@JobGUID, @JobName, @FolderGUID, GETDATE(), GETDATE(), '', @" & String.Join(", @", cols) & ")", cn)
-                For Each c As String In cols
-                    cmd.Parameters.AddWithValue("@" & c, defaults.Rows(0)(c))
-                Next
-                cmd.Parameters.AddWithValue("@JobGUID", g)
-                cmd.Parameters.AddWithValue("@JobName", name)
-                cmd.Parameters.AddWithValue("@FolderGUID", mFolder)
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
         For n As Integer = 1 To parts.Length
             Dim p As String = Guid.NewGuid.ToString
             Dim file As String = IIf(parts(n - 1).Contains("\"), parts(n - 1), "C:\Temp\" & parts(n - 1))

@@ -83,6 +83,32 @@ Friend Module ProgramUi
 
     Friend Const AutomationDb As String = "data source=.\RCIMSQLDATA2012;initial catalog=Automation;user id=sa;password=<sa_password>"
 
+    ' Adds a job under folder as New Job makes one (from the JobDefaults row), with the settings
+    ' given as column, value pairs; returns its GUID.
+    Friend Function InsertDefaultJob(ByVal name As String, ByVal folder As String, ByVal ParamArray settings() As Object) As String
+        Dim g As String = Guid.NewGuid.ToString
+        Using cn As New SqlConnection(AutomationDb)
+            cn.Open()
+            Dim defaults As New DataTable, jobs As New DataTable
+            Call New SqlDataAdapter("SELECT * FROM JobDefaults", cn).Fill(defaults)
+            Call New SqlDataAdapter("SELECT * FROM JobRecord WHERE JobGUID = ''", cn).Fill(jobs)
+            Dim cols = defaults.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).Where(Function(c) jobs.Columns.Contains(c) AndAlso c <> "JobGUID" AndAlso c <> "JobName").ToList()
+            Using cmd As New SqlCommand("INSERT INTO JobRecord (JobGUID, JobName, FolderGUID, DateCreated, DateUpdated, DefaultACADPrinter, [" & String.Join("], [", cols) & "]) VALUES (@JobGUID, @JobName, @FolderGUID, GETDATE(), GETDATE(), '', @" & String.Join(", @", cols) & ")", cn)
+                For Each c As String In cols
+                    cmd.Parameters.AddWithValue("@" & c, defaults.Rows(0)(c))
+                Next
+                For i As Integer = 0 To settings.Length - 1 Step 2
+                    cmd.Parameters("@" & CStr(settings(i))).Value = settings(i + 1)
+                Next
+                cmd.Parameters.AddWithValue("@JobGUID", g)
+                cmd.Parameters.AddWithValue("@JobName", name)
+                cmd.Parameters.AddWithValue("@FolderGUID", folder)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Return g
+    End Function
+
     ' Deletes these jobs with their parts, tagged and dynamic variables and log entries.
     Friend Sub DeleteJobs(ByVal jobs As IEnumerable(Of String))
         For Each g As String In jobs
