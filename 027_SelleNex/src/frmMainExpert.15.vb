@@ -413,6 +413,7 @@ Partial Public Class frmMainExpert
 
     Private Sub cmnu_pag_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnu_pag.Click, mnuTools_PackAndGo.Click
         If lvJobs.SelectedItems.Count = 0 Then Exit Sub
+        If lvJobs.SelectedItems.Item(0).Text = ".." Then Exit Sub
         PackAndGo()
     End Sub
 

@@ -223,6 +223,8 @@ Partial Public Class frmMainExpert
             dr("SubordinateTo") = sParent
             dr("Level") = mintArrayIndex + 1
             Data.ds.Tables("FolderStructures").Rows.Add(dr)
+            ' A rename leaves the view filtered; cleared, the save also sees the new row.
+            Data.dvFolderStructures.RowFilter = ""
             Data.SaveFolderStructure()
 
             LoadlvJobsData(sParent, False)

@@ -6,12 +6,20 @@ Partial Public Class frmMainExpert
 
 #Region "Job selection"
 
-    ''' <summary>Selecting a job opens it; selecting a folder or ".." closes the open job.</summary>
+    ''' <summary>
+    ''' Selecting a job opens it; selecting a folder or ".." closes the open job. A deselection
+    ''' that leaves one item selected opens that item unless it is already open.
+    ''' </summary>
     Private Sub lvJobs_ItemSelectionChanged(ByVal sender As Object, ByVal e As ListViewItemSelectionChangedEventArgs) Handles lvJobs.ItemSelectionChanged
-        If Not e.IsSelected Then Exit Sub
+        Dim item As ListViewItem = e.Item
+        If Not e.IsSelected Then
+            If lvJobs.SelectedItems.Count <> 1 Then Exit Sub
+            item = lvJobs.SelectedItems.Item(0)
+            If If(item.SubItems(4).Text = "Job", item.SubItems(3).Text, "") = strJobGUID Then Exit Sub
+        End If
         Cursor.Current = Cursors.WaitCursor
-        If e.Item.SubItems(4).Text = "Job" Then
-            LoadJob(e.Item.SubItems(3).Text)
+        If item.SubItems(4).Text = "Job" Then
+            LoadJob(item.SubItems(3).Text)
         Else
             LoadJob("")
         End If

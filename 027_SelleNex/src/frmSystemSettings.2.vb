@@ -286,7 +286,6 @@ Partial Public Class frmSystemSettings
         ' Load finds the folder again through My.Settings.
         My.Settings.AssemblyImportfolder = txtFolder.Text
         My.Settings.AssemblyImportfolderGUID = If(txtFolder.Tag, "")
-        My.Settings.PreviewOff = chkPreviewOff.Checked
         My.Settings.Save()
 
         Cursor.Current = Cursors.Default

@@ -1,4 +1,4 @@
-' The settings window's browse buttons, layer lists, assembly-folder drop-down and
+' The settings window's browse buttons, layer lists, assembly-folder drop-down, preview-off box and
 ' default dynamic variables.
 Partial Public Class frmSystemSettings
     Inherits System.Windows.Forms.Form
@@ -69,6 +69,11 @@ Partial Public Class frmSystemSettings
         txtFolder.Tag = e.Node.Tag
         bShowTree = False
         TreeView1.Visible = False
+    End Sub
+
+    ''' <summary>The previews read the box at once; btnOK_Click's My.Settings.Save() stores it.</summary>
+    Private Sub chkPreviewOff_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPreviewOff.CheckedChanged
+        My.Settings.PreviewOff = chkPreviewOff.Checked
     End Sub
 
 #End Region

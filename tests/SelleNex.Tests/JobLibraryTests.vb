@@ -96,6 +96,42 @@ Public Class JobLibraryTests
         Assert.Equal({"False False", "True False"}, enabled)
     End Sub
 
+    <Fact>
+    Public Sub ASecondNewFolderMadeAfterNamingTheFirstIsSaved()
+        Dim top As String = AddFolder("New" & mTag, "")
+        Dim texts = RunMain(Sub(main)
+                                Choose(main, "New" & mTag, "cmnu_Open")
+                                For Each name As String In {"Alpha", "Beta"}
+                                    CType(Member(main, "tsbNewFolder"), ToolStripItem).PerformClick()
+                                    ' The name typed into the new entry, as the list hands it on when the edit ends.
+                                    Dim list As ListView = Lv(main)
+                                    GetType(ListView).GetMethod("OnAfterLabelEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {New LabelEditEventArgs(list.SelectedIndices(0), name)})
+                                Next
+                            End Sub)
+        mFolders.AddRange(Query("SELECT FolderGUID FROM FolderStructure WHERE SubordinateTo = @g", top))
+        Assert.Empty(texts)
+        Assert.Equal({"Alpha", "Beta"}, Query("SELECT FolderName FROM FolderStructure WHERE SubordinateTo = @g ORDER BY FolderName", top))
+    End Sub
+
+    <Fact>
+    Public Sub APlainClickOnAJobOfAMultiSelectionOpensThatJob()
+        Dim top As String = AddFolder("Multi" & mTag, "")
+        Dim jobA As String = AddJob("A" & mTag, top, 1, "PA1")
+        AddJob("B" & mTag, top, 1, "PB1")
+        Dim seen As String = ""
+        Dim texts = RunMain(Sub(main)
+                                Choose(main, "Multi" & mTag, "cmnu_Open")
+                                SelectItem(main, "A" & mTag)
+                                Dim itemB As ListViewItem = Lv(main).Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "B" & mTag)
+                                ' Ctrl+click on B, then a plain click on A, which deselects only B.
+                                itemB.Selected = True
+                                itemB.Selected = False
+                                seen = Member(main, "strJobGUID") & "|" & Cells(main, "dgParts", "PartName")
+                            End Sub)
+        Assert.Empty(texts)
+        Assert.Equal(jobA & "|PA1", seen)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         DeleteJobs(mJobs)
         For Each g As String In mFolders
