@@ -86,9 +86,13 @@ namespace lorviNor.pDesigner
             {
                 LabelLayoutTemplate layout = template.GetTemplate();
                 // The file name is built from layout.Name, so a template with an existing name
-                // overwrites that file.
+                // overwrites that file and takes its place in the list.
                 xmlSerializer.SerializeLabelLayoutTemplate("C:\\Router-SELTEVIA\\LabelTemplates\\Layouts\\" + layout.Name + ".xml", layout);
-                layoutList.Add(layout);
+                LabelLayoutTemplate existing = layoutList.FirstOrDefault(l => string.Equals(l.Name, layout.Name, StringComparison.OrdinalIgnoreCase));
+                if (existing != null)
+                    layoutList[layoutList.IndexOf(existing)] = layout;
+                else
+                    layoutList.Add(layout);
             }
 
             UpdatePreview();
@@ -103,6 +107,7 @@ namespace lorviNor.pDesigner
             }
 
             LabelLayoutTemplate currLayout = layoutList[layoutGridView.SelectedRows[0].Index];
+            string oldName = currLayout.Name;
 
             TemplateCreatorForm template = new TemplateCreatorForm(ref currLayout);
             template.ShowDialog();
@@ -113,6 +118,11 @@ namespace lorviNor.pDesigner
                 // Replacing the item in the bound list raises a change that the grid shows.
                 layoutList[layoutGridView.SelectedRows[0].Index] = layout;
                 xmlSerializer.SerializeLabelLayoutTemplate("C:\\Router-SELTEVIA\\LabelTemplates\\Layouts\\" + layout.Name + ".xml", layout);
+                if (!string.Equals(oldName, layout.Name, StringComparison.OrdinalIgnoreCase))
+                    File.Delete("C:\\Router-SELTEVIA\\LabelTemplates\\Layouts\\" + oldName + ".xml");
+                LabelLayoutTemplate overwritten = layoutList.FirstOrDefault(l => l != layout && string.Equals(l.Name, layout.Name, StringComparison.OrdinalIgnoreCase));
+                if (overwritten != null)
+                    layoutList.Remove(overwritten);
             }
 
             UpdatePreview();
