@@ -14,7 +14,7 @@ Public Class TemplateDesignerTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f In opened : f.Dispose() : Next
-        For Each name In {"T9 New", "T9 Edit", "T9 Delete", "T9 Grid"}
+        For Each name In {"T9 New", "T9 Edit", "T9 Delete", "T9 Grid", "T9 Renamed"}
             If File.Exists(LayoutDir & name & ".xml") Then File.Delete(LayoutDir & name & ".xml")
         Next
     End Sub
@@ -114,6 +114,42 @@ Public Class TemplateDesignerTests
         Assert.Equal(4.0F, saved.NumPanelsVertical)
         Assert.Equal(2.625F, saved.PanelSizeHorizontal)
         Assert.Equal(4.0F, RowOf(designer, "T9 Edit").Cells("numPanelsVerticalDataGridViewTextBoxColumn").Value)
+    End Sub
+
+    ' A layout's name is its file's name: one file and one row per name, through rename and reuse.
+    <Fact>
+    Public Sub EachLayoutNameHoldsOneFileAndOneRow()
+        serializer.SerializeLabelLayoutTemplate(LayoutDir & "T9 Edit.xml", Sample("T9 Edit", 2, 2))
+        serializer.SerializeLabelLayoutTemplate(LayoutDir & "T9 Delete.xml", Sample("T9 Delete", 1, 1))
+        Dim designer = Open()
+        Dim rename = Sub(name As String)
+                         SelectRow(designer, name)
+                         ClickWithDialog(designer, "EditButton",
+                             Sub(dlg)
+                                 Ctl(Of TextBox)(dlg, "nameTextBox").Text = "T9 Renamed"
+                                 Ctl(Of Button)(dlg, "okButton").PerformClick()
+                             End Sub)
+                     End Sub
+        Dim renamedRows = Function() Ctl(Of DataGridView)(designer, "layoutGridView").Rows.Cast(Of DataGridViewRow)().
+            Where(Function(r) CStr(r.Cells("nameDataGridViewTextBoxColumn").Value) = "T9 Renamed").ToList()
+
+        rename("T9 Edit")
+        Assert.False(File.Exists(LayoutDir & "T9 Edit.xml"))
+        Assert.True(File.Exists(LayoutDir & "T9 Renamed.xml"))
+
+        ClickWithDialog(designer, "newButton",
+            Sub(dlg)
+                Ctl(Of TextBox)(dlg, "nameTextBox").Text = "T9 Renamed"
+                SetNumber(dlg, "rowsUpDown", 5)
+                Ctl(Of Button)(dlg, "okButton").PerformClick()
+            End Sub)
+        Assert.Single(renamedRows())
+        Assert.Equal(5.0F, renamedRows()(0).Cells("numPanelsVerticalDataGridViewTextBoxColumn").Value)
+
+        rename("T9 Delete")
+        Assert.False(File.Exists(LayoutDir & "T9 Delete.xml"))
+        Assert.Single(renamedRows())
+        Assert.Equal(1.0F, renamedRows()(0).Cells("numPanelsVerticalDataGridViewTextBoxColumn").Value)
     End Sub
 
     <Fact>
