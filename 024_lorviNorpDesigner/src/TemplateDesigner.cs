@@ -59,7 +59,7 @@ namespace lorviNor.pDesigner
             // order, and so grid row order, follows Directory.GetFiles.
             foreach (string file in Directory.GetFiles("C:\\Router-SELTEVIA\\LabelTemplates\\Layouts\\"))
             {
-                LabelLayoutTemplate layout = (LabelLayoutTemplate)xmlSerializer.DeserializeLabelLayoutTemplate(file);
+                LabelLayoutTemplate layout = xmlSerializer.DeserializeLabelLayoutTemplate(file);
                 layoutList.Add(layout);
             }
             // This replaces the designer's BindingSource. With AutoGenerateColumns off, only the
@@ -78,7 +78,7 @@ namespace lorviNor.pDesigner
             }
         }
 
-        private void button1_Click(Object sender, EventArgs e)
+        private void newButton_Click(Object sender, EventArgs e)
         {
             TemplateCreatorForm template = new TemplateCreatorForm();
             template.ShowDialog();
@@ -98,7 +98,7 @@ namespace lorviNor.pDesigner
             UpdatePreview();
         }
 
-        private void button2_Click(Object sender, EventArgs e)
+        private void EditButton_Click(Object sender, EventArgs e)
         {
             if (layoutGridView.SelectedRows.Count != 1)
             {
@@ -235,7 +235,7 @@ namespace lorviNor.pDesigner
             this.EditButton.TabIndex = 6;
             this.EditButton.Text = "Edit";
             this.EditButton.UseVisualStyleBackColor = true;
-            this.EditButton.Click += new EventHandler(this.button2_Click);
+            this.EditButton.Click += new EventHandler(this.EditButton_Click);
             // 
             // newButton
             // 
@@ -245,7 +245,7 @@ namespace lorviNor.pDesigner
             this.newButton.TabIndex = 1;
             this.newButton.Text = "New";
             this.newButton.UseVisualStyleBackColor = true;
-            this.newButton.Click += new EventHandler(this.button1_Click);
+            this.newButton.Click += new EventHandler(this.newButton_Click);
             // 
             // layoutGridView
             // 

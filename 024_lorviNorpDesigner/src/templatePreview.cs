@@ -39,46 +39,44 @@ namespace lorviNor.pDesigner
                 int initialX = 0;
                 int initialY = 0;
 
-                int rowitt = 0;
-                int coloritt = 0;
+                int rowsDone = 0;
+                int panelsInRow = 0;
 
                 // Each axis is scaled on its own, so the page fills the control and the aspect
                 // ratio is not kept. For example, a 213 px wide control and a page width of 8.5
                 // give about 25 px per unit.
-                float scaleX = (float)this.Size.Width / (float)layout.PageSizeHorizontal;
-                float scaleY = (float)this.Size.Height / (float)layout.PageSizeVertical;
+                float scaleX = (float)this.Size.Width / layout.PageSizeHorizontal;
+                float scaleY = (float)this.Size.Height / layout.PageSizeVertical;
 
-                float multiple = scaleX;
-                float multipleY = scaleY;
-                int initialPageMarginX = (int)(layout.PageMarginHorizontal * multiple);
-                int initialPageMarginY = (int)(layout.PageMarginVertical * multipleY);
+                int initialPageMarginX = (int)(layout.PageMarginHorizontal * scaleX);
+                int initialPageMarginY = (int)(layout.PageMarginVertical * scaleY);
                 
                 Graphics gfx = pe.Graphics;
                                
                 SolidBrush whiteBrush = new SolidBrush(Color.White);
-                gfx.FillRectangle(whiteBrush, 0, 0, (multiple * layout.PageSizeHorizontal), (multipleY * layout.PageSizeVertical));
-                // Panels are laid out row by row. coloritt counts panels in the current row; when
+                gfx.FillRectangle(whiteBrush, 0, 0, (scaleX * layout.PageSizeHorizontal), (scaleY * layout.PageSizeVertical));
+                // Panels are laid out row by row. panelsInRow counts panels in the current row; when
                 // it reaches NumPanelsHorizontal, x returns to the left margin and y moves down
                 // one panel height plus the vertical gap.
                 for (int i = 0; i < layout.NumPanelsHorizontal * layout.NumPanelsVertical; i++)
                 {
-                    coloritt++;
+                    panelsInRow++;
 
                     AddBorder(ref gfx, initialPageMarginX, initialPageMarginY, (int)(layout.PanelSizeHorizontal*scaleX), (int)(layout.PanelSizeVertical*scaleY), 1); //edge border
 
-                    if (coloritt == layout.NumPanelsHorizontal)
+                    if (panelsInRow == layout.NumPanelsHorizontal)
                     {
-                        initialPageMarginX = (int)(layout.PageMarginHorizontal * multiple);
-                        initialPageMarginY = initialPageMarginY + (int)(layout.PanelMarginVertical * multipleY + layout.PanelSizeVertical*multipleY);
-                        rowitt++;
-                        coloritt = 0;
+                        initialPageMarginX = (int)(layout.PageMarginHorizontal * scaleX);
+                        initialPageMarginY = initialPageMarginY + (int)(layout.PanelMarginVertical * scaleY + layout.PanelSizeVertical*scaleY);
+                        rowsDone++;
+                        panelsInRow = 0;
                     }
                     else
                     {
                         // Each step is truncated to int, so with fractional scales the positions
                         // can drift by up to a pixel per panel. For example, a 10 px margin, 50 px
                         // panels and a 5 px gap give x = 10, 65, 120.
-                        initialPageMarginX = initialPageMarginX + (int)(layout.PanelMarginHorizontal * multiple + layout.PanelSizeHorizontal*multiple);
+                        initialPageMarginX = initialPageMarginX + (int)(layout.PanelMarginHorizontal * scaleX + layout.PanelSizeHorizontal*scaleX);
                     }
                 }
             }
