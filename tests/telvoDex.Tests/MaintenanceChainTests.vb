@@ -1,4 +1,4 @@
-' Issue 22: a database made by New, backed up and restored through the window; a delete whose selection holds the current database.
+' A database made by New, backed up and restored through the window; a delete whose selection holds the current database.
 Imports System.IO
 Imports Microsoft.Win32
 Imports Xunit
