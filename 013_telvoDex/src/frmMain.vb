@@ -17,10 +17,10 @@ Public Class frmMain
         DBData.AcceptChanges()
         DBData.WriteXml(objCommonSettings.RCIMWork & "\Automation\bin\DBSettings.xml")
         DBData.WriteXmlSchema(objCommonSettings.RCIMWork & "\Automation\bin\DBSettings.xsd")
-        ' The table is disposed here and rebuilt in Form1_Load the next time the form is shown.
+        ' The table is disposed here and rebuilt in frmMain_Load the next time the form is shown.
         DBData.Dispose()
     End Sub
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Read stored database information
         DBData = New System.Data.DataTable
         ' The schema must be read first, because a DataTable cannot infer its columns from the XML
@@ -44,7 +44,7 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdConnectionString.Click
+    Private Sub cmdConnectionString_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdConnectionString.Click
         txtDatabaseName.UseSystemPasswordChar = True
         txtServerName.UseSystemPasswordChar = True
     End Sub
@@ -57,7 +57,7 @@ Public Class frmMain
         sPath = "SOFTWARE\Microsoft\Microsoft SQL Server\" & sKeyCheck & "\setup"
         MsgBox(RegValue(RegistryHive.CurrentUser, sPath, "SQLDataRoot", ""))
     End Sub
-    Private Sub CreateDBBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCreateDB.Click
+    Private Sub btnCreateDB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCreateDB.Click
         Cursor.Current = Cursors.WaitCursor
         Dim objSQLFunc As New clsSQLFunc
         'If an advanced database name is specified (in Advanced Settings) then use the advanced settings.
