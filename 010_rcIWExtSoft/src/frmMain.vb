@@ -11,7 +11,7 @@ Friend Class frmMain
 	Private Translator As New fennoTra.clsData
 	Private LangId As Integer
 	
-	Private Sub cmdImportExtSwDXFs_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnImportExtSwDXFs.Click
+	Private Sub btnImportExtSwDXFs_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnImportExtSwDXFs.Click
         ImportExtSwJob(DirExtSwDir.Path)
 		' The form closes after every import attempt, including an empty folder or an error.
 		Me.Close()

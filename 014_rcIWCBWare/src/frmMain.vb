@@ -7,7 +7,7 @@ Friend Class frmMain
     Private ColItem
     Dim Translator As New fennoTra.clsData
     Private LangId As Integer
-    Private Sub cmdImportCbwareDXFs_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnImportCbwareDXFs.Click
+    Private Sub btnImportCbwareDXFs_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnImportCbwareDXFs.Click
         Call ImportCBWareJob((DirCBWareDir.Path))
         ' The form closes whether or not any parts were imported.
         Me.Close()
