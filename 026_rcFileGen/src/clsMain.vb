@@ -1482,8 +1482,8 @@ Public Class clsMain
                     ' In the integer case the key is the field value itself after the CInt round
                     ' trip, so "007" and "7" both give the key "7" and intKeyValue plays no part.
                     ' Two parts with equal values share a key however far apart they are.
-                    If strVal <> CType(rPR.GetPropertyValue(rPR, SortField), Object) Then
-                        strVal = CType(rPR.GetPropertyValue(rPR, SortField), Object)
+                    If strVal <> rPR.GetPropertyValue(rPR, SortField) Then
+                        strVal = rPR.GetPropertyValue(rPR, SortField)
 
                     End If
 
