@@ -17,7 +17,7 @@ Public Class clsPostProcessing
     ''' </summary>
     Public Sub ReadSYMfiles(ByVal psFolder As String)
         If Utilities.CheckBooleanNull(Data.dvJobRecords(0).Item("DontInventoryScrap")) Then Exit Sub
-        Dim nAccuracy As Integer = Utilities.CheckNull(Data.dvJobRecords(0).Item("Accuracy"), 2, 0)
+        Dim nAccuracy As Integer = Utilities.CheckNull(Data.dvJobRecords(0).Item("Accuracy"), rcMiscFunctions.clsUtility.nVarType.vbNumber, 0)
         For Each sFile As String In My.Computer.FileSystem.GetFiles(psFolder, FileIO.SearchOption.SearchTopLevelOnly, "*.sym")
             Dim sMatCode As String = ""
             For Each sLine As String In File.ReadAllLines(sFile)

@@ -403,7 +403,7 @@ ImportData_Error:
 
 				dr("Qty") = vItem.Qty
 
-				dr("Description") = Utilities.CheckNull(vItem.Description, 1, Nothing)
+				dr("Description") = Utilities.CheckNull(vItem.Description, rcMiscFunctions.clsUtility.nVarType.vbString, Nothing)
 				dr("IgnorePanel") = ValidateIgnorePanel(vItem.IgnorePanel)
 
 				' Labels 1 to 4 are cut to 50 characters and labels 5 to 8 to 99, after bad
@@ -578,7 +578,7 @@ ImportData_Error:
 				dr("TimeS") = Now
 				dr("PartNum") = psPartNumber
 				dr("ShapeDone") = Data.dvJobDefaults.Item(0).Item("PartShapeDone")
-				dr("FillerQty") = Utilities.CheckNull(vItem.FillerQty, 2, Nothing)
+				dr("FillerQty") = Utilities.CheckNull(vItem.FillerQty, rcMiscFunctions.clsUtility.nVarType.vbNumber, Nothing)
 
 				Data.ds.Tables("PartRecords").Rows.Add(dr)
 				view = Nothing
@@ -969,7 +969,7 @@ ImportData_Error:
 				dr("ZDim") = pdr("ZDim")
 
 				dr("Qty") = pdr("Qty")
-				dr("Description") = Utilities.CheckNull(pdr("Description"), 1, Nothing)
+				dr("Description") = Utilities.CheckNull(pdr("Description"), rcMiscFunctions.clsUtility.nVarType.vbString, Nothing)
 				dr("IgnorePanel") = ValidateIgnorePanel(pdr("IgnorePanel"))
 
 				dr("LabelInfo1") = Left(Utilities.StripBadChars(pdr("LabelInfo1")), 50)
@@ -1128,7 +1128,7 @@ ImportData_Error:
 				dr("TimeS") = Now
 				dr("PartNum") = psPartNumber
 				dr("ShapeDone") = Data.dvJobDefaults.Item(0).Item("PartShapeDone")
-				dr("FillerQty") = Utilities.CheckNull(pdr("FillerQty"), 2, Nothing)
+				dr("FillerQty") = Utilities.CheckNull(pdr("FillerQty"), rcMiscFunctions.clsUtility.nVarType.vbNumber, Nothing)
 				' A new row with no rotation value gets "Same as Material".
 				dr("NestPartRotation") = IIf(IsDBNull(dr("NestPartRotation")), "Same as Material", dr("NestPartRotation"))
 
