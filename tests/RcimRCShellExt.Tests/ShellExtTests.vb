@@ -23,7 +23,7 @@ Public Class DropList
     End Sub
 
     Public Sub GetData(ByRef format As FORMATETC, ByRef medium As STGMEDIUM) Implements IDataObject.GetData
-        If format.cfFormat <> 15 Then Throw New COMException("DV_E_FORMATETC", &H80040064)
+        If format.cfFormat <> RcimRC.ShellExt.CLIPFORMAT.CF_HDROP Then Throw New COMException("DV_E_FORMATETC", &H80040064)
         medium.tymed = TYMED.TYMED_HGLOBAL
         medium.unionmember = hDrop
     End Sub
@@ -31,7 +31,7 @@ Public Class DropList
         Throw New NotImplementedException()
     End Sub
     Public Function QueryGetData(ByRef format As FORMATETC) As Integer Implements IDataObject.QueryGetData
-        Return If(format.cfFormat = 15, 0, &H80040064)
+        Return If(format.cfFormat = RcimRC.ShellExt.CLIPFORMAT.CF_HDROP, 0, &H80040064)
     End Function
     Public Function GetCanonicalFormatEtc(ByRef formatIn As FORMATETC, ByRef formatOut As FORMATETC) As Integer Implements IDataObject.GetCanonicalFormatEtc
         formatOut = formatIn
