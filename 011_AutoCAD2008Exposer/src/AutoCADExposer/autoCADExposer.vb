@@ -103,8 +103,7 @@ Public Class autoCADExposer
                     Threading.Thread.Sleep(2000)
                     ' Builds the LISP call (command "_quit" "_Y"); the underscores select the
                     ' English command and option names.
-                    Dim test As String = "(command " & Chr(34) & "_quit" & Chr(34) & " " & Chr(34) & "_Y" & Chr(34) & ") "
-                    acedPostCommand(test)
+                    acedPostCommand("(command " & Chr(34) & "_quit" & Chr(34) & " " & Chr(34) & "_Y" & Chr(34) & ") ")
                 End If
             End If
 
@@ -126,8 +125,7 @@ Public Class autoCADExposer
         End Try
 
         ' Backslashes are doubled because LISP strings escape them.
-        Dim test2 As String = "(load " & Chr(34) & "\\router-seltevia\\automation\\startup" & Chr(34) & ") "
-        acedPostCommand(test2)
+        acedPostCommand("(load " & Chr(34) & "\\router-seltevia\\automation\\startup" & Chr(34) & ") ")
 
 
 
