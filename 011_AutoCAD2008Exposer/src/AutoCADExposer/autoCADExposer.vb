@@ -113,11 +113,11 @@ Public Class autoCADExposer
     End Sub
 
 
-    Public Sub RunJob(ByVal strTest As String)
+    Public Sub RunJob(ByVal strJobLine As String)
         AddHandler acApp.SystemVariableChanged, AddressOf SysVarChanged
         ' The job line is "GUID,FileDia,CmdDia"; with fewer fields the Catch leaves both dialog
         ' settings unchanged.
-        strJobGUID = strTest.Split(","c)
+        strJobGUID = strJobLine.Split(","c)
         Try
             acApp.SetSystemVariable("FileDia", CInt(strJobGUID(1)))
             acApp.SetSystemVariable("CmdDia", CInt(strJobGUID(2)))
