@@ -1199,17 +1199,17 @@ Partial Friend Class frmMain
                     ' Split always returns at least one element, even for an empty registry value.
                     ' So this branch is taken every time and GetQTYVar decides the quantity.
                     If sVarArray.Length > 0 Then
-                        Dim xx As Integer = GetQTYVar(j - 1)
+                        Dim nVarQty As Integer = GetQTYVar(j - 1)
                         ' -99 is what GetQTYVar returns when no quantity variable matched. A
                         ' variable whose value really is -99 is handled the same way.
-                        If xx = -99 Then
+                        If nVarQty = -99 Then
                             If Not bQtyColFound Then
                                 sTempQty = 1
                             Else
                                 sTempQty = objCommonSettings.CheckNull(dg.Item(nQty, j - 1).Value, clsGlobalEnums.nVarType.String)
                             End If
                         Else
-                            sTempQty = xx
+                            sTempQty = nVarQty
                         End If
                     Else 'no vars are set up for qty multiplication
                         If Not bQtyColFound Then
