@@ -1,4 +1,4 @@
-' Behind the gate: the job library of the main window (issue 14) on folders and jobs made in the database.
+' Behind the gate: the job library of the main window on folders and jobs made in the database.
 Imports System.Data.SqlClient
 Imports System.IO
 Imports Xunit

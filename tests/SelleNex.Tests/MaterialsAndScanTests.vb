@@ -1,4 +1,4 @@
-' Behind the gate: Materials > Import from a CSV, and Tools > Automatic G-Code Scanner (issue 21).
+' Behind the gate: Materials > Import from a CSV, and Tools > Automatic G-Code Scanner.
 Imports System.Data.SqlClient
 Imports System.IO
 Imports Xunit

@@ -1,4 +1,4 @@
-' Behind the gate: the parts grid and the job settings of the main window (issue 15), on jobs made in the database.
+' Behind the gate: the parts grid and the job settings of the main window, on jobs made in the database.
 Imports System.IO
 Imports System.Reflection
 Imports Xunit

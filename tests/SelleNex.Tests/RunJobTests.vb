@@ -1,5 +1,5 @@
-' Behind the gate: running jobs from the main window (issue 18) on jobs of three parts made in the database:
-' batch jobs, a single part, Cancel, and the buttons that start AutoCAD; a single part of a job made with New Job (issue 25).
+' Behind the gate: running jobs from the main window on jobs of three parts made in the database:
+' batch jobs, a single part, Cancel, and the buttons that start AutoCAD; a single part of a job made with New Job.
 Imports System.Data.SqlClient
 Imports System.IO
 Imports Xunit
