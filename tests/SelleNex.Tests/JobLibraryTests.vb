@@ -178,9 +178,9 @@ Public Class JobLibraryTests
     Private Function AddJob(ByVal name As String, ByVal folder As String, ByVal qty As Integer, ByVal ParamArray parts() As String) As String
         Dim places As New DataTable
         Call New SqlDataAdapter("SELECT RcimLoc, DOITFileDir FROM SystemDefaults", AutomationDb).Fill(places)
-        File.WriteAllText(places.Rows(0)(0) & "\ncpost\T14.pst", "")
-        File.WriteAllText(places.Rows(0)(1) & "\T14.doit", "")
-        Dim g As String = InsertDefaultJob(name, folder, "PrimaryPost", "T14.pst", "SecondaryPost", "T14.pst", "DOITFile", "T14.doit", "DefaultQty", qty)
+        File.WriteAllText(places.Rows(0)(0) & "\ncpost\JobLibrary.pst", "")
+        File.WriteAllText(places.Rows(0)(1) & "\JobLibrary.doit", "")
+        Dim g As String = InsertDefaultJob(name, folder, "PrimaryPost", "JobLibrary.pst", "SecondaryPost", "JobLibrary.pst", "DOITFile", "JobLibrary.doit", "DefaultQty", qty)
         mJobs.Add(g)
         For n As Integer = 1 To parts.Length
             Dim p As String = Guid.NewGuid.ToString
