@@ -8,15 +8,15 @@ Imports Xunit
 
 Friend Module ProgramUi
     Friend ReadOnly Asm As Assembly = GetType(SelleNex.frmMDIMain).Assembly
-    Private Const NonPub As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+    Private Const AnyMember As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
 
     ' A Friend member of the program (field, property) read through reflection.
     Friend Function Member(ByVal o As Object, ByVal name As String) As Object
         Dim t As Type = If(TypeOf o Is Type, CType(o, Type), o.GetType())
         Dim target As Object = If(TypeOf o Is Type, Nothing, o)
-        Dim f As FieldInfo = t.GetField(name, NonPub)
+        Dim f As FieldInfo = t.GetField(name, AnyMember)
         If f IsNot Nothing Then Return f.GetValue(target)
-        Return t.GetProperty(name, NonPub).GetValue(target, Nothing)
+        Return t.GetProperty(name, AnyMember).GetValue(target, Nothing)
     End Function
 
     ' Runs body on an STA thread with a timer that answers the program's dialogs the way a user
@@ -34,7 +34,7 @@ Friend Module ProgramUi
                                                                     CType(f.Controls.Find("optLocal", True)(0), RadioButton).Checked = True
                                                                     CType(f.Controls.Find("btnOk", True)(0), Button).PerformClick()
                                                                 Case "MessageBoxForm"
-                                                                    texts.Add(CStr(f.GetType().GetField("msgbox_text", NonPub).GetValue(f)))
+                                                                    texts.Add(CStr(f.GetType().GetField("msgbox_text", AnyMember).GetValue(f)))
                                                                     If answerYes Then f.DialogResult = DialogResult.Yes Else f.Close()
                                                                 Case "frmError"
                                                                     texts.Add(f.Controls.Find("lblFullErrorMessage", True)(0).Text)
