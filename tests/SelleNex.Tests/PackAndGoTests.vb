@@ -62,7 +62,7 @@ Public Class PackAndGoTests
                 .StartPointLong = False, .IsAssembly = False, .NestPartRotation = "0", .PartNum = n, .FillerQty = 0, .Mirror = False, .MirrorType = "0",
                 .LabelInfo1 = "", .LabelInfo2 = "", .LabelInfo3 = "", .LabelInfo4 = "", .KnowDrawPrim = "K" & name & n & ".dwg", .OpenCartControlKey = "0"}
             Assert.True(d.PartRecord_Function_InsertNewRecord(p).ReturnStatus)
-            File.WriteAllText(CStr(p.PartName), "drawing " & name & n)
+            File.WriteAllText(p.PartName, "drawing " & name & n)
             File.WriteAllText(Know & CStr(p.KnowDrawPrim), "knowledge " & name & n)
             If n = 1 Then d.TagVar_Functions_InsertNewTaggedVar(New TagVar With {.PartGUId = p.PartGUID, .VarName = "EDGE" & name, .VarValue = "1", .VarFormula = ""})
         Next

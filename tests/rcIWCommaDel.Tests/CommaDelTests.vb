@@ -45,7 +45,7 @@ Public Class CommaDelTests
                          Field(Of Button)(f, "btnSaveFormat").PerformClick()
                      End Sub)
         Dim saved = New alraLio.clsData().Entity_List_WizFormats.Retrieve(name)
-        Assert.StartsWith("1,Part Name,Part Material,Qty,X Dim,Variable,Label Info 1,Select Data Type", CStr(saved.FormatSpec))
+        Assert.StartsWith("1,Part Name,Part Material,Qty,X Dim,Variable,Label Info 1,Select Data Type", saved.FormatSpec)
 
         ' second run: the saved format maps the file, and the import reads it
         Dim ds = Wizard(data, Sub(f)

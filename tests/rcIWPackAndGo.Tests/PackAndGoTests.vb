@@ -38,7 +38,7 @@ Public Class PackAndGoTests
         For n As Integer = 1 To 2
             Dim p As PartRecord = NewPart(d, job, n, matId, If(partMaterial, "Oak " & t), "0")
             p.KnowDrawPrim = "K" & t & n & ".dwg"
-            File.WriteAllText(CStr(p.PartName), "part " & n)
+            File.WriteAllText(p.PartName, "part " & n)
             File.WriteAllText(Know & CStr(p.KnowDrawPrim), "knowledge " & n)
             If n = 1 Then d.TagVar_Functions_InsertNewTaggedVar(New TagVar With {.PartGUId = p.PartGUID, .VarName = "EDGE" & t, .VarValue = "1", .VarFormula = ""})
         Next
@@ -61,8 +61,8 @@ Public Class PackAndGoTests
         Directory.CreateDirectory(temp)
         Dim list As New DataTable("dtPackingList")
         list.Columns.Add("Id", GetType(Integer)) : list.Columns.Add("FileName") : list.Columns.Add("FileType") : list.Columns.Add("Delete", GetType(Boolean))
-        Dim files As New List(Of String), name As String = CStr(job.JobName)
-        Dim parts As DataRow() = d.ds.Tables("PartRecords").Select("JobGUID = '" & CStr(job.JobGUID) & "'")
+        Dim files As New List(Of String), name As String = job.JobName
+        Dim parts As DataRow() = d.ds.Tables("PartRecords").Select("JobGUID = '" & job.JobGUID & "'")
         Dim record = Sub(table As String, filter As String, file As String, type As String)
                          Dim dt As DataTable = d.ds.Tables(table).Clone
                          For Each r As DataRow In d.ds.Tables(table).Select(filter)
@@ -73,9 +73,9 @@ Public Class PackAndGoTests
                          files.AddRange({temp & "\" & file & ".xml", temp & "\" & file & ".xsd"})
                          list.Rows.Add(Nothing, temp & "\" & file & ".xml", type)
                      End Sub
-        record("JobRecords", "JobGUID = '" & CStr(job.JobGUID) & "'", name, "JF")
-        record("PartRecords", "JobGUID = '" & CStr(job.JobGUID) & "'", name & "parts", "PR")
-        record("DynVars", "JobGUID = '" & CStr(job.JobGUID) & "'", name & "DynVars", "DV")
+        record("JobRecords", "JobGUID = '" & job.JobGUID & "'", name, "JF")
+        record("PartRecords", "JobGUID = '" & job.JobGUID & "'", name & "parts", "PR")
+        record("DynVars", "JobGUID = '" & job.JobGUID & "'", name & "DynVars", "DV")
         record("TagVars", "PartGUID IN ('" & String.Join("','", parts.Select(Function(r) r("PartGUID"))) & "')", "TaggedVar1", "TV")
         record("OutsideLayers", "", name & "OutsideLayer", "OL")
         record("IncLayers", "", name & "IncLayer", "IL")
@@ -196,14 +196,14 @@ Public Class PackAndGoTests
         InEmptyDatabase(Sub()
                             Dim sJobGUID As String = StartWizard(pag)
                             Dim r As New alraLio.clsData()
-                            Assert.NotEqual(CStr(job.JobGUID), sJobGUID)
+                            Assert.NotEqual(job.JobGUID, sJobGUID)
                             Assert.Equal("J" & t & "|Job J" & t, r.Job_Function_GetJobRecordByGUID(sJobGUID).JobName & "|" & r.Job_Function_GetJobRecordByGUID(sJobGUID).JobDescription)
                             Dim mat As Material = r.Material_Function_GetEntity_Using_MatCode("O" & t)
                             Assert.Equal("Oak " & t, mat.MatDesc)
                             Dim parts As PartRecord_List = r.PartRecord_Function_GetAllPartsByJobGUID_InCartKeyOrder(sJobGUID, "PartNum")
-                            Assert.Equal({"Side 1", "Side 2"}, parts.Select(Function(p) CStr(p.Description)).ToArray)
+                            Assert.Equal({"Side 1", "Side 2"}, parts.Select(Function(p) p.Description).ToArray)
                             Assert.All(parts, Sub(p) Assert.Equal(mat.MaterialID, p.MaterialID))
-                            Assert.Equal({"EDGE" & t}, r.TagVar_Functions_GetTaggedVarsByPart(parts(0).PartGUID).Select(Function(v) CStr(v.VarName)).ToArray)
+                            Assert.Equal({"EDGE" & t}, r.TagVar_Functions_GetTaggedVarsByPart(parts(0).PartGUID).Select(Function(v) v.VarName).ToArray)
                             r.Job_Function_GetJobRecordAndAllChildRecords(sJobGUID, False)
                             Assert.Equal({"W" & t & "=12"}, r.Entity_List_DynamicVariables.Select(Function(v) v.DynVarName & "=" & v.VarValue).ToArray)
                             Assert.Contains(r.Entity_List_OutsideLayers, Function(l) l.LayerName & "" = "OUT" & t)
@@ -221,7 +221,7 @@ Public Class PackAndGoTests
         Dim job As JobRecord = MakeJob(src, t)
         src.InsertNewWizFormat(New WizFormat With {.FormatName = "WF" & t, .FormatSpec = "S" & t, .MaterialFormat = False})
         src.SaveChanges("test")
-        Dim temp As String = "C:\Router-SELTEVIA\Automation\_~" & NewTag(), g As String = CStr(job.JobGUID)
+        Dim temp As String = "C:\Router-SELTEVIA\Automation\_~" & NewTag(), g As String = job.JobGUID
         Directory.CreateDirectory(temp)
         Dim list As New ADODB.Recordset
         For Each f As String In {"Id", "FileName", "FileType", "Delete"}
@@ -256,7 +256,7 @@ Public Class PackAndGoTests
                                 r.Job_Function_GetJobRecordAndAllChildRecords(sJobGUID, False)
                                 Assert.Equal({"W" & t & "=12"}, r.Entity_List_DynamicVariables.Select(Function(v) v.DynVarName & "=" & v.VarValue).ToArray)
                                 Dim p0 As PartRecord = r.PartRecord_Function_GetAllPartsByJobGUID_InCartKeyOrder(sJobGUID, "PartNum")(0)
-                                Assert.Equal({"EDGE" & t}, r.TagVar_Functions_GetTaggedVarsByPart(p0.PartGUID).Select(Function(v) CStr(v.VarName)).ToArray)
+                                Assert.Equal({"EDGE" & t}, r.TagVar_Functions_GetTaggedVarsByPart(p0.PartGUID).Select(Function(v) v.VarName).ToArray)
                                 Assert.Contains(r.Entity_List_WizFormats, Function(w) w.FormatName & "|" & w.FormatSpec = "WF" & t & "|S" & t)
                                 r.CloseConn()
                             End Sub)
@@ -272,8 +272,8 @@ Public Class PackAndGoTests
         Assert.True(src.Entity_List_FolderStructures.Add(folder, True).ReturnStatus)
         Dim outer As New rcZip.ZipFile(PagDir & "pag_" & t & ".pag", True, False)
         For Each j As String In {"A", "B"}
-            Dim job As JobRecord = MakeJob(src, t & j, CStr(folder.FolderGUID))
-            outer.Add(Pack(src, job, PagDir & CStr(job.JobName) & "_" & CStr(job.JobGUID) & ".pag"), False)
+            Dim job As JobRecord = MakeJob(src, t & j, folder.FolderGUID)
+            outer.Add(Pack(src, job, PagDir & job.JobName & "_" & job.JobGUID & ".pag"), False)
         Next
         outer.Close()
         src.CloseConn()
@@ -281,11 +281,11 @@ Public Class PackAndGoTests
                             StartWizard(PagDir & "pag_" & t & ".pag")
                             Dim r As New alraLio.clsData()
                             Dim top As FolderStructure = r.FolderStructure_Function_GetAllSubordinateTo("").Single(Function(f) f.FolderName & "" = "PAG_" & t)
-                            Dim shop As FolderStructure = r.FolderStructure_Function_GetAllSubordinateTo(CStr(top.FolderGUID)).Single
+                            Dim shop As FolderStructure = r.FolderStructure_Function_GetAllSubordinateTo(top.FolderGUID).Single
                             Assert.Equal("Shop" & t, shop.FolderName)
-                            Dim jobs As JobRecord_List = r.Job_Function_GetAllJobRecordsByFolderGUID(CStr(shop.FolderGUID))
-                            Assert.Equal({"J" & t & "A", "J" & t & "B"}, jobs.Select(Function(j) CStr(j.JobName)).OrderBy(Function(s) s).ToArray)
-                            Assert.All(jobs, Sub(j) Assert.Equal(2, r.PartRecord_Function_GetAllPartsByJobGUID_InCartKeyOrder(CStr(j.JobGUID), "PartNum").Count))
+                            Dim jobs As JobRecord_List = r.Job_Function_GetAllJobRecordsByFolderGUID(shop.FolderGUID)
+                            Assert.Equal({"J" & t & "A", "J" & t & "B"}, jobs.Select(Function(j) j.JobName).OrderBy(Function(s) s).ToArray)
+                            Assert.All(jobs, Sub(j) Assert.Equal(2, r.PartRecord_Function_GetAllPartsByJobGUID_InCartKeyOrder(j.JobGUID, "PartNum").Count))
                             ' both packages list every included layer; each arrives once
                             Assert.Single(r.Entity_List_IncludeLayer, Function(l) l.LayerName & "" = "INC" & t & "A")
                             r.CloseConn()
@@ -341,10 +341,10 @@ Public Class PackAndGoTests
         Dim pine As PartRecord = NewPart(src, first, 3, NewMaterial(src, "Pine " & t, "P" & t), "Pine " & t, "0")
         pine.KnowDrawPrim = "K" & t & "A3.dwg"
         src.SaveChanges("test")
-        File.WriteAllText(CStr(pine.PartName), "part 3") : File.WriteAllText(Know & CStr(pine.KnowDrawPrim), "knowledge 3")
+        File.WriteAllText(pine.PartName, "part 3") : File.WriteAllText(Know & CStr(pine.KnowDrawPrim), "knowledge 3")
         Dim outer As New rcZip.ZipFile(PagDir & "pag_" & t & ".pag", True, False)
         For Each job As JobRecord In {first, MakeJob(src, t & "B")}
-            outer.Add(Pack(src, job, PagDir & CStr(job.JobName) & "_" & CStr(job.JobGUID) & ".pag"), False)
+            outer.Add(Pack(src, job, PagDir & job.JobName & "_" & job.JobGUID & ".pag"), False)
         Next
         outer.Close()
         src.CloseConn()
@@ -358,12 +358,12 @@ Public Class PackAndGoTests
                                                                       End Sub)
                             Dim r As New alraLio.clsData()
                             Dim top As FolderStructure = r.FolderStructure_Function_GetAllSubordinateTo("").Single(Function(f) f.FolderName & "" = "PAG_" & t)
-                            Dim job As JobRecord = r.Job_Function_GetAllJobRecordsByFolderGUID(CStr(top.FolderGUID)).Single(Function(j) j.JobName & "" = "J" & t & "A")
-                            Dim parts As PartRecord_List = r.PartRecord_Function_GetAllPartsByJobGUID_InCartKeyOrder(CStr(job.JobGUID), "PartNum")
+                            Dim job As JobRecord = r.Job_Function_GetAllJobRecordsByFolderGUID(top.FolderGUID).Single(Function(j) j.JobName & "" = "J" & t & "A")
+                            Dim parts As PartRecord_List = r.PartRecord_Function_GetAllPartsByJobGUID_InCartKeyOrder(job.JobGUID, "PartNum")
                             Assert.Equal({"Side 1|Oak " & t & "A", "Side 2|Oak " & t & "A", "Side 3|Pine " & t}, parts.Select(Function(p) p.Description & "|" & p.PartMaterial).ToArray)
                             Assert.True(r.Material_Function_GetEntity_Using_MatCode("P" & t).ReturnStatus)
-                            Assert.Equal({"EDGE" & t & "A"}, r.TagVar_Functions_GetTaggedVarsByPart(parts(0).PartGUID).Select(Function(v) CStr(v.VarName)).ToArray)
-                            r.Job_Function_GetJobRecordAndAllChildRecords(CStr(job.JobGUID), False)
+                            Assert.Equal({"EDGE" & t & "A"}, r.TagVar_Functions_GetTaggedVarsByPart(parts(0).PartGUID).Select(Function(v) v.VarName).ToArray)
+                            r.Job_Function_GetJobRecordAndAllChildRecords(job.JobGUID, False)
                             Assert.Equal({"W" & t & "A=12"}, r.Entity_List_DynamicVariables.Select(Function(v) v.DynVarName & "=" & v.VarValue).ToArray)
                             r.CloseConn()
                             Assert.Equal("part 3", File.ReadAllText("C:\parts\J" & t & "A_3.dxf"))

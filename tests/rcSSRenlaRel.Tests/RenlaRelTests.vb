@@ -50,6 +50,6 @@ Public Class RenlaRelTests
         Assert.Equal(root & "\CAB1\SIDE.scn", scn.PartName)
         Dim vars = data.TagVar_Functions_GetTaggedVarsByPart(scn.Expansion10)
         Assert.Equal(1, vars.Count)
-        Assert.Equal({"W", "48", "X*2"}, {CStr(vars(0).VarName), CStr(vars(0).VarValue), CStr(vars(0).VarFormula)})
+        Assert.Equal({"W", "48", "X*2"}, {vars(0).VarName, vars(0).VarValue, vars(0).VarFormula})
     End Sub
 End Class
