@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Sends each AutoCAD operation to the wrapper chosen by Data.Defaults.AcadVersion: 6 is Acad2008,
-''' 7 is Acad2009, 8 is Acad2010, 9 is Acad2011z and 10 is Acad2012. Version 5 and unknown values
+''' 7 is Acad2009, 8 is Acad2010, 9 is Acad2011 and 10 is Acad2012. Version 5 and unknown values
 ''' fall through, so nothing is done.
 ''' </summary>
 Public Class clsObjectDBX
@@ -26,7 +26,7 @@ Public Class clsObjectDBX
     Private WithEvents Acad2008 As rcAcad2008.clsACAD2008
     Private WithEvents Acad2009 As rcAcad2009.clsACAD2009
     Private WithEvents Acad2010 As rcAcad2010.clsACAD2010
-    Private WithEvents Acad2011z As rcAcad2011.clsACAD2011
+    Private WithEvents Acad2011 As rcAcad2011.clsACAD2011
     Private WithEvents Acad2012 As rcAcad2012.clsACAD2012
 
     '--------------------------------------------------------------------------------
@@ -139,7 +139,7 @@ Public Class clsObjectDBX
                 Case 8
                     lRetval = Acad2010.GetVariable(psString)
                 Case 9
-                    lRetval = Acad2011z.GetVariable(psString)
+                    lRetval = Acad2011.GetVariable(psString)
                 Case 10
                     lRetval = Acad2012.GetVariable(psString)
             End Select
@@ -163,7 +163,7 @@ Public Class clsObjectDBX
                 Case 8
                     Acad2010.ActiveDocSendCommand(psSend)
                 Case 9
-                    Acad2011z.ActiveDocSendCommand(psSend)
+                    Acad2011.ActiveDocSendCommand(psSend)
                 Case 10
                     Acad2012.ActiveDocSendCommand(psSend)
             End Select
@@ -192,8 +192,8 @@ Public Class clsObjectDBX
                     Acad2010.InitObjectDBX()
                     Acad2010.DBXDocOpen(FilePath)
                 Case 9
-                    Acad2011z.InitObjectDBX()
-                    Acad2011z.DBXDocOpen(FilePath)
+                    Acad2011.InitObjectDBX()
+                    Acad2011.DBXDocOpen(FilePath)
                 Case 10
                     Acad2012.InitObjectDBX()
                     Acad2012.DBXDocOpen(FilePath)
@@ -390,10 +390,10 @@ Public Class clsObjectDBX
                 Case 9
                     Try
                         Do
-                        Loop Until Acad2011z.IsQuiescent = True
+                        Loop Until Acad2011.IsQuiescent = True
                     Catch ex As System.Exception
                     End Try
-                    lNumBlocks = Acad2011z.DBXBlockCount()
+                    lNumBlocks = Acad2011.DBXBlockCount()
 
                     Try
                         Data.ds.Tables("PrimaryKnows").Clear()
@@ -414,14 +414,14 @@ Public Class clsObjectDBX
                         Catch ex As System.Exception
                         End Try
 
-                        If Left(Acad2011z.DBXBlockName(lCount), 5) = "KNOW_" Then ' Add to Primary Knows
+                        If Left(Acad2011.DBXBlockName(lCount), 5) = "KNOW_" Then ' Add to Primary Knows
                             drPrimaryKnows = Data.ds.Tables("PrimaryKnows").NewRow
-                            drPrimaryKnows.Item("Name") = Mid(Acad2011z.DBXBlockName(lCount), 6)
+                            drPrimaryKnows.Item("Name") = Mid(Acad2011.DBXBlockName(lCount), 6)
                             Data.ds.Tables("PrimaryKnows").Rows.Add(drPrimaryKnows)
                         End If
                         lCount += 1
                     Loop
-                    Acad2011z.KillObjectDBX()
+                    Acad2011.KillObjectDBX()
                 Case 10
                     Try
                         Do
@@ -474,7 +474,7 @@ Public Class clsObjectDBX
                 Case 8
                     Acad2010.KillObjectDBX()
                 Case 9
-                    Acad2011z.KillObjectDBX()
+                    Acad2011.KillObjectDBX()
                 Case 10
                     Acad2012.KillObjectDBX()
             End Select
@@ -551,7 +551,7 @@ Public Class clsObjectDBX
                     Loop
                     Acad2010.KillObjectDBX()
                 Case 9
-                    lNumBlocks = Acad2011z.DBXBlockCount()
+                    lNumBlocks = Acad2011.DBXBlockCount()
 
                     Try
                         Data.ds.Tables("SecondaryKnows").Clear()
@@ -559,14 +559,14 @@ Public Class clsObjectDBX
                     End Try
 
                     Do While lCount <> lNumBlocks
-                        If Left(Acad2011z.DBXBlockName(lCount), 5) = "KNOW_" Then ' Add to Secondary Knows
+                        If Left(Acad2011.DBXBlockName(lCount), 5) = "KNOW_" Then ' Add to Secondary Knows
                             drSecKnow = Data.ds.Tables("SecondaryKnows").NewRow
-                            drSecKnow.Item("Name") = Mid(Acad2011z.DBXBlockName(lCount), 6)
+                            drSecKnow.Item("Name") = Mid(Acad2011.DBXBlockName(lCount), 6)
                             Data.ds.Tables("SecondaryKnows").Rows.Add(drSecKnow)
                         End If
                         lCount += 1
                     Loop
-                    Acad2011z.KillObjectDBX()
+                    Acad2011.KillObjectDBX()
                 Case 10
                     lNumBlocks = Acad2012.DBXBlockCount()
 
@@ -615,8 +615,8 @@ Public Class clsObjectDBX
                     DoesScrapKnowledgeExist = Acad2010.DoesScrapKnowledgeExist(psFileName)
                     Acad2010.KillObjectDBX()
                 Case 9
-                    DoesScrapKnowledgeExist = Acad2011z.DoesScrapKnowledgeExist(psFileName)
-                    Acad2011z.KillObjectDBX()
+                    DoesScrapKnowledgeExist = Acad2011.DoesScrapKnowledgeExist(psFileName)
+                    Acad2011.KillObjectDBX()
                 Case 10
                     DoesScrapKnowledgeExist = Acad2012.DoesScrapKnowledgeExist(psFileName)
                     Acad2012.KillObjectDBX()
@@ -651,8 +651,8 @@ Public Class clsObjectDBX
                     sTmp = Acad2010.GetPost(psFileName1) + ".$PP"
                     Acad2010.KillObjectDBX()
                 Case 9
-                    sTmp = Acad2011z.GetPost(psFileName1) + ".$PP"
-                    Acad2011z.KillObjectDBX()
+                    sTmp = Acad2011.GetPost(psFileName1) + ".$PP"
+                    Acad2011.KillObjectDBX()
                 Case 10
                     sTmp = Acad2012.GetPost(psFileName1) + ".$PP"
                     Acad2012.KillObjectDBX()
@@ -689,9 +689,9 @@ Public Class clsObjectDBX
                     DefaultACADPrinter = Acad2010.Printer()
                 Case 9
                     Do
-                    Loop Until Acad2011z.IsQuiescent = True
-                    Acad2011z.Visible(False)
-                    DefaultACADPrinter = Acad2011z.Printer()
+                    Loop Until Acad2011.IsQuiescent = True
+                    Acad2011.Visible(False)
+                    DefaultACADPrinter = Acad2011.Printer()
                 Case 10
                     Do
                     Loop Until Acad2012.IsQuiescent = True
@@ -798,12 +798,12 @@ Public Class clsObjectDBX
 
                     ' Versions 9 and 10 skip the SingleDocMode call that versions 6 to 8 make
                     ' before adding a document.
-                    Acad2011z.DocAdd()
-                    Do Until Acad2011z.DocCount = 1
-                        Acad2011z.DocClose(Acad2011z.DocCount - 1)
+                    Acad2011.DocAdd()
+                    Do Until Acad2011.DocCount = 1
+                        Acad2011.DocClose(Acad2011.DocCount - 1)
                     Loop
                     MinimizeWindow()
-                    Acad2011z.Visible(False)
+                    Acad2011.Visible(False)
                     Cancel = True
                     bStartingExit = False
                     Exit Sub
@@ -912,25 +912,25 @@ Public Class clsObjectDBX
                 Acad2010.Dispose()
                 Acad2010 = Nothing
             Case 9
-                Acad2011z.Visible(True)
+                Acad2011.Visible(True)
 
-                Acad2011z.RestoreAcadDimensions()
-                If Acad2011z.DocCount = 0 Then
-                    Acad2011z.DocAdd()
+                Acad2011.RestoreAcadDimensions()
+                If Acad2011.DocCount = 0 Then
+                    Acad2011.DocAdd()
                 End If
                 Try
                     Do
-                    Loop Until Acad2011z.IsQuiescent = True
-                    Acad2011z.SingleDocMode(False)
-                    Do While Acad2011z.DocCount > 0
-                        Acad2011z.DocClose(0)
+                    Loop Until Acad2011.IsQuiescent = True
+                    Acad2011.SingleDocMode(False)
+                    Do While Acad2011.DocCount > 0
+                        Acad2011.DocClose(0)
                     Loop
                 Catch ex As System.Exception
                 End Try
 
-                Acad2011z.Visible(True)
-                Acad2011z.Dispose()
-                Acad2011z = Nothing
+                Acad2011.Visible(True)
+                Acad2011.Dispose()
+                Acad2011 = Nothing
             Case 10
                 Acad2012.Visible(True)
 
@@ -1010,7 +1010,7 @@ Public Class clsObjectDBX
                     End Try
                 End With
             Case 9
-                With Acad2011z
+                With Acad2011
                     Try
                         .SetVariable("FileDia", 1)
                         .SetVariable("CmdDia", 1)
@@ -1054,7 +1054,7 @@ Public Class clsObjectDBX
             Case 8
                 Acad2010.Visible(False)
             Case 9
-                Acad2011z.Visible(False)
+                Acad2011.Visible(False)
             Case 10
                 Acad2012.Visible(False)
         End Select
@@ -1074,7 +1074,7 @@ Public Class clsObjectDBX
             Case 8
                 Acad2010.Visible(True)
             Case 9
-                Acad2011z.Visible(True)
+                Acad2011.Visible(True)
             Case 10
                 Acad2012.Visible(True)
         End Select
@@ -1116,7 +1116,7 @@ Public Class clsObjectDBX
                     Do While lCount <> lNumBlocks
                         lCount += 1
                     Loop
-                    Acad2011z.KillObjectDBX()
+                    Acad2011.KillObjectDBX()
                 Case 10
                     Do While lCount <> lNumBlocks
                         lCount += 1
@@ -1196,11 +1196,11 @@ Public Class clsObjectDBX
                 Acad2010.KillObjectDBX()
                 GetPartLayers = strTemp
             Case 9
-                ReDim strTemp(Acad2011z.DBXLayerCount())
-                For lDBXCount = 0 To Acad2011z.DBXLayerCount() - 1
-                    strTemp(lDBXCount) = Acad2011z.DBXLayerName(lDBXCount)
+                ReDim strTemp(Acad2011.DBXLayerCount())
+                For lDBXCount = 0 To Acad2011.DBXLayerCount() - 1
+                    strTemp(lDBXCount) = Acad2011.DBXLayerName(lDBXCount)
                 Next lDBXCount
-                Acad2011z.KillObjectDBX()
+                Acad2011.KillObjectDBX()
                 GetPartLayers = strTemp
             Case 10
                 ReDim strTemp(Acad2012.DBXLayerCount())
@@ -1225,7 +1225,7 @@ Public Class clsObjectDBX
             Case 8
                 ReadShapeDoneNoRotationLayer = Acad2010.ReadShapeDoneNoRotationLayer(sShapeDoneFile)
             Case 9
-                ReadShapeDoneNoRotationLayer = Acad2011z.ReadShapeDoneNoRotationLayer(sShapeDoneFile)
+                ReadShapeDoneNoRotationLayer = Acad2011.ReadShapeDoneNoRotationLayer(sShapeDoneFile)
             Case 10
                 ReadShapeDoneNoRotationLayer = Acad2012.ReadShapeDoneNoRotationLayer(sShapeDoneFile)
         End Select
@@ -1243,7 +1243,7 @@ Public Class clsObjectDBX
             Case 8
                 Acad2010.MinimizeWindow()
             Case 9
-                Acad2011z.MinimizeWindow()
+                Acad2011.MinimizeWindow()
             Case 10
                 Acad2012.MinimizeWindow()
         End Select
@@ -1261,7 +1261,7 @@ Public Class clsObjectDBX
             Case 8
                 Acad2010.MaximizeWindow()
             Case 9
-                Acad2011z.MaximizeWindow()
+                Acad2011.MaximizeWindow()
             Case 10
                 Acad2012.MaximizeWindow()
         End Select
@@ -1455,19 +1455,19 @@ Public Class clsObjectDBX
         End Try
     End Sub
     ''' <summary>
-    ''' Same sequence as SetupACAD2008, using the Acad2011z wrapper.
+    ''' Same sequence as SetupACAD2008, using the Acad2011 wrapper.
     ''' </summary>
     Private Sub SetupACAD2011()
         Try
             Try
-                Acad2011z = New rcAcad2011.clsACAD2011
-                Acad2011z.ClearACADStack()
-                Acad2011z.InitACAD()
+                Acad2011 = New rcAcad2011.clsACAD2011
+                Acad2011.ClearACADStack()
+                Acad2011.InitACAD()
             Catch ex As System.Exception
                 MsgBox(System.Reflection.MethodInfo.GetCurrentMethod.Name & " has thrown the following error at the initialization section: " & ex.Message)
                 Exit Sub
             End Try
-            With Acad2011z
+            With Acad2011
                 Do
                 Loop Until .IsQuiescent = True
                 Data.Defaults.FileDia = .GetVariable("FileDia")
@@ -1769,7 +1769,7 @@ Public Class clsObjectDBX
         End Try
 
     End Sub
-    Private Sub Acad2011_ARXLoaded(ByVal AppName As String) Handles Acad2011z.ARXLoaded
+    Private Sub Acad2011_ARXLoaded(ByVal AppName As String) Handles Acad2011.ARXLoaded
         Try
             ARXLoaded(AppName)
         Catch ex As System.Exception
@@ -1777,7 +1777,7 @@ Public Class clsObjectDBX
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
-    Private Sub Acad2011_ARXUnloaded(ByVal AppName As String) Handles Acad2011z.ARXUnloaded
+    Private Sub Acad2011_ARXUnloaded(ByVal AppName As String) Handles Acad2011.ARXUnloaded
         Try
             ARXUnloaded(AppName)
         Catch ex As System.Exception
@@ -1786,7 +1786,7 @@ Public Class clsObjectDBX
         End Try
 
     End Sub
-    Private Sub Acad2011_BeginCommand(ByVal CommandName As String) Handles Acad2011z.BeginCommand
+    Private Sub Acad2011_BeginCommand(ByVal CommandName As String) Handles Acad2011.BeginCommand
         Try
             BeginCommand(CommandName)
         Catch ex As System.Exception
@@ -1794,7 +1794,7 @@ Public Class clsObjectDBX
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
-    Private Sub Acad2011_BeginLisp(ByVal FirstLine As String) Handles Acad2011z.BeginLisp
+    Private Sub Acad2011_BeginLisp(ByVal FirstLine As String) Handles Acad2011.BeginLisp
         Try
             BeginLisp(FirstLine)
         Catch ex As System.Exception
@@ -1802,7 +1802,7 @@ Public Class clsObjectDBX
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
-    Private Sub Acad2011_BeginExit(ByRef Cancel As Boolean) Handles Acad2011z.BeginExit
+    Private Sub Acad2011_BeginExit(ByRef Cancel As Boolean) Handles Acad2011.BeginExit
         Try
             BeginQuit(Cancel, 9)
         Catch ex As System.Exception
@@ -1810,16 +1810,16 @@ Public Class clsObjectDBX
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
-    Private Sub Acad2011_BeginOpen(ByRef FileName As String) Handles Acad2011z.BeginOpen
+    Private Sub Acad2011_BeginOpen(ByRef FileName As String) Handles Acad2011.BeginOpen
         Try
         Catch ex As System.Exception
             Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
-    Private Sub Acad2011_DocExit() Handles Acad2011z.DocExit
+    Private Sub Acad2011_DocExit() Handles Acad2011.DocExit
     End Sub
-    Private Sub Acad2011_EndCommand(ByVal CommandName As String) Handles Acad2011z.EndCommand
+    Private Sub Acad2011_EndCommand(ByVal CommandName As String) Handles Acad2011.EndCommand
         Try
             EndCommand(CommandName)
         Catch ex As System.Exception
