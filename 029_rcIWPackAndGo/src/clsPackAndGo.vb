@@ -34,8 +34,8 @@ Public Class clsPackAndGo
     Public Function StartWizard(Optional ByVal psLocation As String = "") As ImportWizardReturnValue
 
         Dim objWizard As frmUnpack
-        Dim installModel As ImportWizardReturnValue
-        installModel = New ImportWizardReturnValue
+        Dim returnValue As ImportWizardReturnValue
+        returnValue = New ImportWizardReturnValue
 
         Try
 
@@ -71,14 +71,14 @@ Public Class clsPackAndGo
                 objWizard.ShowMe(psLocation)
             End If
 
-            installModel.sLastLoc = Path.GetDirectoryName(objWizard.sLastPAGFileOpenLocation)
-            installModel.sJobGUID = objWizard.ImportedJobGUID
+            returnValue.sLastLoc = Path.GetDirectoryName(objWizard.sLastPAGFileOpenLocation)
+            returnValue.sJobGUID = objWizard.ImportedJobGUID
             objWizard = Nothing
         Catch ex As Exception
             bsPublicVariables.objExceptHandle.ReportAndLogError(bsPublicVariables.objExceptHandle.ReportErrorToGlobalHandler(ex, "", MethodBase.GetCurrentMethod().DeclaringType.FullName, MethodBase.GetCurrentMethod().Name, False, ""))
         End Try
 
-        Return installModel
+        Return returnValue
     End Function
 
     Private Sub Class_Initialize_Renamed()
