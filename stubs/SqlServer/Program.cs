@@ -59,8 +59,8 @@ if (browser)
     new Thread(br.Run) { IsBackground = true }.Start();
 }
 var stop = new ManualResetEventSlim();
-using var t1 = PosixSignalRegistration.Create(PosixSignal.SIGTERM, c => { c.Cancel = true; stop.Set(); });
-using var t2 = PosixSignalRegistration.Create(PosixSignal.SIGINT, c => { c.Cancel = true; stop.Set(); });
+using var onSigterm = PosixSignalRegistration.Create(PosixSignal.SIGTERM, c => { c.Cancel = true; stop.Set(); });
+using var onSigint = PosixSignalRegistration.Create(PosixSignal.SIGINT, c => { c.Cancel = true; stop.Set(); });
 new Thread(() =>
 {
     while (!stop.IsSet)
