@@ -821,7 +821,6 @@ Public Class frmMain
     ''' </summary>
     Public Sub ProcessImportedData(ByVal commandline As Boolean, ByVal psFileName As String, Optional ByRef TemplateData As rc_wcf_RemoteCommAPI.clsGlobalStructures.TemplatePartdata = Nothing)
         ''Process data in the grid
-        Dim lfc As Integer = dg.Columns.Count - 1
         ' Every field column starts at the last grid column. A field the user did not map
         ' therefore reads from a column that stays empty unless a line had 300 fields, and it
         ' comes back as an unset cell.
@@ -1635,10 +1634,7 @@ Public Class frmMain
                 .Close()
             End With
 
-            ' sr and sr2 are the same reader.
             sr = New System.IO.StreamReader(ImportFile)
-            Dim sr2 As System.IO.StreamReader
-            sr2 = sr
             ProgressBar1.Minimum = 0
             ProgressBar1.Maximum = nRowCounter
             ProgressBar1.Value = 0
@@ -1649,10 +1645,10 @@ Public Class frmMain
             Dim sPart As String
 
             For nHeaderLine As Integer = 0 To Me.txtHeaderRows.Text - 1
-                sr2.ReadLine()
+                sr.ReadLine()
             Next
             x = 1
-            While Not sr2.EndOfStream
+            While Not sr.EndOfStream
                 sSourceLine = sr.ReadLine()
                 ' Split is on every comma, so a quoted field that contains a comma spans more than
                 ' one column.
@@ -1675,10 +1671,10 @@ Public Class frmMain
                 End While
                 x = x + 1
             End While
-            sr2.Close()
+            sr.Close()
             ProgressBar1.Value = 0
             StatusBar1.Items(0).Text = "Status: Idle"
-            sr2 = Nothing
+            sr = Nothing
 
             Exit Sub
         Catch ex As Exception
