@@ -52,17 +52,17 @@ Public Class frmMain
 
     Private Sub btnBrowseFolder_Click(sender As System.Object, e As System.EventArgs) Handles btnBrowseFolder.Click
 
-        Dim im As String
+        Dim lastPath As String
         Dim fold As FolderBrowserDialog
         fold = FolderBrowserDialog1
 
-        im = Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", _
+        lastPath = Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", _
         "RenlaRel1LastSelectedPath", "")
 
         ' Falls back to C:\ when no folder was stored or the stored one no longer exists.
-        If im.Trim.Length > 0 Then
-            If My.Computer.FileSystem.DirectoryExists(im) Then
-                fold.SelectedPath = im
+        If lastPath.Trim.Length > 0 Then
+            If My.Computer.FileSystem.DirectoryExists(lastPath) Then
+                fold.SelectedPath = lastPath
             Else
                 fold.SelectedPath = "C:\"
             End If
@@ -85,17 +85,17 @@ Public Class frmMain
 
     Private Sub btnSelectFile_Click(sender As System.Object, e As System.EventArgs) Handles btnSelectFile.Click
 
-        Dim im As Object
+        Dim lastPath As Object
         Dim xFileName As OpenFileDialog
 
-        im = Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", _
+        lastPath = Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", _
         "PathsLastSelectedCommaPath", "")
 
         xFileName = OpenFileDialog1
 
         ' Len treats Nothing as zero, so a missing registry key also falls back to C:\.
-        If Len(im) > 0 Then
-            xFileName.InitialDirectory = CType(im, String)
+        If Len(lastPath) > 0 Then
+            xFileName.InitialDirectory = CType(lastPath, String)
         Else
             xFileName.InitialDirectory = "C:\"
         End If
