@@ -201,8 +201,7 @@ Partial Public Class frmMainExpert
                                             False, "", True, True, True, True, True, True, "Same as Material", _
                                             Data.dvJobRecords(0)("DefaultFillerQty"), False, "0")
 
-                    'Following line of code was added for issue 1485
-                    '"Parts added in RCBlade do not inherit specified Program Name."
+                    'The part's name comes from its file, so parts added here inherit the specified Program Name.
                     strPartName = Utilities.GetPartNameFromPath(Data.dvPartRecords(Data.dvPartRecords.Count - 1)("PARTNAME"))
                     strPartName = Utilities.StripExtension(strPartName)
 
@@ -385,7 +384,7 @@ Partial Public Class frmMainExpert
         With Macro
             r = 0
 
-            'Msg 'RB 471 Tagged variables should be scanned only in case of SCN
+            'Tagged variables should be scanned only in case of SCN
             If Utilities.GetPartType(pstrPartPath) = "SCN" Then
                 'Create the macro that is loaded into the CAD application
                 .read_a_macro_from_file(pstrPartPath)
