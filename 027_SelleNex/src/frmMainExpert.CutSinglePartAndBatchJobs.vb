@@ -1,4 +1,4 @@
-' Members of frmMainExpert for running jobs that came with none of its files: starting AutoCAD,
+' Members of frmMainExpert for running jobs: starting AutoCAD,
 ' cutting one part of the job, and the batch job options of the job list's menu.
 Partial Public Class frmMainExpert
     Inherits System.Windows.Forms.Form

@@ -1,4 +1,4 @@
-' Members of frmMainExpert that its other files call and that came with none of them: the grids of
+' Members of frmMainExpert that its other files call: the grids of
 ' the current job (parts, dynamic and tagged variables, log entries), the parts-grid layout save,
 ' new folder/job/knowledge drawing, deleting from the job library and the batch folder.
 Partial Public Class frmMainExpert
