@@ -478,7 +478,7 @@ Partial Public Class frmMainExpert
 
         Macro = Nothing
     End Sub
-    Private Sub tsbEditKnowledge_Primary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuKnowledges_Edit.Click
+    Private Sub cmnuKnowledges_Edit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuKnowledges_Edit.Click
         Cursor.Current = Cursors.WaitCursor
         ' Only these handlers (the knowledge combos' Edit menus) set this flag; the File menu
         ' handlers below open the same drawings without it.
@@ -486,7 +486,7 @@ Partial Public Class frmMainExpert
         EditKnowledgeDrawing(Data.dvSystemDefaults(0)("KnwDwgDir") & "/" & Data.dvJobRecords(0)("PrimaryDrawing"))
         Cursor.Current = Cursors.Default
     End Sub
-    Private Sub tsbEditKnowledge_Secondary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuKnowledgesSec_Edit.Click
+    Private Sub cmnuKnowledgesSec_Edit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuKnowledgesSec_Edit.Click
         Cursor.Current = Cursors.WaitCursor
         mbNewEditKnowledge = True
         EditKnowledgeDrawing(Data.dvSystemDefaults(0)("KnwDwgDir") & "/" & Data.dvJobRecords(0)("SecondaryDrawing"))

@@ -344,7 +344,7 @@ Partial Public Class frmMainExpert
 
 #End Region
 
-    Private Sub cmnu_OpenDataFolder_Click(ByVal sender As System.Object, _
+    Private Sub cmnu_OpenResultsFolder_Click(ByVal sender As System.Object, _
         ByVal e As System.EventArgs) Handles cmnu_OpenResultsFolder.Click
 
         Dim intCount As Integer

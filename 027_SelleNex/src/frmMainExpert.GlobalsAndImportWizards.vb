@@ -485,7 +485,7 @@ Partial Public Class frmMainExpert
 
     End Sub
 
-    Private Sub optUsePartData_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optTopDownLabels.CheckedChanged
+    Private Sub optTopDownLabels_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optTopDownLabels.CheckedChanged
         If Data.dvJobRecords.Count > 0 Then
             ' CheckedChanged also fires when the option is cleared, and this writes 0 either way
             ' without reading Checked.
@@ -493,7 +493,7 @@ Partial Public Class frmMainExpert
         End If
     End Sub
 
-    Private Sub optUseSubJobData_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optBottomUp.CheckedChanged
+    Private Sub optBottomUp_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optBottomUp.CheckedChanged
         If Data.dvJobRecords.Count > 0 Then
             ' Stored value 1 for optBottomUp. 0 and 2 are written by the other option handlers.
             Data.dvJobRecords(0)("AssemblyLabelsInheritSetting") = 1

@@ -471,7 +471,7 @@ Partial Public Class frmMainExpert
 
     End Sub
 
-    Private Sub mnuTool_AnestSystemPreferences_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTools_AnestSystemPreferences.Click
+    Private Sub mnuTools_AnestSystemPreferences_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTools_AnestSystemPreferences.Click
 
         ' Reads the nesting tool's folder from the current user's registry. "C:\anest" is used
         ' only when the key exists without an anestLocation value, because GetValue returns

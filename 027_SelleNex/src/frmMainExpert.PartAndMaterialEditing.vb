@@ -52,7 +52,7 @@ Partial Public Class frmMainExpert
 
     End Sub
 
-    Private Sub tsbNewKnowledge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuKnowledges_New.Click
+    Private Sub cmnuKnowledges_New_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuKnowledges_New.Click
         Cursor.Current = Cursors.WaitCursor
 
         NewKnowledgeDrawing()
@@ -60,7 +60,7 @@ Partial Public Class frmMainExpert
 
     End Sub
 
-    Private Sub tsbDeletePart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbDeleteJobPart.Click
+    Private Sub tsbDeleteJobPart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbDeleteJobPart.Click
         Cursor.Current = Cursors.WaitCursor
         If dgParts.SelectedRows.Count > 0 Then
 
@@ -515,7 +515,7 @@ Partial Public Class frmMainExpert
 
     End Sub
 
-    Private Sub tsbNewDoit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuDoits_New.Click
+    Private Sub cmnuDoits_New_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuDoits_New.Click
         Cursor.Current = Cursors.WaitCursor
 
         Dim fDoit As New frmDOIT
@@ -528,7 +528,7 @@ Partial Public Class frmMainExpert
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub tsbEditDoit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuDoits_Edit.Click
+    Private Sub cmnuDoits_Edit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuDoits_Edit.Click
         Cursor.Current = Cursors.WaitCursor
 
         Dim fDoit As New frmDOIT
