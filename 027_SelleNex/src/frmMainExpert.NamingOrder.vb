@@ -254,7 +254,7 @@ ErrHandler:
             If optS2JobName.Checked Then strS2 = "09"
             If optS2Label1.Checked Then strS2 = "10"
             If optS2Label2.Checked Then strS2 = "11"
-            If optS2Label3.Checked Then strS2 = Qty
+            If optS2Label3.Checked Then strS2 = "12"
             If optS2Label4.Checked Then strS2 = "13"
 
             If optS3PartName.Checked Then strS3 = "01"
@@ -268,7 +268,7 @@ ErrHandler:
             If optS3JobName.Checked Then strS3 = "09"
             If optS3Label1.Checked Then strS3 = "10"
             If optS3Label2.Checked Then strS3 = "11"
-            If optS3Label3.Checked Then strS3 = Qty
+            If optS3Label3.Checked Then strS3 = "12"
             If optS3Label4.Checked Then strS3 = "13"
 
             If optS4PartName.Checked Then strS4 = "01"
@@ -282,7 +282,7 @@ ErrHandler:
             If optS4JobName.Checked Then strS4 = "09"
             If optS4Label1.Checked Then strS4 = "10"
             If optS4Label2.Checked Then strS4 = "11"
-            If optS4Label3.Checked Then strS4 = Qty
+            If optS4Label3.Checked Then strS4 = "12"
             If optS4Label4.Checked Then strS4 = "13"
 
             If optS5PartName.Checked Then strS5 = "01"
@@ -296,7 +296,7 @@ ErrHandler:
             If optS5JobName.Checked Then strS5 = "09"
             If optS5Label1.Checked Then strS5 = "10"
             If optS5Label2.Checked Then strS5 = "11"
-            If optS5Label3.Checked Then strS5 = Qty
+            If optS5Label3.Checked Then strS5 = "12"
             If optS5Label4.Checked Then strS5 = "13"
         End If
         ' A Nothing slot adds no characters, which is what lets callers spot an incomplete order
