@@ -120,8 +120,7 @@ Partial Public Class frmMainExpert
 
     Private Sub dgParts_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgParts.KeyDown
 
-        ' 46 is the Delete key.
-        If e.KeyValue = 46 Then
+        If e.KeyValue = Keys.Delete Then
             If dgParts.SelectedRows.Count > 0 Then
                 Select Case Data.Defaults.LanguageId
                     Case 1
