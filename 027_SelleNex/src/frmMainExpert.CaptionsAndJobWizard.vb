@@ -240,9 +240,7 @@ Partial Public Class frmMainExpert
     ''' passed in is what comes back, so every caller keeps its designer caption.
     ''' </summary>
     Private Function GetText(ByVal cntrl As String, ByVal txt As String, ByVal intLangId As Integer) As String
-        Dim resultString As String = txt
-
-        Return resultString
+        Return txt
     End Function
 
     Private Sub Button1_Click(sender As Object, e As EventArgs)

@@ -394,9 +394,6 @@ Partial Public Class frmMainExpert
 
 
         Try
-            Dim clickPoint As Object
-            clickPoint = New Point(e.X, e.Y)
-
             ht = dbg.HitTest(e.X, e.Y)
 
             ' Outside the rows RowIndex is -1, so this throws and the catch below leaves nothing
@@ -415,7 +412,7 @@ Partial Public Class frmMainExpert
 
         ' Cleared first so that only the row under the pointer ends up selected.
         dgDynamicVars.ClearSelection()
-        Dim thisRowIndex As Integer = SelectCkBoxRow(dgDynamicVars, e)
+        SelectCkBoxRow(dgDynamicVars, e)
 
     End Sub
 

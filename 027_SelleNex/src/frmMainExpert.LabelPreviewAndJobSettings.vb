@@ -140,8 +140,7 @@ Partial Public Class frmMainExpert
     ''' </summary>
     Private Function ToInches(ByVal ctrl As System.Windows.Forms.Control, ByVal p As Point) As PointF
         Dim g As Graphics = ctrl.CreateGraphics()
-        Dim ptn As PointF = New PointF(p.X / g.DpiX, p.Y / g.DpiY)
-        Return ptn
+        Return New PointF(p.X / g.DpiX, p.Y / g.DpiY)
     End Function
 
     ''' <summary>
@@ -150,8 +149,7 @@ Partial Public Class frmMainExpert
     Private Function ToPixels(ByVal ctrl As System.Windows.Forms.Control, ByVal w As Double, ByVal h As Double) As PointF
         Dim g As Graphics = ctrl.CreateGraphics()
 
-        Dim ptn As PointF = New PointF(w * g.DpiX, h * g.DpiY)
-        Return ptn
+        Return New PointF(w * g.DpiX, h * g.DpiY)
     End Function
 
     ''' <summary>

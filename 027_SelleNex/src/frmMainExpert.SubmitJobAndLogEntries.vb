@@ -217,7 +217,6 @@ Partial Public Class frmMainExpert
 	End Sub
 
 	Private Sub cboPrimaryPosts_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboPrimaryPosts.SelectedIndexChanged
-		Dim sPostPath As String
 		Dim i01 As Integer
 		If Data.dvJobRecords.Count > 0 Then
 			Data.dvJobRecords(0)("PrimaryPost") = cboPrimaryPosts.Text
@@ -243,8 +242,7 @@ Partial Public Class frmMainExpert
 				Next
 			End With
             ' The path is built from the knowledge combo, not the post combo.
-            sPostPath = Data.dvSystemDefaults(0)("KnwDwgDir") & "\" & cboPrimaryKnows.Text
-            GetPost(sPostPath)
+            GetPost(Data.dvSystemDefaults(0)("KnwDwgDir") & "\" & cboPrimaryKnows.Text)
 		End If
 
 	End Sub
