@@ -306,7 +306,7 @@ Partial Public Class frmMainExpert
 
                 intPartDVNextLen = 0
                 If intX < intTVLen - 1 Then
-                    intPartDVNextLen = arrVars(intX + 1).ToString.Length
+                    intPartDVNextLen = arrVars(intX + 1).Length
                 End If
 
                 ' A batch is sent once adding the next item would reach 128 characters. For
@@ -362,7 +362,7 @@ Partial Public Class frmMainExpert
 
                 intPartTVNextLen = 0
                 If intX < intDVLen - 1 Then
-                    intPartTVNextLen = arrDVar(intX + 1).ToString.Length
+                    intPartTVNextLen = arrDVar(intX + 1).Length
                 End If
 
                 ' Same 128-character batching and NIL/T rule as for the tagged variables above.

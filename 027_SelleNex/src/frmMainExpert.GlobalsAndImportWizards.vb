@@ -87,7 +87,7 @@ Partial Public Class frmMainExpert
         For i = 0 To Data.dvPartRecords.Count - 1
             ' Only the file name without folder or extension is checked, so spaces in the folder
             ' path never count. A space at position 0 is not counted.
-            iFind = Path.GetFileNameWithoutExtension(Data.dvPartRecords(i)("PartName")).ToString.IndexOf(" ")
+            iFind = Path.GetFileNameWithoutExtension(Data.dvPartRecords(i)("PartName")).IndexOf(" ")
             If iFind > 0 Then
                 sParts &= Path.GetFileNameWithoutExtension(Data.dvPartRecords(i)("PartName")) & vbCrLf
             End If

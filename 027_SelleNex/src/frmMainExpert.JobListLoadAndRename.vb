@@ -164,7 +164,7 @@ Partial Public Class frmMainExpert
                         ' The filter is cleared for the save, then set again, so the view still
                         ' shows only that row afterwards.
                         Data.dvFolderStructures.RowFilter = "FolderGUID = '" & objSelectedItem.SubItems.Item(3).Text & "'"
-                        Data.dvFolderStructures.Item(0).Item("FolderName") = e.Label.ToString
+                        Data.dvFolderStructures.Item(0).Item("FolderName") = e.Label
                         Data.dvFolderStructures.RowFilter = ""
                         Call Data.SaveFolderStructure()
                         Data.dvFolderStructures.RowFilter = "FolderGUID = '" & objSelectedItem.SubItems.Item(3).Text & "'"

@@ -157,10 +157,10 @@ Partial Public Class frmMainExpert
                                                                        .Item(intCount)("ZDim").ToString, _
                                                                        .Item(intCount)("qty").ToString, _
                                                                        GenNameKey(False), _
-                                                                       Me.txtCustomDelimiter2.Text.ToString, _
-                                                                       Me.txtCustomDelimiter3.Text.ToString, _
-                                                                       Me.txtCustomDelimiter4.Text.ToString, _
-                                                                       Me.txtCustomDelimiter5.Text.ToString, _
+                                                                       Me.txtCustomDelimiter2.Text, _
+                                                                       Me.txtCustomDelimiter3.Text, _
+                                                                       Me.txtCustomDelimiter4.Text, _
+                                                                       Me.txtCustomDelimiter5.Text, _
                                                                        Data.dvJobRecords.Item(0)("JobName").ToString, _
                                                                        False, _
                                                                        Data.dvPartRecords.Item(intCount)("LabelInfo1").ToString, _
@@ -213,24 +213,24 @@ ErrHandler:
             ' Stored values are plain numbers, so a one-digit value is padded to keep the slot two
             ' characters wide. For example, 3 becomes "03" and 10 stays "10". Slot 1 is never
             ' padded.
-            If Trim(Data.dvJobRecords.Item(0)("NameSpace2")).ToString.Length = 1 Then
+            If Trim(Data.dvJobRecords.Item(0)("NameSpace2")).Length = 1 Then
                 strS2 = "0" & Data.dvJobRecords.Item(0)("NameSpace2")
             Else
                 strS2 = Data.dvJobRecords.Item(0)("NameSpace2")
             End If
-            If Trim(Data.dvJobRecords.Item(0)("NameSpace3")).ToString.Length = 1 Then
+            If Trim(Data.dvJobRecords.Item(0)("NameSpace3")).Length = 1 Then
                 strS3 = "0" & Data.dvJobRecords.Item(0)("NameSpace3")
             Else
                 strS3 = Data.dvJobRecords.Item(0)("NameSpace3")
             End If
 
-            If Trim(Data.dvJobRecords.Item(0)("NameSpace4")).ToString.Length = 1 Then
+            If Trim(Data.dvJobRecords.Item(0)("NameSpace4")).Length = 1 Then
                 strS4 = "0" & Data.dvJobRecords.Item(0)("NameSpace4")
             Else
                 strS4 = Data.dvJobRecords.Item(0)("NameSpace4")
             End If
 
-            If Trim(Data.dvJobRecords.Item(0)("NameSpace5")).ToString.Length = 1 Then
+            If Trim(Data.dvJobRecords.Item(0)("NameSpace5")).Length = 1 Then
                 strS5 = "0" & Data.dvJobRecords.Item(0)("NameSpace5")
             Else
                 strS5 = Data.dvJobRecords.Item(0)("NameSpace5")

@@ -369,7 +369,7 @@ Partial Public Class frmMainExpert
                     VarLen = strVar.Length()
                     iVarLen = 0
                     If intVarCounter < (intVarCount - 1) Then
-                        iVarLen = Vars(intVarCounter + 1).ToString.Length
+                        iVarLen = Vars(intVarCounter + 1).Length
                     End If
                     ' Variables are sent in comma-joined chunks. A chunk goes out when it is at
                     ' most 128 characters and adding the next variable would bring it to 128 or
@@ -428,7 +428,7 @@ Partial Public Class frmMainExpert
                     TagLen = strTagVar.Length()
                     iTagLen = 0
                     If intTagCounter < (intTagVarCount - 1) Then
-                        iTagLen = TaggedVars(intTagCounter + 1).ToString.Length
+                        iTagLen = TaggedVars(intTagCounter + 1).Length
                     End If
                     ' Same chunking rule as the dynamic variables, applied separately with its own
                     ' first-pass flag, so the tagged chunks start again at NIL.
