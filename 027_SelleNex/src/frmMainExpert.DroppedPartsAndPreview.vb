@@ -208,12 +208,12 @@ Partial Public Class frmMainExpert
 
         ' Keeps its value across calls. A repeat call for the same part GUID returns before
         ' anything is sent to AutoCAD.
-        Static Partname As String
+        Static sLastPartGUID As String
         Dim strCmd As String
         Dim strDynVars As String
         Dim blWaitForPreview As Boolean
         Dim intUserI3 As Integer
-        Dim timer1 As Stopwatch
+        Dim swPreviewWait As Stopwatch
         Dim strJobGUID As String
         Dim strTaggedVars As String
         Dim strPartFileType As String
@@ -237,10 +237,10 @@ Partial Public Class frmMainExpert
 
         If bJobChange Then Exit Sub
 
-        If Partname = psPartGUID Then Exit Sub
+        If sLastPartGUID = psPartGUID Then Exit Sub
         ' Stored before the GUID checks and the render, so a later call for this GUID also returns
         ' early.
-        Partname = psPartGUID
+        sLastPartGUID = psPartGUID
 
         bFirstTVChar = False
         bFirstDVChar = False
@@ -283,11 +283,11 @@ Partial Public Class frmMainExpert
             Dim sList As String = ""
             Dim sDVList As String = ""
 
-            Dim intPartDVCurLen As Integer
-            Dim intPartDVNextLen As Integer
-
             Dim intPartTVCurLen As Integer
             Dim intPartTVNextLen As Integer
+
+            Dim intPartDVCurLen As Integer
+            Dim intPartDVNextLen As Integer
 
             For intX = 0 To intTVLen - 1
 
@@ -302,18 +302,18 @@ Partial Public Class frmMainExpert
                     End If
                 End If
 
-                intPartDVCurLen = sList.Length
+                intPartTVCurLen = sList.Length
 
-                intPartDVNextLen = 0
+                intPartTVNextLen = 0
                 If intX < intTVLen - 1 Then
-                    intPartDVNextLen = arrVars(intX + 1).Length
+                    intPartTVNextLen = arrVars(intX + 1).Length
                 End If
 
                 ' A batch is sent once adding the next item would reach 128 characters. For
                 ' example, with 120 characters held and a next item of 10, 120 + 10 >= 128, so the
                 ' 120 characters go now. The joining comma is not counted. If a list passes 128
                 ' without a send, it keeps growing and goes out only after the loop.
-                If intPartDVCurLen <= 128 And (intPartDVCurLen + intPartDVNextLen) >= 128 Then
+                If intPartTVCurLen <= 128 And (intPartTVCurLen + intPartTVNextLen) >= 128 Then
 
                     ' The first call passes NIL and every later call passes T, so AutoCAD can tell
                     ' a fresh list from an appended one.
@@ -358,15 +358,15 @@ Partial Public Class frmMainExpert
                     End If
                 End If
 
-                intPartTVCurLen = sDVList.Length
+                intPartDVCurLen = sDVList.Length
 
-                intPartTVNextLen = 0
+                intPartDVNextLen = 0
                 If intX < intDVLen - 1 Then
-                    intPartTVNextLen = arrDVar(intX + 1).Length
+                    intPartDVNextLen = arrDVar(intX + 1).Length
                 End If
 
                 ' Same 128-character batching and NIL/T rule as for the tagged variables above.
-                If intPartTVCurLen <= 128 And (intPartTVCurLen + intPartTVNextLen) >= 128 Then
+                If intPartDVCurLen <= 128 And (intPartDVCurLen + intPartDVNextLen) >= 128 Then
 
                     If blFirstDynamicVarCall Then
                         strCmd = "(MacroCatchDynamicVars """ + sDVList + """ NIL) "
@@ -402,14 +402,14 @@ Partial Public Class frmMainExpert
         strCmd = "(ZalrelioImageMaker """ & strTranslatedPath & """ T) "
         My.Application.objAcad.AcadSendCommand(strCmd)
 
-        timer1 = New Stopwatch
+        swPreviewWait = New Stopwatch
         blWaitForPreview = False
 
-        timer1.Start()
+        swPreviewWait.Start()
 
         ' Wait at most 2500 ms for AutoCAD to set the USERI3 system variable to 1, which this loop
         ' takes as the sign that the preview image has been written.
-        Do While timer1.ElapsedMilliseconds < 2500 And blWaitForPreview = False
+        Do While swPreviewWait.ElapsedMilliseconds < 2500 And blWaitForPreview = False
             intUserI3 = My.Application.objAcad.GetVar("USERI3")
             If intUserI3 = 1 Then
                 ShowPreview("c:\zalrelio_work\rcimimage.wmf")
@@ -420,7 +420,7 @@ Partial Public Class frmMainExpert
             ' handlers run, including a new selection change that calls this method again.
             Application.DoEvents()
         Loop
-        timer1.Stop()
+        swPreviewWait.Stop()
 
         ' On timeout the blank image is shown instead of a stale preview.
         If blWaitForPreview = False Then

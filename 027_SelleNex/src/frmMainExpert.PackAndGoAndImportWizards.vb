@@ -12,10 +12,10 @@ Partial Public Class frmMainExpert
         Try
             Cursor.Current = Cursors.WaitCursor
 
-            Dim lsJobName As String
+            Dim lsJobGUIDs As String
             Dim pag As clsShapeDoneFiles
-            ' lsJobName is reset before use.
-            lsJobName = lvJobs.SelectedItems.Item(0).SubItems(3).Text
+            ' lsJobGUIDs is reset before use.
+            lsJobGUIDs = lvJobs.SelectedItems.Item(0).SubItems(3).Text
             pag = New clsShapeDoneFiles
 
             SaveJobAndRelatedInfo(True)
@@ -26,7 +26,7 @@ Partial Public Class frmMainExpert
             Dim FolderIndex As String()
             ReDim FolderIndex(Data.dvFolderStructures.Count)
 
-            lsJobName = ""
+            lsJobGUIDs = ""
             Dim iSubStart As Integer = 0
             Dim iSubEnd As Integer = 0
             ' Selected folders are queued for expansion. Selected jobs go straight into the
@@ -36,7 +36,7 @@ Partial Public Class frmMainExpert
                     FolderIndex(iSubEnd) = lvJobs.SelectedItems(i).SubItems(3).Text
                     iSubEnd += 1
                 Else
-                    lsJobName &= lvJobs.SelectedItems(i).SubItems(3).Text & ","
+                    lsJobGUIDs &= lvJobs.SelectedItems(i).SubItems(3).Text & ","
                 End If
             Next
 
@@ -53,24 +53,24 @@ Partial Public Class frmMainExpert
                 Next
 
                 For x = 0 To Data.dvJobRecords.Count - 1
-                    lsJobName &= Data.dvJobRecords.Item(x).Item("JobGUID") & ","
+                    lsJobGUIDs &= Data.dvJobRecords.Item(x).Item("JobGUID") & ","
                 Next
                 iSubStart += 1
             Loop
 
-            Dim JobNames() As String
+            Dim JobGUIDs() As String
 
-            ' Every name in lsJobName ends with a comma, so Split leaves one empty element at the
+            ' Every GUID in lsJobGUIDs ends with a comma, so Split leaves one empty element at the
             ' end. Length - 2 is therefore the last real job index. For example, "a,b," splits to
             ' {"a","b",""}: Length 3, last index 1.
-            JobNames = lsJobName.Split(",")
+            JobGUIDs = lsJobGUIDs.Split(",")
 
             Dim iPAG As ZipFile
 
             ' A combined archive is made only for two or more jobs (Length - 2 > 0). With one job,
             ' "a," gives Length 2 and 0, so only that job's own .pag is produced and nothing is
             ' deleted later.
-            If JobNames.Length - 2 > 0 Then
+            If JobGUIDs.Length - 2 > 0 Then
                 ' The name is built from Now.ToString with slashes, colons and spaces removed. Its
                 ' form therefore follows the current culture's date format.
                 iPAG = New ZipFile(Data.dvSystemDefaults(0).Item("ZALNENIXPath") & "\PackAndGo\" & _
@@ -78,22 +78,22 @@ Partial Public Class frmMainExpert
             End If
 
             ' Maximum equals the job count, so Value = i + 1 reaches it on the last job.
-            ProgressBar1.Maximum = JobNames.Length - 1
-            For i = 0 To JobNames.Length - 2
+            ProgressBar1.Maximum = JobGUIDs.Length - 1
+            For i = 0 To JobGUIDs.Length - 2
                 Cursor.Current = Cursors.WaitCursor
-                fg.GenerateSingleJobRun(JobNames.GetValue(i), pag)
+                fg.GenerateSingleJobRun(JobGUIDs.GetValue(i), pag)
                 ' Narrows the views to this job so that row 0 supplies its JobName to Pack and to the
                 ' per-job file name JobName_JobGUID.pag, and Pack exports its dynamic variables.
-                Data.dvJobRecords.RowFilter = "JobGUID = '" & JobNames.GetValue(i) & "'"
-                Data.dvDynVars.RowFilter = "JobGUID = '" & JobNames.GetValue(i) & "'"
+                Data.dvJobRecords.RowFilter = "JobGUID = '" & JobGUIDs.GetValue(i) & "'"
+                Data.dvDynVars.RowFilter = "JobGUID = '" & JobGUIDs.GetValue(i) & "'"
                 ' When Pack returns False, the run stops at this job. Later jobs are not packed,
                 ' the per-job files are not removed and no completion message is shown.
-                skip = pack.Pack(JobNames.GetValue(i), JobNames.Length - 2)
+                skip = pack.Pack(JobGUIDs.GetValue(i), JobGUIDs.Length - 2)
                 ProgressBar1.Visible = True
                 ProgressBar1.Value = i + 1
 
                 If skip Then
-                    If JobNames.Length - 2 > 0 Then
+                    If JobGUIDs.Length - 2 > 0 Then
                         iPAG.Add(Data.dvSystemDefaults(0).Item("ZALNENIXPath") & "\PackAndGo\" & _
                         Data.dvJobRecords(0).Item("JobName") & "_" & Data.dvJobRecords(0).Item("JobGUID") & ".pag", False)
                     End If
@@ -105,15 +105,15 @@ Partial Public Class frmMainExpert
                 End If
             Next
 
-            If JobNames.Length - 2 > 0 Then
+            If JobGUIDs.Length - 2 > 0 Then
                 iPAG.Close()
             End If
 
-            If JobNames.Length - 2 > 0 Then
+            If JobGUIDs.Length - 2 > 0 Then
                 ' Once the combined archive is closed, the per-job .pag files are removed. A
                 ' failed delete is ignored so the remaining files are still tried.
-                For g As Integer = 0 To JobNames.Length - 2
-                    Data.dvJobRecords.RowFilter = "JobGUID = '" & JobNames.GetValue(g) & "'"
+                For g As Integer = 0 To JobGUIDs.Length - 2
+                    Data.dvJobRecords.RowFilter = "JobGUID = '" & JobGUIDs.GetValue(g) & "'"
                     Try
                         My.Computer.FileSystem.DeleteFile(Data.dvSystemDefaults(0).Item("ZALNENIXPath") & "\PackAndGo\" & _
                         Data.dvJobRecords(0).Item("JobName") & "_" & Data.dvJobRecords(0).Item("JobGUID") & ".pag")
@@ -425,19 +425,19 @@ Partial Public Class frmMainExpert
             Cursor.Current = Cursors.WaitCursor
 
 
-            Dim lsJobName As String
+            Dim lsJobGUID As String
             Dim pag As clsShapeDoneFiles
             ' Only the first selected job is generated and packed. The selection count is passed
             ' as the job total.
-            lsJobName = lvJobs.SelectedItems.Item(0).SubItems(3).Text
+            lsJobGUID = lvJobs.SelectedItems.Item(0).SubItems(3).Text
             pag = New clsShapeDoneFiles
 
             SaveJobAndRelatedInfo(True)
 
             fg.InitClass(Data)
-            fg.GenerateSingleJobRun(lsJobName, pag)
+            fg.GenerateSingleJobRun(lsJobGUID, pag)
 
-            pack.Pack(lsJobName, lvJobs.SelectedItems.Count)
+            pack.Pack(lsJobGUID, lvJobs.SelectedItems.Count)
 
             Data.dvJobRecords.RowFilter = ""
 
