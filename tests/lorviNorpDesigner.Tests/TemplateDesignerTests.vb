@@ -1,6 +1,6 @@
 ' The layout designer's jobs, driven through its own buttons. Layouts live in the designer's fixed
 ' folder C:\Router-SELTEVIA\LabelTemplates\Layouts\ (mapped by the WinPaths preload); each test uses
-' its own "T9 …" names and removes its files.
+' its own "Test …" names and removes its files.
 Public Class TemplateDesignerTests
     Implements IDisposable
 
@@ -14,7 +14,7 @@ Public Class TemplateDesignerTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f In opened : f.Dispose() : Next
-        For Each name In {"T9 New", "T9 Edit", "T9 Delete", "T9 Grid", "T9 Renamed"}
+        For Each name In {"Test New", "Test Edit", "Test Delete", "Test Grid", "Test Renamed"}
             If File.Exists(LayoutDir & name & ".xml") Then File.Delete(LayoutDir & name & ".xml")
         Next
     End Sub
@@ -81,15 +81,15 @@ Public Class TemplateDesignerTests
         Dim designer = Open()
         ClickWithDialog(designer, "newButton",
             Sub(dlg)
-                Ctl(Of TextBox)(dlg, "nameTextBox").Text = "T9 New"
+                Ctl(Of TextBox)(dlg, "nameTextBox").Text = "Test New"
                 SetNumber(dlg, "pageWidthUpDown", 8.5D) : SetNumber(dlg, "pageHeightUpDown", 11)
                 SetNumber(dlg, "rowsUpDown", 10) : SetNumber(dlg, "columnsUpDown", 3)
                 SetNumber(dlg, "pageMarginVerticalUpDown", 0.5D) : SetNumber(dlg, "panelMarginHorizontalUpDown", 0.125D)
                 Ctl(Of Button)(dlg, "okButton").PerformClick()
             End Sub)
-        Assert.True(File.Exists(LayoutDir & "T9 New.xml"))
+        Assert.True(File.Exists(LayoutDir & "Test New.xml"))
 
-        Dim row = RowOf(Open(), "T9 New")
+        Dim row = RowOf(Open(), "Test New")
         Assert.Equal(10.0F, row.Cells("numPanelsVerticalDataGridViewTextBoxColumn").Value)
         Assert.Equal(3.0F, row.Cells("numPanelsHorizontalDataGridViewTextBoxColumn").Value)
         Assert.Equal(8.5F, row.Cells("pageSizeHorizontalDataGridViewTextBoxColumn").Value)
@@ -99,9 +99,9 @@ Public Class TemplateDesignerTests
 
     <Fact>
     Public Sub EditedLayoutIsSavedAgain()
-        serializer.SerializeLabelLayoutTemplate(LayoutDir & "T9 Edit.xml", Sample("T9 Edit", 2, 2))
+        serializer.SerializeLabelLayoutTemplate(LayoutDir & "Test Edit.xml", Sample("Test Edit", 2, 2))
         Dim designer = Open()
-        SelectRow(designer, "T9 Edit")
+        SelectRow(designer, "Test Edit")
         Dim shownRows As Decimal
         ClickWithDialog(designer, "EditButton",
             Sub(dlg)
@@ -110,64 +110,64 @@ Public Class TemplateDesignerTests
                 Ctl(Of Button)(dlg, "okButton").PerformClick()
             End Sub)
         Assert.Equal(2D, shownRows)
-        Dim saved = serializer.DeserializeLabelLayoutTemplate(LayoutDir & "T9 Edit.xml")
+        Dim saved = serializer.DeserializeLabelLayoutTemplate(LayoutDir & "Test Edit.xml")
         Assert.Equal(4.0F, saved.NumPanelsVertical)
         Assert.Equal(2.625F, saved.PanelSizeHorizontal)
-        Assert.Equal(4.0F, RowOf(designer, "T9 Edit").Cells("numPanelsVerticalDataGridViewTextBoxColumn").Value)
+        Assert.Equal(4.0F, RowOf(designer, "Test Edit").Cells("numPanelsVerticalDataGridViewTextBoxColumn").Value)
     End Sub
 
     ' A layout's name is its file's name: one file and one row per name, through rename and reuse.
     <Fact>
     Public Sub EachLayoutNameHoldsOneFileAndOneRow()
-        serializer.SerializeLabelLayoutTemplate(LayoutDir & "T9 Edit.xml", Sample("T9 Edit", 2, 2))
-        serializer.SerializeLabelLayoutTemplate(LayoutDir & "T9 Delete.xml", Sample("T9 Delete", 1, 1))
+        serializer.SerializeLabelLayoutTemplate(LayoutDir & "Test Edit.xml", Sample("Test Edit", 2, 2))
+        serializer.SerializeLabelLayoutTemplate(LayoutDir & "Test Delete.xml", Sample("Test Delete", 1, 1))
         Dim designer = Open()
         Dim rename = Sub(name As String)
                          SelectRow(designer, name)
                          ClickWithDialog(designer, "EditButton",
                              Sub(dlg)
-                                 Ctl(Of TextBox)(dlg, "nameTextBox").Text = "T9 Renamed"
+                                 Ctl(Of TextBox)(dlg, "nameTextBox").Text = "Test Renamed"
                                  Ctl(Of Button)(dlg, "okButton").PerformClick()
                              End Sub)
                      End Sub
         Dim renamedRows = Function() Ctl(Of DataGridView)(designer, "layoutGridView").Rows.Cast(Of DataGridViewRow)().
-            Where(Function(r) CStr(r.Cells("nameDataGridViewTextBoxColumn").Value) = "T9 Renamed").ToList()
+            Where(Function(r) CStr(r.Cells("nameDataGridViewTextBoxColumn").Value) = "Test Renamed").ToList()
 
-        rename("T9 Edit")
-        Assert.False(File.Exists(LayoutDir & "T9 Edit.xml"))
-        Assert.True(File.Exists(LayoutDir & "T9 Renamed.xml"))
+        rename("Test Edit")
+        Assert.False(File.Exists(LayoutDir & "Test Edit.xml"))
+        Assert.True(File.Exists(LayoutDir & "Test Renamed.xml"))
 
         ClickWithDialog(designer, "newButton",
             Sub(dlg)
-                Ctl(Of TextBox)(dlg, "nameTextBox").Text = "T9 Renamed"
+                Ctl(Of TextBox)(dlg, "nameTextBox").Text = "Test Renamed"
                 SetNumber(dlg, "rowsUpDown", 5)
                 Ctl(Of Button)(dlg, "okButton").PerformClick()
             End Sub)
         Assert.Single(renamedRows())
         Assert.Equal(5.0F, renamedRows()(0).Cells("numPanelsVerticalDataGridViewTextBoxColumn").Value)
 
-        rename("T9 Delete")
-        Assert.False(File.Exists(LayoutDir & "T9 Delete.xml"))
+        rename("Test Delete")
+        Assert.False(File.Exists(LayoutDir & "Test Delete.xml"))
         Assert.Single(renamedRows())
         Assert.Equal(1.0F, renamedRows()(0).Cells("numPanelsVerticalDataGridViewTextBoxColumn").Value)
     End Sub
 
     <Fact>
     Public Sub DeleteRemovesFileAndRow()
-        serializer.SerializeLabelLayoutTemplate(LayoutDir & "T9 Delete.xml", Sample("T9 Delete", 1, 1))
+        serializer.SerializeLabelLayoutTemplate(LayoutDir & "Test Delete.xml", Sample("Test Delete", 1, 1))
         Dim designer = Open()
-        SelectRow(designer, "T9 Delete")
+        SelectRow(designer, "Test Delete")
         Ctl(Of Button)(designer, "DeleteButton").PerformClick()
-        Assert.False(File.Exists(LayoutDir & "T9 Delete.xml"))
-        Assert.Null(RowOf(designer, "T9 Delete"))
+        Assert.False(File.Exists(LayoutDir & "Test Delete.xml"))
+        Assert.Null(RowOf(designer, "Test Delete"))
     End Sub
 
     <Fact>
     Public Sub PreviewDrawsLabelGrid()
-        Dim layout = Sample("T9 Grid", 2, 3)
-        serializer.SerializeLabelLayoutTemplate(LayoutDir & "T9 Grid.xml", layout)
+        Dim layout = Sample("Test Grid", 2, 3)
+        serializer.SerializeLabelLayoutTemplate(LayoutDir & "Test Grid.xml", layout)
         Dim designer = Open()
-        SelectRow(designer, "T9 Grid")
+        SelectRow(designer, "Test Grid")
         Dim preview = Ctl(Of templatePreview)(designer, "templatePreview1")
         Using bmp As New Bitmap(preview.Width, preview.Height)
             preview.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
