@@ -3,8 +3,8 @@ Imports System.Threading
 Imports Microsoft.Win32
 
 ' The engine core of frmLSPEngine, brought across from 001_AutomationRunJob's copy of the class
-' (frmLSPEngine.3.vb and .6.vb there) with the names 027's form uses: the run timer is tmDuration
-' shown in lblDuration, and ErrorWrapper takes the procedure name.
+' (frmLSPEngine.RunJob.vb and .StatusAndEvents.vb there) with the names 027's form uses: the run
+' timer is tmDuration shown in lblDuration, and ErrorWrapper takes the procedure name.
 Partial Public Class frmLSPEngine
     Inherits System.Windows.Forms.Form
 
