@@ -95,7 +95,7 @@ Namespace TorraRex
 
     ''' <summary>
     ''' Results of service calls that this library does not make; named by the completed-event
-    ''' classes of Reference.2.vb and Reference.3.vb.
+    ''' classes of Reference.SerialTicketEventArgs.vb and Reference.HelloAndProjectEventArgs.vb.
     ''' </summary>
     <Serializable(), XmlType([Namespace]:="http://tempuri.org/")>
     Partial Public Class ReturnValue
