@@ -258,7 +258,7 @@ Partial Public Class frmLSPEngine
                                     sSourceFile = "AnestParts"
                                 End If
                             Catch VBError As IOException
-                                MessageBox.Show(CStr(sSourceFile & " could not be deleted because it is in use."), _
+                                MessageBox.Show(sSourceFile & " could not be deleted because it is in use.", _
                                 MSGBOX_CAPTION, _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
@@ -279,7 +279,7 @@ Partial Public Class frmLSPEngine
                                 End If
 
                             Catch VBError As IOException
-                                MessageBox.Show(CStr(sSourceFile & " could not be deleted because it is in use."), _
+                                MessageBox.Show(sSourceFile & " could not be deleted because it is in use.", _
                                 MSGBOX_CAPTION, _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
@@ -301,7 +301,7 @@ Partial Public Class frmLSPEngine
                                 End If
 
                             Catch VBError As IOException
-                                MessageBox.Show(CStr(sSourceFile & " could not be deleted because it is in use."), _
+                                MessageBox.Show(sSourceFile & " could not be deleted because it is in use.", _
                                 MSGBOX_CAPTION, _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
@@ -322,7 +322,7 @@ Partial Public Class frmLSPEngine
                                 End If
 
                             Catch VBError As IOException
-                                MessageBox.Show(CStr(sSourceFile & " could not be deleted because it is in use."), _
+                                MessageBox.Show(sSourceFile & " could not be deleted because it is in use.", _
                                 MSGBOX_CAPTION, _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
@@ -343,7 +343,7 @@ Partial Public Class frmLSPEngine
                                 End If
 
                             Catch VBError As IOException
-                                MessageBox.Show(CStr(sSourceFile & " could not be deleted because it is in use."), _
+                                MessageBox.Show(sSourceFile & " could not be deleted because it is in use.", _
                                 MSGBOX_CAPTION, _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
@@ -364,7 +364,7 @@ Partial Public Class frmLSPEngine
                                 End If
 
                             Catch VBError As IOException
-                                MessageBox.Show(CStr(sSourceFile & " could not be deleted because it is in use."), _
+                                MessageBox.Show(sSourceFile & " could not be deleted because it is in use.", _
                                 MSGBOX_CAPTION, _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
@@ -385,7 +385,7 @@ Partial Public Class frmLSPEngine
                                 End If
 
                             Catch VBError As IOException
-                                MessageBox.Show(CStr(sSourceFile & " could not be deleted because it is in use."), _
+                                MessageBox.Show(sSourceFile & " could not be deleted because it is in use.", _
                                 MSGBOX_CAPTION, _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
@@ -410,7 +410,7 @@ Partial Public Class frmLSPEngine
                                 End If
 
                             Catch VBError As IOException
-                                MessageBox.Show(CStr(sSourceFile & " could not be deleted because it is in use."), _
+                                MessageBox.Show(sSourceFile & " could not be deleted because it is in use.", _
                                 MSGBOX_CAPTION, _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
@@ -444,7 +444,7 @@ Partial Public Class frmLSPEngine
                                     sSourceFile = "AnestParts"
                                 End If
                             Catch VBError As IOException
-                                MessageBox.Show(CStr(sSourceFile & " could not be deleted because it is in use."), _
+                                MessageBox.Show(sSourceFile & " could not be deleted because it is in use.", _
                                 MSGBOX_CAPTION, _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
@@ -466,7 +466,7 @@ Partial Public Class frmLSPEngine
                                 End If
 
                             Catch VBError As IOException
-                                MessageBox.Show(CStr(sSourceFile & " could not be deleted because it is in use."), _
+                                MessageBox.Show(sSourceFile & " could not be deleted because it is in use.", _
                                 MSGBOX_CAPTION, _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
@@ -490,7 +490,7 @@ Partial Public Class frmLSPEngine
                                 End If
 
                             Catch VBError As IOException
-                                MessageBox.Show(CStr(sSourceFile & " could not be deleted because it is in use."), _
+                                MessageBox.Show(sSourceFile & " could not be deleted because it is in use.", _
                                 MSGBOX_CAPTION, _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
@@ -513,7 +513,7 @@ Partial Public Class frmLSPEngine
                                 End If
 
                             Catch VBError As IOException
-                                MessageBox.Show(CStr(sSourceFile & " could not be deleted because it is in use."), _
+                                MessageBox.Show(sSourceFile & " could not be deleted because it is in use.", _
                                 MSGBOX_CAPTION, _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
@@ -536,7 +536,7 @@ Partial Public Class frmLSPEngine
                                 End If
 
                             Catch VBError As IOException
-                                MessageBox.Show(CStr(sSourceFile & " could not be deleted because it is in use."), _
+                                MessageBox.Show(sSourceFile & " could not be deleted because it is in use.", _
                                 MSGBOX_CAPTION, _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
@@ -557,7 +557,7 @@ Partial Public Class frmLSPEngine
                                 End If
 
                             Catch VBError As IOException
-                                MessageBox.Show(CStr(sSourceFile & " could not be deleted because it is in use."), _
+                                MessageBox.Show(sSourceFile & " could not be deleted because it is in use.", _
                                 MSGBOX_CAPTION, _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
@@ -580,7 +580,7 @@ Partial Public Class frmLSPEngine
                                 End If
 
                             Catch VBError As IOException
-                                MessageBox.Show(CStr(sSourceFile & " could not be deleted because it is in use."), _
+                                MessageBox.Show(sSourceFile & " could not be deleted because it is in use.", _
                                 MSGBOX_CAPTION, _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
@@ -606,7 +606,7 @@ Partial Public Class frmLSPEngine
                                 End If
 
                             Catch VBError As IOException
-                                MessageBox.Show(CStr(sSourceFile & " could not be deleted because it is in use."), _
+                                MessageBox.Show(sSourceFile & " could not be deleted because it is in use.", _
                                 MSGBOX_CAPTION, _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
