@@ -101,9 +101,9 @@ Partial Public Class frmMaterialsProperties
                         ' LanguageId 2 shows the Chinese text. Any other value, including 1, shows
                         ' the English text.
                         Select Case Data.Defaults.LanguageId
-                            Case 1
+                            Case LanguageCode.English
                                 System.Windows.Forms.MessageBox.Show("X-Dimension can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Case 2
+                            Case LanguageCode.Chinese
                                 System.Windows.Forms.MessageBox.Show("X 特点能够不是少于 0。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Case Else
                                 System.Windows.Forms.MessageBox.Show("X-Dimension can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -112,9 +112,9 @@ Partial Public Class frmMaterialsProperties
                     End If
                 Else
                     Select Case Data.Defaults.LanguageId
-                        Case 1
+                        Case LanguageCode.English
                             System.Windows.Forms.MessageBox.Show("X-Dimension can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Case 2
+                        Case LanguageCode.Chinese
                             System.Windows.Forms.MessageBox.Show("X 特点能够不是少于 0。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Case Else
                             System.Windows.Forms.MessageBox.Show("X-Dimension can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -125,9 +125,9 @@ Partial Public Class frmMaterialsProperties
                 If IsNumeric(e.FormattedValue) Then
                     If CInt(e.FormattedValue) < 0 Then
                         Select Case Data.Defaults.LanguageId
-                            Case 1
+                            Case LanguageCode.English
                                 System.Windows.Forms.MessageBox.Show("Y-Dimension can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Case 2
+                            Case LanguageCode.Chinese
                                 System.Windows.Forms.MessageBox.Show("Y 特点能够不是少于 0。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Case Else
                                 System.Windows.Forms.MessageBox.Show("Y-Dimension can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -136,9 +136,9 @@ Partial Public Class frmMaterialsProperties
                     End If
                 Else
                     Select Case Data.Defaults.LanguageId
-                        Case 1
+                        Case LanguageCode.English
                             System.Windows.Forms.MessageBox.Show("Y-Dimension can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Case 2
+                        Case LanguageCode.Chinese
                             System.Windows.Forms.MessageBox.Show("Y 特点能够不是少于 0。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Case Else
                             System.Windows.Forms.MessageBox.Show("Y-Dimension can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -151,9 +151,9 @@ Partial Public Class frmMaterialsProperties
                 If IsNumeric(e.FormattedValue) Then
                     If CInt(e.FormattedValue) < 0 Then
                         Select Case Data.Defaults.LanguageId
-                            Case 1
+                            Case LanguageCode.English
                                 System.Windows.Forms.MessageBox.Show("Quantity can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Case 2
+                            Case LanguageCode.Chinese
                                 System.Windows.Forms.MessageBox.Show("量能够不是 0 或者更少。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Case Else
                                 System.Windows.Forms.MessageBox.Show("Quantity can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -161,9 +161,9 @@ Partial Public Class frmMaterialsProperties
                         e.Cancel = True
                     ElseIf CInt(e.FormattedValue) > 999 Then
                         Select Case Data.Defaults.LanguageId
-                            Case 1
+                            Case LanguageCode.English
                                 System.Windows.Forms.MessageBox.Show("Quantity must be less than 1000.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Case 2
+                            Case LanguageCode.Chinese
                                 System.Windows.Forms.MessageBox.Show("量能够不是 0 或者更少。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Case Else
                                 System.Windows.Forms.MessageBox.Show("Quantity must be less than 1000.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -172,9 +172,9 @@ Partial Public Class frmMaterialsProperties
                     End If
                 Else
                     Select Case Data.Defaults.LanguageId
-                        Case 1
+                        Case LanguageCode.English
                             System.Windows.Forms.MessageBox.Show("Quantity can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Case 2
+                        Case LanguageCode.Chinese
                             System.Windows.Forms.MessageBox.Show("量能够不是 0 或者更少。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Case Else
                             System.Windows.Forms.MessageBox.Show("Quantity can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -186,9 +186,9 @@ Partial Public Class frmMaterialsProperties
                     ' Priority starts at 1, so 0 is rejected along with negative values.
                     If CInt(e.FormattedValue) <= 0 Then
                         Select Case Data.Defaults.LanguageId
-                            Case 1
+                            Case LanguageCode.English
                                 System.Windows.Forms.MessageBox.Show("Priority can not be 0 or less.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Case 2
+                            Case LanguageCode.Chinese
                                 System.Windows.Forms.MessageBox.Show("优先权能够不是 0 或者更少。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Case Else
                                 System.Windows.Forms.MessageBox.Show("Priority can not be 0 or less.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -197,9 +197,9 @@ Partial Public Class frmMaterialsProperties
                     End If
                 Else
                     Select Case Data.Defaults.LanguageId
-                        Case 1
+                        Case LanguageCode.English
                             System.Windows.Forms.MessageBox.Show("Priority can not be 0 or less.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Case 2
+                        Case LanguageCode.Chinese
                             System.Windows.Forms.MessageBox.Show("优先权能够不是 0 或者更少。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Case Else
                             System.Windows.Forms.MessageBox.Show("Priority can not be 0 or less.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -213,9 +213,9 @@ Partial Public Class frmMaterialsProperties
                     ' allowed.
                     If CDbl(e.FormattedValue) < 0 Then
                         Select Case Data.Defaults.LanguageId
-                            Case 1
+                            Case LanguageCode.English
                                 System.Windows.Forms.MessageBox.Show("Cost can not be less than 0.00.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Case 2
+                            Case LanguageCode.Chinese
                                 System.Windows.Forms.MessageBox.Show("优先权能够不是 0 或者更少。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Case Else
                                 System.Windows.Forms.MessageBox.Show("Cost can not be less than 0.00.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -224,9 +224,9 @@ Partial Public Class frmMaterialsProperties
                     End If
                 Else
                     Select Case Data.Defaults.LanguageId
-                        Case 1
+                        Case LanguageCode.English
                             System.Windows.Forms.MessageBox.Show("Cost can not be less than 0.00.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Case 2
+                        Case LanguageCode.Chinese
                             System.Windows.Forms.MessageBox.Show("优先权能够不是 0 或者更少。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Case Else
                             System.Windows.Forms.MessageBox.Show("Cost can not be less than 0.00.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -248,9 +248,9 @@ Partial Public Class frmMaterialsProperties
                 Dim ans As DialogResult
 
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageCode.English
                         ans = System.Windows.Forms.MessageBox.Show("Are you sure you want to delete the selected alternate size(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                    Case 2
+                    Case LanguageCode.Chinese
                         ans = System.Windows.Forms.MessageBox.Show("你肯定你想删除被选择的碎片吗？", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                     Case Else
                         ans = System.Windows.Forms.MessageBox.Show("Are you sure you want to delete the selected alternate size(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
@@ -295,9 +295,9 @@ Partial Public Class frmMaterialsProperties
             Dim ans As DialogResult
 
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageCode.English
                     ans = System.Windows.Forms.MessageBox.Show("Are you sure you want to delete the selected alternate size(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                Case 2
+                Case LanguageCode.Chinese
                     ans = System.Windows.Forms.MessageBox.Show("你肯定你想删除被选择的碎片吗？", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 Case Else
                     ans = System.Windows.Forms.MessageBox.Show("Are you sure you want to delete the selected alternate size(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
@@ -358,9 +358,9 @@ Partial Public Class frmMaterialsProperties
             Dim ans As DialogResult
 
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageCode.English
                     ans = System.Windows.Forms.MessageBox.Show("Are you sure you want to delete the selected alternate size(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                Case 2
+                Case LanguageCode.Chinese
                     ans = System.Windows.Forms.MessageBox.Show("你肯定你想删除被选择的碎片吗？", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 Case Else
                     ans = System.Windows.Forms.MessageBox.Show("Are you sure you want to delete the selected alternate size(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)

@@ -43,11 +43,11 @@ Partial Public Class frmMaterialsProperties
 
         If dgCrossRefs.RowCount > 0 Then
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageCode.English
                     results = MessageBox.Show("Are you sure you want to delete the selected cross reference(s)?", _
                                               MSGBOX_CAPTION, MessageBoxButtons.YesNo, _
                                               MessageBoxIcon.Question)
-                Case 2
+                Case LanguageCode.Chinese
                     results = MessageBox.Show("Are you sure you want to delete the selected cross reference(s)?", _
                                                MSGBOX_CAPTION, MessageBoxButtons.YesNo, _
                                                MessageBoxIcon.Question)
@@ -71,11 +71,11 @@ Partial Public Class frmMaterialsProperties
 
         If dgCrossRefs.RowCount > 0 Then
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageCode.English
                     results = MessageBox.Show("Are you sure you want to delete the selected cross reference(s)?", _
                                               MSGBOX_CAPTION, MessageBoxButtons.YesNo, _
                                               MessageBoxIcon.Question)
-                Case 2
+                Case LanguageCode.Chinese
                     results = MessageBox.Show("Are you sure you want to delete the selected cross reference(s)?", _
                                                MSGBOX_CAPTION, MessageBoxButtons.YesNo, _
                                                MessageBoxIcon.Question)
@@ -104,11 +104,11 @@ Partial Public Class frmMaterialsProperties
         If e.KeyValue = Keys.Delete Then
             If dgCrossRefs.RowCount > 0 Then
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageCode.English
                         results = MessageBox.Show("Are you sure you want to delete the selected cross reference(s)?", _
                                                   MSGBOX_CAPTION, MessageBoxButtons.YesNo, _
                                                   MessageBoxIcon.Question)
-                    Case 2
+                    Case LanguageCode.Chinese
                         results = MessageBox.Show("Are you sure you want to delete the selected cross reference(s)?", _
                                                    MSGBOX_CAPTION, MessageBoxButtons.YesNo, _
                                                    MessageBoxIcon.Question)
@@ -209,9 +209,9 @@ Partial Public Class frmMaterialsProperties
             ' passes IsNumeric.
             If Strings.Left(txtScrapCutDistanceFromPart.Text, 1) = "-" Then
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageCode.English
                         MessageBox.Show("Distance can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Case 2
+                    Case LanguageCode.Chinese
                         MessageBox.Show("Distance can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Case Else
                         MessageBox.Show("Distance can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -221,9 +221,9 @@ Partial Public Class frmMaterialsProperties
                 txtScrapCutDistanceFromPart.Text = CStr(Data.dvMaterials.Item(0).Item("ScrapCutDistFromPart"))
             ElseIf Not IsNumeric(txtScrapCutDistanceFromPart.Text) Then
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageCode.English
                         MessageBox.Show("Distance must be numeric.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Case 2
+                    Case LanguageCode.Chinese
                         MessageBox.Show("Distance must be numeric.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Case Else
                         MessageBox.Show("Distance must be numeric.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -265,10 +265,10 @@ Partial Public Class frmMaterialsProperties
 
         If txtMatDesc.Text.Trim = "" Then
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageCode.English
                     MessageBox.Show("The Material Description can not be blank.", modStartUp.MSGBOX_CAPTION, _
                                     MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Case 2
+                Case LanguageCode.Chinese
                     MessageBox.Show("The Material Description can not be blank.", modStartUp.MSGBOX_CAPTION, _
                                     MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case Else
@@ -280,10 +280,10 @@ Partial Public Class frmMaterialsProperties
 
         If txtMatCode.Text.Trim = "" Then
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageCode.English
                     MessageBox.Show("The Material Code can not be blank.", modStartUp.MSGBOX_CAPTION, _
                                     MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Case 2
+                Case LanguageCode.Chinese
                     MessageBox.Show("The Material Code can not be blank.", modStartUp.MSGBOX_CAPTION, _
                                     MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case Else

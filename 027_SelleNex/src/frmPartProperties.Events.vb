@@ -39,10 +39,10 @@ Partial Public Class frmPartProperties
             .Clear()
             ' Item order must match in both languages, since MirrorType stores the index. Any
             ' other LanguageId leaves the list empty.
-            If Data.Defaults.LanguageId = 1 Then
+            If Data.Defaults.LanguageId = LanguageCode.English Then
                 .Add("Horizontal")
                 .Add("Vertical")
-            ElseIf Data.Defaults.LanguageId = 2 Then
+            ElseIf Data.Defaults.LanguageId = LanguageCode.Chinese Then
                 .Add("水平")
                 .Add("垂直")
             End If
@@ -454,9 +454,9 @@ Partial Public Class frmPartProperties
             If optCodeAsSinglePart.Checked Or optBoth.Checked Then
                 chkUseShapeDonePart.Checked = False
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageCode.English
                         MessageBox.Show("ShapeDone Part is not possible when 'Code as Single Part' or 'Nest and Code as Single Part' are selected.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Case 2
+                    Case LanguageCode.Chinese
                         MessageBox.Show("ShapeDone Part is not possible when 'Code as Single Part' or 'Nest and Code as Single Part' are selected.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Case Else
                         MessageBox.Show("ShapeDone Part is not possible when 'Code as Single Part' or 'Nest and Code as Single Part' are selected.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -248,7 +248,7 @@ Partial Public Class frmSystemSettings
     End Sub
 
     Private Function ConfirmDeleteDynVars() As Boolean
-        Return MessageBox.Show(If(Data.Defaults.LanguageId = 2, "你肯定你想删除被选择的有活力的变量吗？", "Are you sure you want to delete the selected dynamic variable(s)?"),
+        Return MessageBox.Show(If(Data.Defaults.LanguageId = LanguageID.SimplifiedChinese, "你肯定你想删除被选择的有活力的变量吗？", "Are you sure you want to delete the selected dynamic variable(s)?"),
                                MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes
     End Function
 

@@ -156,11 +156,11 @@ Partial Public Class frmSystemSettings
             cboLanguages.Items.AddRange(New Object() {"English", "Simplified Chinese", "Spanish"})
 
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageID.English
                     cboLanguages.Text = "English"
-                Case 2
+                Case LanguageID.SimplifiedChinese
                     cboLanguages.Text = "Simplified Chinese"
-                Case 3
+                Case LanguageIdEnum.Spanish
                     cboLanguages.Text = "Spanish"
                 Case Else
                     cboLanguages.Text = "English"
@@ -472,11 +472,11 @@ Partial Public Class frmSystemSettings
             ' Only id 2 gets the Chinese prompt. Every other id, including 3, gets the English
             ' one.
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageID.English
                     result = MessageBox.Show("Are you sure you want to delete the selected outside layer(s)?", _
                     MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
-                Case 2
+                Case LanguageID.SimplifiedChinese
                     result = MessageBox.Show("你肯定你想删除被选择的外面的层吗？", _
                     MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 Case Else
