@@ -288,10 +288,10 @@ Partial Public Class frmLSPEngine
             End If
 
             'Set the size of the form and hide the trace window layer if necessary
-            Dim bShowTraceWindow As String = GetSetting("Mac2Code", "AcadSettings", "ViewTraceWindow")
+            Dim sShowTraceWindow As String = GetSetting("Mac2Code", "AcadSettings", "ViewTraceWindow")
             ' GetSetting returns an empty string when the key is missing, so a missing setting
             ' hides the trace area.
-            If bShowTraceWindow = "1" Then
+            If sShowTraceWindow = "1" Then
                 ' At 601 pixels the trace area is visible; at 455 the form is cut off above it.
                 Me.Height = 601
             Else

@@ -21,7 +21,7 @@ Partial Public Class frmLSPEngine
         Dim dwgFileName As String
         Dim wmfFileName As String
         Dim shapeDoneDataFile As String
-        Dim pbBeamShape As Boolean = False
+        Dim bBeamShape As Boolean = False
         '*** Determines if we have a special case condition where BT proc. generated a vec 
         '*** file because a bulge was present in a glass part.  We need this information
         '*** because frmIWImportFiles can be driven by GoToShapeDoneFile needing to know
@@ -55,16 +55,16 @@ Partial Public Class frmLSPEngine
 
             '*** Read local part info from ShapeDone.Dat file if it exists
             shapeDoneDataFile = Path.GetDirectoryName(psShapeDoneFile) & "\" & Path.GetFileNameWithoutExtension(psShapeDoneFile) & ".dat"
-            ' Any failure here keeps pbBeamShape False and the part is recorded with status 1.
+            ' Any failure here keeps bBeamShape False and the part is recorded with status 1.
             ' That covers a missing .dat file, an empty first line or text that is not a boolean.
             Try
                 Dim shapeDoneDataStream As New StreamReader(shapeDoneDataFile)
-                pbBeamShape = Convert.ToBoolean(shapeDoneDataStream.ReadLine().ToString())
+                bBeamShape = Convert.ToBoolean(shapeDoneDataStream.ReadLine().ToString())
                 shapeDoneDataStream.Close()
             Catch ex As Exception
             End Try
             '*** Update ShapeDone information
-            If pbBeamShape = True Then
+            If bBeamShape = True Then
                 ' Status 2 marks a beam shape, 1 a plain shape-done part, 0 a part with no done
                 ' file.
                 ShapeDoneFileList.Add(psPartGUID, 2, psShapeDoneFile, psAnestPartsLoc & "\" & Utilities.AllTrim(psPassedPartName, False), psMatCode, "")
