@@ -16,7 +16,7 @@ Partial Public Class frmMaterialsProperties
                     ' it is but keeps the loaded code.
                     If mode = 0 Or mode = 1 Then
                         txtMatDesc.Text = CStr(.Item(0)("MatDesc"))
-                    ElseIf mode = 3 Then
+                    ElseIf mode = RecordMode.Copy Then
                         txtMatDesc.Text = "Copy of " & .Item(0)("MatDesc")
                         txtMatCode.Text = ""
                     End If
@@ -311,7 +311,7 @@ Partial Public Class frmMaterialsProperties
                     If .Item(i)("MatCode").ToString.ToUpper.Trim = txtMatCode.Text.ToUpper.Trim And _
                     .Item(i)("MaterialId") <> mlngMaterialId Then intMatCodeCount += 1
                 Next i
-            ElseIf mode = 2 Or mode = 3 Then
+            ElseIf mode = 2 Or mode = RecordMode.Copy Then
                 For i = 0 To .Count - 1
                     If .Item(i)("MatDesc").ToString.ToUpper.Trim = txtMatDesc.Text.ToUpper.Trim Then
                         intMatDescCount += 1

@@ -317,9 +317,9 @@ Partial Public Class frmMaterialsProperties
 					End If
 				Next
 
-			ElseIf mode = 2 Or mode = 3 Then
+			ElseIf mode = 2 Or mode = RecordMode.Copy Then
 				'material has no scraps so we need to add one row to the scrap dataview and assign it the correct materialId
-				If mode = 3 Then
+				If mode = RecordMode.Copy Then
 					AddNewRow()
 				Else
 					' If the material has no scrap rows yet, a new row is added. Otherwise the
@@ -409,7 +409,7 @@ Partial Public Class frmMaterialsProperties
 			' This runs after SaveMaterials in the Finally above. The copied material is found by
 			' description, which relies on the duplicate check made earlier, since mode 3 is not
 			' 0.
-			If mode = 3 And mbCopyScrap Then
+			If mode = RecordMode.Copy And mbCopyScrap Then
 				'we need to add scraps to the new material
 				Data.dvMaterials.RowFilter = "MatDesc = '" & txtMatDesc.Text.Replace("'", "''") & "'"
 

@@ -192,7 +192,7 @@ Partial Public Class frmMaterialsProperties
         drScraps.Item("StockType") = "0"
 
         ' When mode is 3, the row is only shown in the grid and is not added to the Scraps table.
-        If mode <> 3 Then
+        If mode <> RecordMode.Copy Then
             Data.ds.Tables("Scraps").Rows.Add(drScraps)
         End If
         ' The grid row carries the same ScrapId so that the validation and delete handlers can

@@ -49,7 +49,7 @@ Partial Public Class frmMaterialsProperties
     ''' scrap-copy flag is only stored.
     ''' </summary>
     Public Sub ShowMe(ByVal strMaterialDesc As String, ByVal intMaterialId As Integer, ByVal bCopyScrap As Boolean)
-        mode = 3
+        mode = RecordMode.Copy
         mlngMaterialId = intMaterialId
         mbCopyScrap = bCopyScrap
         ShowDialog()
@@ -108,7 +108,7 @@ Partial Public Class frmMaterialsProperties
             If mode = 2 Then
                 ' Leaves the defaults written by the parameterless ShowMe in place.
                 Exit Try
-            ElseIf mode = 1 Or mode = 3 Then
+            ElseIf mode = 1 Or mode = RecordMode.Copy Then
                 LoadMaterial()
             Else
                 ' With several rows, the description, code, handling code and the first tab
