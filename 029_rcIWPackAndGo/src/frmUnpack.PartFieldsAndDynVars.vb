@@ -39,7 +39,6 @@ Partial Public Class frmUnpack
         ' Only this first call passes True and nColumnCountAdjustment; every later call passes 0.
         ' PartGUID is read with no length guard, so every row must have at least this column.
         partRecord.PartGUID = partRecord.PartGUID_(row(columncount.ColumnCounter(True, nColumnCountAdjustment, False)).Value)
-        ' BUGS! 57290 
         If row.Count < columncount.ColumnCounter(False, 0, True) + 2 Then
             partRecord.JobGUID = partRecord.JobGUID_(Nothing)
         Else
@@ -379,7 +378,7 @@ Partial Public Class frmUnpack
             partRecord.LabelInfo5 = partRecord.LabelInfo5_(row(columncount.ColumnCounter(False, 0, False)).Value)
         End If
 
-        'new point index : IWP328
+        'new point index
         If row.Count < columncount.ColumnCounter(False, 0, True) + 2 Then
             partRecord.LabelInfo6 = partRecord.LabelInfo6_(Nothing)
         Else
@@ -405,20 +404,19 @@ Partial Public Class frmUnpack
         Else
             partRecord.MaterialID = partRecord.MaterialID_(row(columncount.ColumnCounter(False, 0, False)).Value)
         End If
-        'part rotation from 3D nest data for new cbware 8.0 - ticket 62241
+        'part rotation from 3D nest data for new cbware 8.0
         If row.Count < columncount.ColumnCounter(False, 0, True) + 2 Then
             partRecord.NestPartRotation = partRecord.NestPartRotation_(Nothing)
         Else
             partRecord.NestPartRotation = partRecord.NestPartRotation_(row(columncount.ColumnCounter(False, 0, False)).Value)
         End If
 
-        ' 2009- WP-19
         If row.Count < columncount.ColumnCounter(False, 0, True) + 2 Then
             partRecord.FillerQty = partRecord.FillerQty_(Nothing)
         Else
             partRecord.FillerQty = partRecord.FillerQty_(row(columncount.ColumnCounter(False, 0, False)).Value)
         End If
-        'IWP-420:  Open cart by major_control_key
+        'Open cart by major_control_key
         If row.Count < columncount.ColumnCounter(False, 0, True) + 2 Then
             partRecord.OpenCartControlKey = partRecord.OpenCartControlKey_(Nothing)
         Else
@@ -434,7 +432,6 @@ Partial Public Class frmUnpack
         Else
             partRecord.MirrorType = partRecord.MirrorType_(row(columncount.ColumnCounter(False, 0, False)).Value)
         End If
-        'IWP619
         If row.Count < columncount.ColumnCounter(False, 0, True) + 2 Then
             partRecord.ClusterName = partRecord.ClusterName_(Nothing)
         Else
@@ -465,7 +462,6 @@ Partial Public Class frmUnpack
         Else
             partRecord.ClusterExpansion2 = partRecord.ClusterExpansion2_(row(columncount.ColumnCounter(False, 0, False)).Value)
         End If
-        ' >IWP-420
 
     End Sub
 
