@@ -129,32 +129,32 @@ Partial Public Class clsData
 
         Dim strMsg As String = ""
         Dim i As Integer
-        Dim l As Integer
+        Dim nCheckResult As Integer
         ' Loops over dvMaterials but checks against dv. Because that check sets and clears dv's
         ' RowFilter, dv must be a separate view. Each row of a duplicated pair adds its own line
         ' to the message.
         With dvMaterials
             For i = 0 To .Count - 1
-                l = MaterialDatabaseIntegrityCheck(Utilities.AllTrim(.Item(i).Item("Matdesc").ToString, False), Utilities.AllTrim(.Item(i).Item("Matcode").ToString, False), dv)
-                If l = 2 Then
+                nCheckResult = MaterialDatabaseIntegrityCheck(Utilities.AllTrim(.Item(i).Item("Matdesc").ToString, False), Utilities.AllTrim(.Item(i).Item("Matcode").ToString, False), dv)
+                If nCheckResult = 2 Then
                     strMsg = strMsg & "Duplicate Material Description found for " & Utilities.AllTrim(.Item(i).Item("Matdesc").ToString, False) & " (" & Utilities.AllTrim(.Item(i).Item("MatCode").ToString, False) & ")" & Chr(13)
 
                 End If
-                If l = 1 Then
+                If nCheckResult = 1 Then
                     strMsg = strMsg & "Duplicate Material Code found for " & Utilities.AllTrim(.Item(i).Item("Matdesc").ToString, False) & " (" & Utilities.AllTrim(.Item(i).Item("MatCode").ToString, False) & ")" & Chr(13)
 
                 End If
-                If l = 3 Then
+                If nCheckResult = 3 Then
                     strMsg = strMsg & "Duplicate Material Code and Duplicate Material Description found for " & Utilities.AllTrim(.Item(i).Item("Matdesc").ToString, False) & " (" & Utilities.AllTrim(.Item(i).Item("MatCode").ToString, False) & ")" & Chr(13)
 
                 End If
-                If l = 4 Then
+                If nCheckResult = 4 Then
                     strMsg = strMsg & "Material Code: " & Utilities.AllTrim(.Item(i).Item("MatCode").ToString, False) & Chr(13) & Chr(10) & _
                     "Material Description: " & Utilities.AllTrim(.Item(i).Item("Matdesc").ToString, False) & Chr(13) & Chr(10) & _
                     "This material code contains an apostrophe or quotation mark which is not recommended and may cause problems running a job.  Please update the material database and the jobs that use this material." + vbCrLf + vbCrLf
                 End If
 
-                If l = 5 Then
+                If nCheckResult = 5 Then
                     strMsg = strMsg & "Material Code: " & Utilities.AllTrim(.Item(i).Item("MatCode").ToString, False) & Chr(13) & Chr(10) & _
                     "Material Description: " & Utilities.AllTrim(.Item(i).Item("Matdesc").ToString, False) & Chr(13) & Chr(10) & _
                     "This material description contains an apostrophe or quotation mark which is not recommended and may cause problems running a job.  Please update the material database and the jobs that use this material." + vbCrLf + vbCrLf

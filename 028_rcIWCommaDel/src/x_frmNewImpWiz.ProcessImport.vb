@@ -419,24 +419,24 @@ Partial Public Class x_frmNewImpWiz
         sJobName = Path.GetFileNameWithoutExtension(psFileName)
       End If
 
-      Dim f() As String
-      Dim g() As String
+      Dim sPathParts() As String
+      Dim sNameParts() As String
       ' With no job name, the job is named from the last path segment of sJbName, up to its first
       ' dot. For example, C:\imports\Order.A.xls gives Order.
       If sJobName.Trim.Length = 0 Then
         Try
-          f = sJbName.Split("\")
+          sPathParts = sJbName.Split("\")
         Catch ex As Exception
           sExcelFileName = FileName
-          f = sJbName.Split("\")
+          sPathParts = sJbName.Split("\")
         End Try
 
-        g = f(f.Length - 1).Split(".")
+        sNameParts = sPathParts(sPathParts.Length - 1).Split(".")
         AddDataItem(sPartName, sMat, sLength, sWidth, sHeight, iQty, sDesc, sIgnorePanel1, sBackside1, sLabelInf, _
                    sLabelInf2, sLabelInf3, sLabelInf4, "", "", sLabelInfo51, sLabelInfo61, sLabelInfo71, sLabelInfo81, _
                    "", "", "", sPartGUID, "", "", "", "", sDoitFile, sDoitFile, sKD, sKD, sPostProcessorExt, sPostProcessorExt, _
                    sRotatePart, iRotationAngle, "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", _
-                   sDoitFile, sKD, iPrintNestsInt, iPrintSinglePartsInt, sPostProcessorExt, g(0), True, iFillerQty, bStartPointLongestSide, _
+                   sDoitFile, sKD, iPrintNestsInt, iPrintSinglePartsInt, sPostProcessorExt, sNameParts(0), True, iFillerQty, bStartPointLongestSide, _
                    sNestRotation1, sDownwardMirrored, sMirrorTypeFinal, sVeneerMatchName1, sVeneerMatchLocationPoint1, sReserved1, _
                    sVeneerMatchRotation1, sReserved2, sReserved3, iPackingDirection, sNestingStart1, sSheetOrigin, sNCCodeExt1, sPartGUID)
       Else
@@ -567,16 +567,16 @@ NextRow:
 
       sMissingFile &= vbCrLf & bsMisc.MissingFiles(pIndex)
 
-      Dim intart As Integer = ds.Tables("DataItems").Rows.Count - 1
+      Dim nDataRow As Integer = ds.Tables("DataItems").Rows.Count - 1
 
       ' The search runs from the end and deletes only the first match it finds. A part name listed
       ' twice in the import needs two entries to remove both rows.
-      While intart >= 0
-        If bsMisc.MissingFiles(pIndex) = ds.Tables("DataItems").Rows(intart).Item("PartName") Then
-          ds.Tables("DataItems").Rows(intart).Delete()
+      While nDataRow >= 0
+        If bsMisc.MissingFiles(pIndex) = ds.Tables("DataItems").Rows(nDataRow).Item("PartName") Then
+          ds.Tables("DataItems").Rows(nDataRow).Delete()
           Exit While
         End If
-        intart = intart - 1
+        nDataRow = nDataRow - 1
       End While
       pIndex += 1
     End While

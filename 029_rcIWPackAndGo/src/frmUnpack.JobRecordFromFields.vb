@@ -184,11 +184,12 @@ Partial Public Class frmUnpack
         JobRecord.RecordLocked = False
         JobRecord.LockedBy = ""
         ' Extra margin applied only to the ClusterParts guard below.
-        Dim o As Integer = 4
-        ' This guard asks for o more columns than the others. With o = 4 and a test call returning
-        ' 10, ClusterParts is read only when the row has 16 or more columns; with 12 to 15 columns
-        ' it gets Nothing, even though the earlier guards would have passed.
-        JobRecord.ClusterParts = JobRecord.ClusterParts_(If(ColCount.ColumnCounter(False, 0, True) + 2 + o <= row.Count, row.Item(ColCount.ColumnCounter(False, 0, False)).Value, Nothing))
+        Dim nExtraColumns As Integer = 4
+        ' This guard asks for nExtraColumns more columns than the others. With nExtraColumns = 4
+        ' and a test call returning 10, ClusterParts is read only when the row has 16 or more
+        ' columns; with 12 to 15 columns it gets Nothing, even though the earlier guards would
+        ' have passed.
+        JobRecord.ClusterParts = JobRecord.ClusterParts_(If(ColCount.ColumnCounter(False, 0, True) + 2 + nExtraColumns <= row.Count, row.Item(ColCount.ColumnCounter(False, 0, False)).Value, Nothing))
 
     End Sub
 End Class

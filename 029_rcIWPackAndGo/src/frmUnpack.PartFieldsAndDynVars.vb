@@ -502,17 +502,17 @@ Partial Public Class frmUnpack
                 'We need to start at the bottom of the list because we are going to delete rows of 
                 'Parts table as we put it in the database (so we don't have to loop through a table 3 times - 
                 'once for materials, once for parts and once for dyn vars).
-                For imndex = dtPackingList(PackingListIndex).Rows.Count - 1 To 0 Step -1
+                For nRow = dtPackingList(PackingListIndex).Rows.Count - 1 To 0 Step -1
 
                     ' The loop counts down, so RemoveAt on the current index never shifts a row
                     ' that has not been visited yet. Only rows typed DV with Extract ticked are
                     ' imported. This uses And, not AndAlso, so CheckNull runs even when the type
                     ' is not DV.
-                    If dtPackingList(PackingListIndex).Rows(imndex).Item("FileType") = "DV" And bsPublicVariables.objCommonSettings.CheckNull(dtPackingList(PackingListIndex).Rows(imndex).Item("Extract"), clsGlobalEnums.nVarType.eBoolType, Nothing) Then
+                    If dtPackingList(PackingListIndex).Rows(nRow).Item("FileType") = "DV" And bsPublicVariables.objCommonSettings.CheckNull(dtPackingList(PackingListIndex).Rows(nRow).Item("Extract"), clsGlobalEnums.nVarType.eBoolType, Nothing) Then
                         importDefaults.DynamicVariables = True
                         ' Mid is 1-based, so starting at 4 drops the first three characters of
                         ' FileName before the name is joined to the temp folder.
-                        sDynVars = Mid(dtPackingList(PackingListIndex).Rows(imndex).Item("FileName"), 4)
+                        sDynVars = Mid(dtPackingList(PackingListIndex).Rows(nRow).Item("FileName"), 4)
                         sDynVars = sTempFolder(TempFolderIndex) & "\" & sDynVars
 
                         Dim InputDataSet As New DataSet
@@ -525,13 +525,13 @@ Partial Public Class frmUnpack
                             Dim dynvar As New DynVar
                             Dim dv_list As New DynVar_List
 
-                            Dim test As List(Of clsGlobalStructures.PropertyData) = dynvar.ReturnPropertyList
+                            Dim props As List(Of clsGlobalStructures.PropertyData) = dynvar.ReturnPropertyList
 
 
                             ' Replace with Start 1 and the default Count changes every ".xml" in
                             ' the path, not just the extension. Writing and reading the schema use
                             ' the same expression, so both always point at the same file.
-                            dv_list.WriteXmlSchema(Replace(sDynVars, ".xml", ".xsd", 1), test)
+                            dv_list.WriteXmlSchema(Replace(sDynVars, ".xml", ".xsd", 1), props)
                         End If
 
                         ' The schema is loaded before ReadXml, so the table's columns and types
@@ -577,7 +577,7 @@ Partial Public Class frmUnpack
                         Next
 
                         'remove material row from memory table 
-                        dtPackingList(PackingListIndex).Rows.RemoveAt(imndex)
+                        dtPackingList(PackingListIndex).Rows.RemoveAt(nRow)
 
                     End If
 

@@ -14,7 +14,7 @@ Partial Public Class frmUnpack
     ''' own, and the shapes-done folder is created once its final path is known. A DBNull in any
     ''' path column makes CStr throw, so the row must hold text for every path column.
     ''' </summary>
-    Private Sub UpdateSystemDefaultFromDataRow1(ByRef row As DataRow)
+    Private Sub UpdateSystemDefaultByColumnName(ByRef row As DataRow)
         Dim columnCounter As New clsColumnCounter
 
         'IF DATABASE PATH vb999 THEN LOOK FOR DATABASES ON EACH DRIVE

@@ -25,31 +25,31 @@ Partial Public Class frmUnpack
 
         Try
             If bXMLFormat Then
-                Dim x As DataTable
-                x = dtPackingList(PackingListIndex)
+                Dim dt As DataTable
+                dt = dtPackingList(PackingListIndex)
                 sFilterString = "'TV'"
 
                 Me.lblMaterialProgress.Visible = True
                 Me.lblMaterialProgress.Text = "Loading Tagged Variable Records"
                 Me.pbProgressBar.Visible = True
                 Me.pbProgressBar.Minimum = 0
-                Me.pbProgressBar.Maximum = x.Rows.Count + 1
+                Me.pbProgressBar.Maximum = dt.Rows.Count + 1
                 Application.DoEvents()
 
-                Dim y As Integer
+                Dim nRow As Integer
 
                 ' Walks the rows backwards because matching rows are removed with RemoveAt. Going
                 ' forward would skip the row after each removal.
-                For y = x.Rows.Count - 1 To 0 Step -1
-                    If x.Rows(y).Item("FileType") = "TV" And _
-                    (bsPublicVariables.objCommonSettings.CheckNull(x.Rows(y).Item("Extract"), _
+                For nRow = dt.Rows.Count - 1 To 0 Step -1
+                    If dt.Rows(nRow).Item("FileType") = "TV" And _
+                    (bsPublicVariables.objCommonSettings.CheckNull(dt.Rows(nRow).Item("Extract"), _
                                                          clsGlobalEnums.nVarType.vbBoolean, Nothing)) Then
 
                         Me.importDefaults.TaggedVariables = True
 
                         ' Mid is 1-based, so starting at 4 drops the first three characters of the
                         ' listed name before it is joined to the temp folder.
-                        sCurrentFileName = Mid(x.Rows(y).Item("FileName"), 4)
+                        sCurrentFileName = Mid(dt.Rows(nRow).Item("FileName"), 4)
                         sCurrentFileName = sTempFolder(TempFolderIndex) + "\" + sCurrentFileName
 
                         Dim objXMLDS As New DataSet()
@@ -78,9 +78,9 @@ Partial Public Class frmUnpack
                             Me.pbSecondaryProgressBar.Maximum = Me.dtTaggedFile.Rows.Count - 1
 
                             Dim CurrentRecord As Integer
-                            Dim z As Integer
+                            Dim nTagRow As Integer
                             CurrentRecord = 1
-                            For z = 0 To Me.dtTaggedFile.Rows.Count - 1
+                            For nTagRow = 0 To Me.dtTaggedFile.Rows.Count - 1
                                 Me.lblSecondaryMessage.Text = "Inserting Tagged Variable # " & CurrentRecord & _
                                     " of " & Me.dtTaggedFile.Rows.Count
                                 Me.pbSecondaryProgressBar.Increment(1)
@@ -89,11 +89,11 @@ Partial Public Class frmUnpack
                                 ' The part ID is mapped to the part's new ID so the variable stays
                                 ' linked to its imported part. This replaces the PartGUId read
                                 ' from the row.
-                                sNewPartGUID = GetNewPartGUID(Me.dtTaggedFile.Rows(z).Item("PartGUID"))
+                                sNewPartGUID = GetNewPartGUID(Me.dtTaggedFile.Rows(nTagRow).Item("PartGUID"))
                                 Dim newTagVar As New TagVar
                                 Dim returnValue As clsReturnValueBase
 
-                                GetTagVarFromDataRow(newTagVar, Me.dtTaggedFile.Rows(z))
+                                GetTagVarFromDataRow(newTagVar, Me.dtTaggedFile.Rows(nTagRow))
                                 newTagVar.PartGUId = sNewPartGUID
                                 ' Every imported variable gets a fresh ID and never keeps the one
                                 ' from the file.
@@ -110,7 +110,7 @@ Partial Public Class frmUnpack
                             Next
                         End If
 
-                        x.Rows.RemoveAt(y)
+                        dt.Rows.RemoveAt(nRow)
                     End If
 
 
@@ -120,7 +120,7 @@ Partial Public Class frmUnpack
                 Next
 
                 Me.pbProgressBar.Value = 0
-                x = Nothing
+                dt = Nothing
 
 
             Else

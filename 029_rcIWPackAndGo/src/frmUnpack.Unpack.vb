@@ -362,7 +362,7 @@ Partial Public Class frmUnpack
                     If dt.Rows(nRow)("FileType") = "SD" And
                     IIf(IsDBNull(dt.Rows(nRow)("Extract")), False, dt.Rows(nRow)("Extract")) Then
 
-                        Dim dataSet1 As New DataSet
+                        Dim sysDefDataSet As New DataSet
                         importDefaults.SystemDefaults = True
 
                         tempFile = Mid(CStr(dt.Rows(nRow)("FileName")), 4)
@@ -374,13 +374,13 @@ Partial Public Class frmUnpack
                             Dim rcNewSchema As List(Of rc_wcf_RemoteCommAPI.clsGlobalStructures.PropertyData) = SysDef.ReturnPropertyList
                             SysDefList.WriteXmlSchema(Replace(tempFile, ".xml", ".xsd"), rcNewSchema)
                         End If
-                        dataSet1.ReadXmlSchema(Replace(tempFile, ".xml", ".xsd"))
-                        dataSet1.ReadXml(tempFile)
+                        sysDefDataSet.ReadXmlSchema(Replace(tempFile, ".xml", ".xsd"))
+                        sysDefDataSet.ReadXml(tempFile)
                         ' Once set to 7 it is not reset here, so it carries over to later files
                         ' and later passes.
-                        If dataSet1.Tables(0).Columns(0).ColumnName.ToUpper = "RETURNSTATUS" Then nColumnCountAdjustment = 7
+                        If sysDefDataSet.Tables(0).Columns(0).ColumnName.ToUpper = "RETURNSTATUS" Then nColumnCountAdjustment = 7
 
-                        dtSysDef = dataSet1.Tables(0).Copy
+                        dtSysDef = sysDefDataSet.Tables(0).Copy
 
                         i2 = CShort(dtSysDef.Columns.Count - 1)
                         pbSecondaryProgressBar.Maximum = dtSysDef.Rows.Count
