@@ -297,8 +297,6 @@ Partial Public Class frmUnpack
                         ' The record starts as a copy of the default job, so fields the row does
                         ' not supply keep default values.
                         Dim JobRec As New JobRecord(dbData.Container_DefaultJob, True)
-                        Dim CharLen As Short
-                        CharLen = (dtJobFile.Columns.Count()) - 1
                         Try
                             GetJobRecordFromDataRow(JobRec, dtJobFile.Rows(0))
                         Catch ex As Exception
@@ -308,8 +306,8 @@ Partial Public Class frmUnpack
                         ' Settings missing from older archives come from the default job. The part
                         ' multiplier is the exception, forced to disabled with a factor of 1.
                         If IsDBNull(JobRec.NestAndCodeSinglePart) Then JobRec.NestAndCodeSinglePart = dbData.Container_DefaultJob.NestAndCodeSinglePart
-                        If IsDBNull(JobRec.IsPartMultiplierEnabled) Then JobRec.IsPartMultiplierEnabled = CBool("false")
-                        If IsDBNull(JobRec.PartMultiplier) Then JobRec.PartMultiplier = CInt("1")
+                        If IsDBNull(JobRec.IsPartMultiplierEnabled) Then JobRec.IsPartMultiplierEnabled = False
+                        If IsDBNull(JobRec.PartMultiplier) Then JobRec.PartMultiplier = 1
                         If IsDBNull(JobRec.DisplayPoint) Then JobRec.DisplayPoint = dbData.Container_DefaultJob.DisplayPoint
                         If IsDBNull(JobRec.IsTextDisplayLongEdge) Then JobRec.IsTextDisplayLongEdge = dbData.Container_DefaultJob.IsTextDisplayLongEdge
                         If IsDBNull(JobRec.IsTextDisplayPartRotation) Then JobRec.IsTextDisplayPartRotation = dbData.Container_DefaultJob.IsTextDisplayPartRotation
@@ -325,7 +323,6 @@ Partial Public Class frmUnpack
                         If IsDBNull(JobRec.ClusterRotation) Then JobRec.ClusterRotation = dbData.Container_DefaultJob.ClusterRotation
                         If IsDBNull(JobRec.ClusterExpansion1) Then JobRec.ClusterExpansion1 = dbData.Container_DefaultJob.ClusterExpansion1
                         If IsDBNull(JobRec.ClusterExpansion2) Then JobRec.ClusterExpansion2 = dbData.Container_DefaultJob.ClusterExpansion2
-                        Split(My.Application.Info.DirectoryPath, "\")
                         JobRec.RecordLocked = False
                         JobRec.LockedBy = ""
                         JobRec.JobGUID = jobGUID
@@ -388,8 +385,6 @@ Partial Public Class frmUnpack
                                     sJobRecord += 1
                                 Loop
                                 If IsDBNull(JobRec.NestAndCodeSinglePart) Then JobRec.NestAndCodeSinglePart = dbData.Container_DefaultJob.NestAndCodeSinglePart
-                                Dim sTemp As Array
-                                sTemp = Split(My.Application.Info.DirectoryPath, "\")
                                 mbInventoryScrap = JobRec.DontInventoryScrap
                                 ' Options chosen on this form override the archive's values for
                                 ' these fields.

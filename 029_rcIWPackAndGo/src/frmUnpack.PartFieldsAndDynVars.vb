@@ -543,7 +543,6 @@ Partial Public Class frmUnpack
                         ' Only the first table of the data set is used. Copy gives a table that is
                         ' independent of InputDataSet.
                         dtDynData = InputDataSet.Tables(0).Copy
-                        Dim ctr As Int16 = CShort(dtDynData.Columns.Count - 1)
 
                         'column 0 is DynGUID
                         'column 1 is JobGUID
@@ -618,9 +617,8 @@ Partial Public Class frmUnpack
                         ' Opens the file at this path as a recordset. It is closed after its rows
                         ' are read, so the next DV packing-list row can open its own file into the
                         ' same object.
-                        rsDynData.Open(CStr(sDynVars))
+                        rsDynData.Open(sDynVars)
 
-                        Dim ctr = CShort(rsDynData.Fields.Count - 1)
 
                         'column 0 is DynGUID
                         'column 1 is JobGUID

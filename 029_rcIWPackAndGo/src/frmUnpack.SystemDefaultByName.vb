@@ -15,8 +15,6 @@ Partial Public Class frmUnpack
     ''' path column makes CStr throw, so the row must hold text for every path column.
     ''' </summary>
     Private Sub UpdateSystemDefaultByColumnName(ByRef row As DataRow)
-        Dim columnCounter As New clsColumnCounter
-
         'IF DATABASE PATH vb999 THEN LOOK FOR DATABASES ON EACH DRIVE
         '    * SEE WHAT DRIVES EXIST AND WHAT PATH fOLDERS EXIST
 

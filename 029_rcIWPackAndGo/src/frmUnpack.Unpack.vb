@@ -404,8 +404,6 @@ Partial Public Class frmUnpack
                             Loop
                             nColumn = 1
 
-                            Dim newSystemDefault As New rcNewDataLayer.SystemDefault
-
                             UpdateSystemDefaultFromDataRow(dtSysDef.Rows(i))
 
                             pbSecondaryProgressBar.Increment(1)
