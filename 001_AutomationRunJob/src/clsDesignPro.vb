@@ -74,6 +74,7 @@ Public Class clsDesignPro
 
         Catch ex As Exception
             file.Close()
+            oLocalDBCmd.SelectCommand.Connection.Close()
             ' If the table cannot be cleared, nothing is inserted.
             modStartUp.ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString)
             Exit Sub
@@ -143,6 +144,7 @@ Public Class clsDesignPro
                 Catch ex As Exception
                     ' One failed insert ends the import, and rows already added stay in the table.
                     file.Close()
+                    oLocalDBCmd.SelectCommand.Connection.Close()
                     modStartUp.ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString)
                     Exit Sub
 
@@ -158,6 +160,7 @@ Public Class clsDesignPro
         Catch ex As Exception
 
             file.Close()
+            oLocalDBCmd.SelectCommand.Connection.Close()
             modStartUp.ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString)
 
         End Try
