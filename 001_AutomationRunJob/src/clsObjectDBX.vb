@@ -389,6 +389,7 @@ Public Class clsObjectDBX
             GetPrimKnow = True
         Catch ex As Exception
             Dim lngErrNum As Integer = Err.Number
+            Call ReleaseDBX()
             Call ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
         End Try
     End Function
@@ -453,6 +454,7 @@ Public Class clsObjectDBX
             GetSecKnow = True
         Catch ex As Exception
             Dim lngErrNum As Integer = Err.Number
+            Call ReleaseDBX()
             Call ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
         End Try
     End Function
@@ -482,6 +484,7 @@ Public Class clsObjectDBX
             GetPost = strNewPostName
         Catch ex As Exception
             Dim lngErrNum1 As Integer = Err.Number
+            Call ReleaseDBX()
             Call ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
         End Try
     End Function
@@ -666,6 +669,7 @@ Public Class clsObjectDBX
                 Acad2008.DocClose(0)
                 Acad2008.ClearACADStack()
         End Select
+        KillACADInstance = True
     End Function
     ''' <summary>
     ''' Closes every drawing through the active-document close, then sets window state 2 and hides
@@ -756,6 +760,7 @@ Public Class clsObjectDBX
                 Case 6
                     Acad2008.WashNestBlocks(psFileList)
             End Select
+            WashBlocks = True
         Catch ex As Exception
             Call ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
         End Try
@@ -922,38 +927,61 @@ Public Class clsObjectDBX
     End Sub
     ''' <summary>
     ''' Opens the drawing, copies its layer names in index order, then releases the ObjectDBX
-    ''' document. Returns Nothing for a version code other than 4, 5 or 6.
+    ''' document; a wrapper error releases it too and reaches the caller. Returns Nothing for a
+    ''' version code other than 4, 5 or 6.
     ''' </summary>
     Public Function GetPartLayers(ByVal pstrDrawing As String) As String()
-        OpenDBXDoc(pstrDrawing)
-        Dim lngNum As Integer
-        Select Case Data.Defaults.AcadVersion
-            Case 4
-                ' The array is declared 0 To count, so it holds one more slot than there are
-                ' layers. With 3 layers, indices 0 to 2 hold names and index 3 stays Nothing, so
-                ' callers must not treat the last element as a layer.
-                Dim strLayerList(0 To Acad2006.DBXLayerCount) As String
-                For lngNum = 0 To Acad2006.DBXLayerCount - 1
-                    strLayerList(lngNum) = Acad2006.DBXLayerName(lngNum)
-                Next
-                Acad2006.KillObjectDBX()
-                GetPartLayers = strLayerList
-            Case 5
-                Dim strLayerList(0 To Acad2007.DBXLayerCount) As String
-                For lngNum = 0 To Acad2007.DBXLayerCount - 1
-                    strLayerList(lngNum) = Acad2007.DBXLayerName(lngNum)
-                Next
-                Acad2007.KillObjectDBX()
-                GetPartLayers = strLayerList
-            Case 6
-                Dim strLayerList(0 To Acad2008.DBXLayerCount) As String
-                For lngNum = 0 To Acad2008.DBXLayerCount - 1
-                    strLayerList(lngNum) = Acad2008.DBXLayerName(lngNum)
-                Next
-                Acad2008.KillObjectDBX()
-                GetPartLayers = strLayerList
-        End Select
+        Try
+            OpenDBXDoc(pstrDrawing)
+            Dim lngNum As Integer
+            Select Case Data.Defaults.AcadVersion
+                Case 4
+                    ' The array is declared 0 To count, so it holds one more slot than there
+                    ' are layers. With 3 layers, indices 0 to 2 hold names and index 3 stays
+                    ' Nothing, so callers must not treat the last element as a layer.
+                    Dim strLayerList(0 To Acad2006.DBXLayerCount) As String
+                    For lngNum = 0 To Acad2006.DBXLayerCount - 1
+                        strLayerList(lngNum) = Acad2006.DBXLayerName(lngNum)
+                    Next
+                    Acad2006.KillObjectDBX()
+                    GetPartLayers = strLayerList
+                Case 5
+                    Dim strLayerList(0 To Acad2007.DBXLayerCount) As String
+                    For lngNum = 0 To Acad2007.DBXLayerCount - 1
+                        strLayerList(lngNum) = Acad2007.DBXLayerName(lngNum)
+                    Next
+                    Acad2007.KillObjectDBX()
+                    GetPartLayers = strLayerList
+                Case 6
+                    Dim strLayerList(0 To Acad2008.DBXLayerCount) As String
+                    For lngNum = 0 To Acad2008.DBXLayerCount - 1
+                        strLayerList(lngNum) = Acad2008.DBXLayerName(lngNum)
+                    Next
+                    Acad2008.KillObjectDBX()
+                    GetPartLayers = strLayerList
+            End Select
+        Catch ex As Exception
+            Call ReleaseDBX()
+            Throw
+        End Try
     End Function
+    ''' <summary>
+    ''' Releases the ObjectDBX document of the configured version's wrapper after an error.
+    ''' Errors while releasing are ignored.
+    ''' </summary>
+    Private Sub ReleaseDBX()
+        Try
+            Select Case Data.Defaults.AcadVersion
+                Case 4
+                    Acad2006.KillObjectDBX()
+                Case 5
+                    Acad2007.KillObjectDBX()
+                Case 6
+                    Acad2008.KillObjectDBX()
+            End Select
+        Catch ex As Exception
+        End Try
+    End Sub
     ''' <summary>
     ''' Forwards the file to the version wrapper; the wrapper's result is not passed back.
     ''' </summary>
