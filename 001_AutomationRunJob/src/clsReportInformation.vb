@@ -48,21 +48,21 @@ Public Class clsReportInformation
         Dim strArray() As String
         Dim strLine As String
         Dim sTemp As String = ""
+        Dim lstMaterialsRead As New System.Collections.Generic.List(Of String)
         ' Read lines of text 
         Do While strmReader.EndOfStream = False
             'Strip out the important parts of the materials used
             strLine = strmReader.ReadLine
-            ' Each label line must have at least six comma-separated fields; a shorter line throws
-            ' on strArray(5).
+            ' A label line with fewer than six comma-separated fields is skipped.
             strArray = strLine.Split(","c)
 
             'If the 5th position in the array has a record in it, save that information for later lookup purposes.
             ' Also remove "MATERIAL# " characters from the MatDesc field.
-            If strArray(5) <> "" Then
-                ' Only a change from the previous line's material starts a lookup, so consecutive
-                ' label lines for one material read its sheet file once. A material that comes
-                ' back after a different one is read again, and its sheets are listed again.
-                If strArray(5).Trim <> sTemp.Trim Then
+            If strArray.Length > 5 AndAlso strArray(5) <> "" Then
+                ' Only the first label line for a material starts a lookup, so each material's
+                ' sheet file is read once, even if the material comes back after a different one.
+                If Not lstMaterialsRead.Contains(strArray(5).Trim) Then
+                    lstMaterialsRead.Add(strArray(5).Trim)
                     sTemp = strArray(5)
                     ' The "MATERIAL# " prefix is removed to match MatDesc, and single quotes are
                     ' doubled for the filter expression.
@@ -252,10 +252,12 @@ Public Class clsReportInformation
         Dim sWidth As String
         Dim nParenPos, nIndex As Integer
 
-        ' The empty Catch ends the read at the first line that fails, with no message. Line items
-        ' already added to MatReport from this file stay.
+        ' The Catch ends the read at the first line that fails and shows a message. Line items
+        ' already added to MatReport from this file stay. A missing sheet file adds nothing and
+        ' shows no message.
+        Dim strmReader As StreamReader = Nothing
         Try
-            Dim strmReader As New StreamReader(psFileName)
+            strmReader = New StreamReader(psFileName)
 
             ' Read lines of text 
             Do While strmReader.EndOfStream = False
@@ -449,7 +451,11 @@ Public Class clsReportInformation
 
 
         Catch excErr As Exception
-
+            If strmReader IsNot Nothing Then MessageBox.Show("Material Usage Report may be incomplete. " & psFileName & " could not be read completely." & ControlChars.CrLf & ControlChars.CrLf & excErr.Message, MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            If strmReader IsNot Nothing Then
+                strmReader.Close()
+            End If
         End Try
     End Sub
 

@@ -199,4 +199,29 @@ Public Class EngineTests
         Assert.Equal(1, CInt(rows(0)("Qty")))
     End Sub
 
+    <Fact>
+    Public Sub UsageReportListsEachMaterialsSheetsOnce()
+        NewJob("UseJob")
+        Dim folder As String = mRoot & "\GCode\UseJob"
+        Directory.CreateDirectory(folder & "\AnestTasks")
+        Dim codes As New List(Of String)
+        For Each wood As String In {"Oak", "Ash"}
+            Dim code As String = "U" & Guid.NewGuid.ToString("N").Substring(0, 7)
+            Dim mat As DataRow = Data.ds.Tables("Materials").NewRow
+            mat("MatDesc") = wood & " " & code : mat("MatCode") = code : mat("XDim") = "96" : mat("YDim") = "48" : mat("Deleted") = False
+            Data.ds.Tables("Materials").Rows.Add(mat)
+            File.WriteAllText(folder & "\AnestTasks\" & code & ".sym", "JOB = " & code & vbCrLf & "(1x0.750 (96 48)" & vbCrLf & "Stock Sheet (96 48) x 1" & vbCrLf)
+            codes.Add(code)
+        Next
+        ' Oak, Ash, then Oak again; the file ends with an empty line.
+        File.WriteAllText(folder & "\label.txt", "1,DOOR1,,,,MATERIAL# Oak " & codes(0) & vbCrLf & "2,SHELF1,,,,MATERIAL# Ash " & codes(1) & vbCrLf & "3,DOOR2,,,,MATERIAL# Oak " & codes(0) & vbCrLf & vbCrLf)
+        Dim report As New clsReportInformation
+
+        Dim texts = RunUi(Sub() report.ProcessMatUsageReportInformation(True, False, folder, "UseJob", Nothing), New List(Of String))
+
+        Assert.Empty(texts)
+        Dim dt = CType(GetType(clsReportInformation).GetField("dt", Flags).GetValue(report), DataTable)
+        Assert.Equal({codes(0), codes(1)}, dt.Rows.Cast(Of DataRow).Select(Function(r) r("material").ToString.Split("-"c)(0)).ToArray)
+    End Sub
+
 End Class
