@@ -27,8 +27,8 @@ Public Class frmError
 
     Private Sub btnEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEmail.Click
 
-        Dim objMailMessage As Net.Mail.MailMessage
-        Dim objSmtpServer As Net.Mail.SmtpClient
+        Dim objMailMessage As Net.Mail.MailMessage = Nothing
+        Dim objSmtpServer As Net.Mail.SmtpClient = Nothing
         Dim msg As String = ""
 
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
@@ -57,6 +57,11 @@ Public Class frmError
 
             MessageBox.Show("An error occurred while sending the email")
             modStartUp.ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
+
+        Finally
+
+            If objMailMessage IsNot Nothing Then objMailMessage.Dispose()
+            If objSmtpServer IsNot Nothing Then objSmtpServer.Dispose()
 
         End Try
 
