@@ -38,9 +38,9 @@ Partial Public Class frmLSPEngine
                     ' consheet.dat is read before the queue is cleared below; that clearing keeps
                     ' this file only while ContinuousJobId is set. The empty Catch leaves
                     ' lngContinuousJobId unchanged when the file is missing or unreadable.
-                    Dim r As New StreamReader(Data.dvSystemDefaults.Item(0)("DefaultStaticQueue").ToString & "\consheet.dat")
-                    lngContinuousJobId = r.ReadLine
-                    r.Close()
+                    Using r As New StreamReader(Data.dvSystemDefaults.Item(0)("DefaultStaticQueue").ToString & "\consheet.dat")
+                        lngContinuousJobId = r.ReadLine
+                    End Using
                 Catch ex As Exception
                 End Try
             End If
@@ -76,6 +76,7 @@ Partial Public Class frmLSPEngine
                         "Please close Windows Explorer/My Computer or software that has this file open, then run the job again."
                     MessageBox.Show(s, MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Me.Close()
+                    Exit Sub
                 End Try
                 Me.lblBatchElapsedTimeLabel.Visible = True
                 Me.lblBatchTime.Visible = True
@@ -118,6 +119,7 @@ Partial Public Class frmLSPEngine
                 Dim swLabels As StreamWriter
                 ' Passing False as the append flag starts Labels.txt empty for this batch.
                 swLabels = New StreamWriter(CStr(Data.dvSystemDefaults.Item(0)("GCodeFileDir") & "\" & sBatchFolderName & "\Labels\Labels.txt"), False)
+                swLabels.Close()
 
 
                 'Second, create the a folder for each job's G-code
@@ -175,6 +177,7 @@ Partial Public Class frmLSPEngine
                         "Please close Windows Explorer/My Computer or software that has this file open, then run the job again."
                     MessageBox.Show(s, MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Me.Close()
+                    Exit Sub
                 End Try
 
                 Try
