@@ -306,15 +306,16 @@ Partial Public Class frmLSPEngine
                             ' PartType and Backside are read from each assembly member, so a
                             ' member can be skipped while its parent is processed.
                             If .Item(n).Item("ShapeDone") = True And dvAssembly(nAsm).Item("PartType") <> "SCN" And dvAssembly(nAsm).Item("Backside") <> 2 Then
-                                sAsmFileInfo = GetShapeDoneFileInfo(dvAssembly(nAsm).Item("PartName"), dvAssembly(nAsm).Item("PassedPartName"), sShapeDoneFolder, sAnestPartsLoc, sWMFFolder, sCutMat).Split("|"c)
-                                sDWGPath = sAsmFileInfo(0)
-                                sPartName = sAsmFileInfo(1)
                                 If dvAssembly(nAsm).Item("MaterialId") <> nMaterialId Then
                                     Data.dvMaterials.RowFilter = "MaterialId = " & dvAssembly(nAsm).Item("MaterialId")
                                     If Data.dvMaterials.Count > 0 Then
                                         sCutMat = Data.dvMaterials(0).Item("MatCode").ToString.Trim
+                                        nMaterialId = Data.dvMaterials(0).Item("MaterialId")
                                     End If
                                 End If
+                                sAsmFileInfo = GetShapeDoneFileInfo(dvAssembly(nAsm).Item("PartName"), dvAssembly(nAsm).Item("PassedPartName"), sShapeDoneFolder, sAnestPartsLoc, sWMFFolder, sCutMat).Split("|"c)
+                                sDWGPath = sAsmFileInfo(0)
+                                sPartName = sAsmFileInfo(1)
                                 ProcessShapeDoneStatus(dvAssembly(nAsm).Item("PartGUID"), dvAssembly(nAsm).Item("PartName"), dvAssembly(nAsm).Item("PassedPartName"), sDWGPath, sAnestPartsLoc, sPartName, True, nCounter, sCutMat)
                             End If
                         Next
