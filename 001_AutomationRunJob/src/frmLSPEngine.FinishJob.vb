@@ -387,13 +387,13 @@ Partial Public Class frmLSPEngine
                 oStreamReader = New System.IO.StreamReader(sFilename)
 
                 ' Rows are counted only up to the "LABELS for SINGLE PARTS" header in the second
-                ' field. Rows after it are ignored.
+                ' field. Rows after it are ignored, and so are rows with fewer than six fields.
                 Do While oStreamReader.EndOfStream = False
                     sLabelFileLine = oStreamReader.ReadLine().Split(",")
-                    If sLabelFileLine(1) = "LABELS for SINGLE PARTS" Then
+                    If sLabelFileLine.Length > 1 AndAlso sLabelFileLine(1) = "LABELS for SINGLE PARTS" Then
                         Exit Do
                     End If
-                    If sLabelFileLine(5) <> "" Then
+                    If sLabelFileLine.Length > 5 AndAlso sLabelFileLine(5) <> "" Then
 
                         Try
                             ' Rows whose first field starts with "*" are not counted. An empty
@@ -454,14 +454,17 @@ Partial Public Class frmLSPEngine
                 Else
                     oZipFile = New ZipFile(Data.dvSystemDefaults(0).Item("GCodeFileDir") & "\" & sFolderJobName & "\" & sFolderJobName & ".tnp", True, True)
                 End If
+                Try
 
                 My.Computer.FileSystem.CopyDirectory(Data.dvSystemDefaults(0).Item("GCodeFileDir") & "\" & sFolderJobName, sTempFolder, True)
 
                 'Add the anest task files to the .tnp file
                 Dim sTaskFile As String
+                If My.Computer.FileSystem.DirectoryExists(sTempFolder & "\AnestTasks") Then
                 For Each sTaskFile In My.Computer.FileSystem.GetFiles(sTempFolder & "\AnestTasks")
                     oZipFile.Add(sTaskFile, True)
                 Next
+                End If
 
                 Data.dvPartRecords.RowFilter = "JobGUID = '" & Data.dvJobRecords(0).Item("JobGUID") & "'"
                 Dim partCount As Integer
@@ -489,7 +492,9 @@ Partial Public Class frmLSPEngine
                     oZipFile.Add(sTempFolder & "\label.txt", True)
                 End If
 
-                oZipFile.Close()
+                Finally
+                    oZipFile.Close()
+                End Try
 
                 'Delete the temporary folder after processing
                 My.Computer.FileSystem.DeleteDirectory(sTempFolder, FileIO.DeleteDirectoryOption.DeleteAllContents)

@@ -155,4 +155,64 @@ Public Class JobRunTests
         Assert.Equal(1, Count("SELECT COUNT(*) FROM LogEntry WHERE LogText LIKE @p", "Job " & job.JobName & " Completed Successfully.%"))
     End Sub
 
+    <Fact>
+    Public Sub AJobWithLabelsButNoSavedAnestFilesFinishesWithItsLabelArchive()
+        ' The finish of a job whose label file ends with an empty line, run with AutoNest parts
+        ' and tasks not saved, so the job folder has no AnestTasks folder.
+        Dim t As String = NewTag()
+        Dim gcode As String = "C:\Temp\RunJobFinish" & t
+        Dim name As String = "LJ" & t
+        Dim d As New alraLio.clsData()
+        Dim startUp As Type = GetType(Automation_RunJob.frmLSPEngine).Assembly.GetType("Automation_RunJob.modStartUp")
+        startUp.GetField("Data").SetValue(Nothing, d)
+        startUp.GetField("Utilities").SetValue(Nothing, New rcMiscFunctions.clsUtility)
+        Dim guid As String = d.AddJob("", False).Split("|"c)(1)
+        d.dvJobRecords.RowFilter = "JobGUID = '" & guid & "'"
+        d.dvJobRecords(0)("JobName") = name : d.dvJobRecords(0)("SaveAnestParts") = False : d.dvJobRecords(0)("PrintJobReports") = False
+        With d.dvSystemDefaults(0)
+            .Item("GCodeFileDir") = gcode : .Item("DefaultOutQueue") = gcode & "\Out" : .Item("SubfolderLabels") = False
+            .Item("ZALNENIXPath") = gcode & "\Zalnenix" : .Item("RcimLoc") = gcode : .Item("AutoPrintLimitCheckRpt") = False
+        End With
+        Directory.CreateDirectory(gcode & "\Out")
+        File.WriteAllText(gcode & "\Out\label.txt", "1,DOOR1,,,,MATERIAL# Oak" & vbCrLf & vbCrLf)
+        Directory.CreateDirectory("C:\JalreMex\Automation\bin")
+        File.WriteAllText("C:\JalreMex\Automation\bin\jalremex.lwl", "")
+
+        Dim done As Boolean, failure As Exception = Nothing
+        Dim th As New Thread(
+            Sub()
+                Dim tm As New System.Windows.Forms.Timer With {.Interval = 300}
+                ' The label printer program is not installed here: its message is closed.
+                AddHandler tm.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                            If f.GetType().Name = "MessageBoxForm" Then f.Close()
+                                        Next
+                                    End Sub
+                tm.Start()
+                Try
+                    Using engine As New Automation_RunJob.frmLSPEngine
+                        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
+                        For Each field As String In {"sFolderJobName", "sJobName", "sJobGUID"}
+                            GetType(Automation_RunJob.frmLSPEngine).GetField(field, flags).SetValue(engine, If(field = "sJobGUID", guid, name))
+                        Next
+                        GetType(Automation_RunJob.frmLSPEngine).GetField("PostProcess", flags).SetValue(engine, New Automation_RunJob.clsPostProcessing)
+                        GetType(Automation_RunJob.frmLSPEngine).GetMethod("FinishJob", flags).Invoke(engine, {guid})
+                        done = engine.Controls.Find("btnOk", True)(0).Enabled
+                    End Using
+                Catch ex As Exception
+                    failure = ex
+                End Try
+                tm.Dispose()
+            End Sub)
+        th.SetApartmentState(ApartmentState.STA)
+        th.Start()
+        Assert.True(th.Join(120000), "the finish did not end")
+        Assert.Null(failure)
+
+        Assert.True(done, "the job did not finish")
+        Assert.True(File.Exists(gcode & "\" & name & "\" & name & ".tnp"))
+        Assert.False(Directory.Exists(Root & "Queues\" & name))
+        Directory.Delete(gcode, True)
+    End Sub
+
 End Class

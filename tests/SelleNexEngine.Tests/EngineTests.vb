@@ -135,6 +135,35 @@ Public Class EngineTests
         Assert.Contains(log, Function(r) r("LogText").ToString.StartsWith("Job EngJob Completed Successfully."))
     End Sub
 
+    ' Labels but no saved AutoNest parts and tasks, so the job folder has no AnestTasks folder;
+    ' the label file ends with an empty line.
+    <Fact>
+    Public Sub AJobWithLabelsButNoSavedAnestFilesFinishesWithItsLabelArchive()
+        Dim job As String = NewJob("LblJobArc")
+        Data.dvJobRecords(0)("SaveAnestParts") = False : Data.dvJobRecords(0)("PrintJobReports") = False
+        Data.dvSystemDefaults(0)("SubfolderLabels") = False
+        File.WriteAllText(mRoot & "\Out\label.txt", "1,DOOR1,,,,MATERIAL# Oak" & vbCrLf & vbCrLf)
+        Directory.CreateDirectory("C:\JalreMex\Automation\bin")
+        File.WriteAllText("C:\JalreMex\Automation\bin\jalremex.lwl", "")
+        If Directory.Exists("C:\JalreMex\Queues\LblJobArc") Then Directory.Delete("C:\JalreMex\Queues\LblJobArc", True)
+
+        Dim done As Boolean
+        Dim texts = RunUi(Sub()
+                              Using f As New frmLSPEngine
+                                  SetField(f, "sFolderJobName", "LblJobArc")
+                                  SetField(f, "sJobName", "LblJobArc")
+                                  SetField(f, "sJobGUID", job)
+                                  SetField(f, "PostProcess", New clsPostProcessing)
+                                  Run(f, "FinishJob", job)
+                                  done = f.Controls.Find("btnOk", True)(0).Enabled
+                              End Using
+                          End Sub, New List(Of String))
+
+        Assert.True(done, String.Join(" ##### ", texts))
+        Assert.True(File.Exists(mRoot & "\GCode\LblJobArc\LblJobArc.tnp"))
+        Assert.False(Directory.Exists("C:\JalreMex\Queues\LblJobArc"))
+    End Sub
+
     <Fact>
     Public Sub OrganizeSortsDrawingsAndReportsAsTheSettingsSay()
         Dim job As String = NewJob("OrgJob")
