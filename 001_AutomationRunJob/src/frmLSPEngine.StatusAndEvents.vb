@@ -78,14 +78,18 @@ Partial Public Class frmLSPEngine
         ' Opened in append mode, so lines are added after any existing batch labels, and the file
         ' is created if it is absent.
         Dim oBatchLabelStream As New StreamWriter(psBatchLabelFile, True)
-        Dim oLabelFile As New StreamReader(psLabelFile)
-
-        While Not oLabelFile.EndOfStream
-            oBatchLabelStream.WriteLine(oLabelFile.ReadLine)
-        End While
-
-        oLabelFile.Close()
-        oBatchLabelStream.Close()
+        Try
+            Dim oLabelFile As New StreamReader(psLabelFile)
+            Try
+                While Not oLabelFile.EndOfStream
+                    oBatchLabelStream.WriteLine(oLabelFile.ReadLine)
+                End While
+            Finally
+                oLabelFile.Close()
+            End Try
+        Finally
+            oBatchLabelStream.Close()
+        End Try
 
     End Sub
     Delegate Sub SetCallback(ByVal txt As String, ByVal col As Color)
@@ -117,7 +121,7 @@ Partial Public Class frmLSPEngine
         End If
     End Sub
     Private Sub SysVarChanged(ByVal SysvarName As String, ByVal newVal As Object)
-        Dim bCutFound, bWorkingOnPart As Boolean
+        Static bCutFound, bWorkingOnPart As Boolean
 
 
         Try
@@ -221,17 +225,23 @@ Partial Public Class frmLSPEngine
         For Each oShapeDoneFile In ShapeDoneFileList
             'copy the nested file to its corresponding shapedone art file
             On Error Resume Next
+            Dim bDwgCopyFailed As Boolean = False
             If My.Computer.FileSystem.FileExists(oShapeDoneFile.NestedName & ".dwg") Then
+                Err.Clear()
                 My.Computer.FileSystem.CopyFile(oShapeDoneFile.NestedName & ".dwg", oShapeDoneFile.ShapeDoneFileName, True)
+                If Err.Number <> 0 Then
+                    bDwgCopyFailed = True
+                    UpdateStatusBox("Could not copy " & oShapeDoneFile.NestedName & ".dwg: " & Err.Description)
+                End If
             End If
             If My.Computer.FileSystem.FileExists(oShapeDoneFile.NestedName & ".VEC") Then
                 My.Computer.FileSystem.CopyFile(oShapeDoneFile.NestedName & ".VEC", Utilities.StripExt(oShapeDoneFile.ShapeDoneFileName) & ".VEC", True)
             End If
 
 
-            ' A file is queued in BlockWash only if the shapedone file exists after the copy
-            ' attempt.
-            If My.Computer.FileSystem.FileExists(oShapeDoneFile.ShapeDoneFileName) Then
+            ' A file is queued in BlockWash only if the shapedone file exists and copying the
+            ' nested dwg onto it did not fail.
+            If Not bDwgCopyFailed AndAlso My.Computer.FileSystem.FileExists(oShapeDoneFile.ShapeDoneFileName) Then
                 BlockWash.Add(oShapeDoneFile.ShapeDoneFileName)
             End If
 
@@ -550,6 +560,8 @@ Partial Public Class frmLSPEngine
             End If
 
         Catch ex As Exception
+            AddItemToLstEntries(ex.Message, Color.Red)
+            sLogEntry = sLogEntry & ex.Message & vbCrLf
         End Try
     End Sub
     Private Sub dgEntries_CellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles dgEntries.CellBeginEdit
