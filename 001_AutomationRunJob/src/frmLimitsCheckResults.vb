@@ -28,10 +28,11 @@ Public Class frmLimitsCheckResults
     End Sub
 
     Private Sub PrintReport()
+        Dim rpt As rptCheckLimits = Nothing
         Try
 
             Dim dr As DataRow
-            Dim rpt As New rptCheckLimits
+            rpt = New rptCheckLimits
 
             'First Populate the Limit Checker Data
             'by first cleaning the current LimitCheckerResults view of records
@@ -71,6 +72,11 @@ Public Class frmLimitsCheckResults
 
         Catch ex As Exception
             ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
+        Finally
+            If rpt IsNot Nothing Then
+                rpt.Close()
+                rpt.Dispose()
+            End If
         End Try
     End Sub
 

@@ -97,6 +97,9 @@ namespace CrystalDecisions.CrystalReports.Engine
             loaded = true;
         }
 
+        /// <summary>Unloads the report and lets go of its data.</summary>
+        public void Close() { data = null; loaded = false; }
+
         public void SetDataSource(object dataSource)
         {
             var ds = dataSource as DataSet;
