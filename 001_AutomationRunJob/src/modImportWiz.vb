@@ -337,7 +337,7 @@ ImportData_Error:
 				' then a mapping chosen earlier in this run, then a prompt to the user, then the
 				' table again, then the mapping list again, and finally the raw text. MaterialId
 				' is set only when a table row with that description is found.
-				Data.dvMaterials.RowFilter = "MatDesc = '" & Trim(vItem.partmaterial) & "'"
+				Data.dvMaterials.RowFilter = "MatDesc = '" & Trim(vItem.partmaterial).Replace("'", "''") & "'"
 				If Data.dvMaterials.Count > 0 Then
 					dr("PartMaterial") = vItem.PartMaterial
 					'SELECT THE MATERIAL
@@ -349,7 +349,7 @@ ImportData_Error:
 					' |--------------------------------------------------------------------|
 					If Len(DoesExistInMatchList(vItem.PartMaterial)) > 0 Then
 						dr("PartMaterial") = DoesExistInMatchList(vItem.PartMaterial)
-						Data.dvMaterials.RowFilter = "MatDesc = '" & Trim(dr("PartMaterial")) & "'"
+						Data.dvMaterials.RowFilter = "MatDesc = '" & Trim(dr("PartMaterial")).Replace("'", "''") & "'"
 						If Data.dvMaterials.Count > 0 Then
 							dr("MaterialId") = Data.dvMaterials.Item(0).Item("MaterialId")
 						End If
@@ -367,7 +367,7 @@ ImportData_Error:
 
 						If Data.DoesMaterialExistByDesc(vItem.PartMaterial) = True Then
 							dr("PartMaterial") = Trim(vItem.PartMaterial)
-							Data.dvMaterials.RowFilter = "MatDesc = '" & dr("PartMaterial") & "'"
+							Data.dvMaterials.RowFilter = "MatDesc = '" & CStr(dr("PartMaterial")).Replace("'", "''") & "'"
 							If Data.dvMaterials.Count > 0 Then
 								dr("MaterialId") = Data.dvMaterials.Item(0).Item("MaterialId")
 							End If
@@ -375,7 +375,7 @@ ImportData_Error:
 						Else
 							If Len(DoesExistInMatchList(vItem.PartMaterial)) > 0 Then
 								dr("PartMaterial") = DoesExistInMatchList(vItem.PartMaterial)
-								Data.dvMaterials.RowFilter = "MatDesc = '" & Trim(dr("PartMaterial")) & "'"
+								Data.dvMaterials.RowFilter = "MatDesc = '" & Trim(dr("PartMaterial")).Replace("'", "''") & "'"
 								If Data.dvMaterials.Count > 0 Then
 									dr("MaterialId") = Data.dvMaterials.Item(0).Item("MaterialId")
 								End If
@@ -383,7 +383,7 @@ ImportData_Error:
 							Else
 								dr("PartMaterial") = vItem.PartMaterial
 
-								Data.dvMaterials.RowFilter = "MatDesc = '" & Trim(vItem.partmaterial) & "'"
+								Data.dvMaterials.RowFilter = "MatDesc = '" & Trim(vItem.partmaterial).Replace("'", "''") & "'"
 								If Data.dvMaterials.Count > 0 Then
 									dr("MaterialId") = Data.dvMaterials.Item(0).Item("MaterialId")
 								End If
@@ -911,7 +911,7 @@ ImportData_Error:
 						pdr("PartMaterial") = Data.ReturnMaterialDesc(Utilities.AllTrim(pdr("PartMaterial"), False))
 					End If
 				End If
-				Data.dvMaterials.RowFilter = "MatDesc = '" & Trim(pdr("partmaterial")) & "'"
+				Data.dvMaterials.RowFilter = "MatDesc = '" & Trim(pdr("partmaterial")).Replace("'", "''") & "'"
 
 				If Data.dvMaterials.Count > 0 Then
 					dr("PartMaterial") = pdr("PartMaterial")
@@ -920,7 +920,7 @@ ImportData_Error:
 				Else
 					If Len(DoesExistInMatchList(pdr("PartMaterial"))) > 0 Then
 						dr("PartMaterial") = DoesExistInMatchList(pdr("PartMaterial"))
-						Data.dvMaterials.RowFilter = "MatDesc = '" & Trim(dr("PartMaterial")) & "'"
+						Data.dvMaterials.RowFilter = "MatDesc = '" & Trim(dr("PartMaterial")).Replace("'", "''") & "'"
 						If Data.dvMaterials.Count > 0 Then
 							dr("MaterialId") = Data.dvMaterials.Item(0).Item("MaterialId")
 						End If
@@ -936,7 +936,7 @@ ImportData_Error:
 
 						If Data.DoesMaterialExistByDesc(pdr("PartMaterial")) = True Then
 							dr("PartMaterial") = Trim(pdr("PartMaterial"))
-							Data.dvMaterials.RowFilter = "MatDesc = '" & dr("PartMaterial") & "'"
+							Data.dvMaterials.RowFilter = "MatDesc = '" & CStr(dr("PartMaterial")).Replace("'", "''") & "'"
 							If Data.dvMaterials.Count > 0 Then
 								dr("MaterialId") = Data.dvMaterials.Item(0).Item("MaterialId")
 							End If
@@ -944,7 +944,7 @@ ImportData_Error:
 						Else
 							If Len(DoesExistInMatchList(pdr("PartMaterial"))) > 0 Then
 								dr("PartMaterial") = DoesExistInMatchList(pdr("PartMaterial"))
-								Data.dvMaterials.RowFilter = "MatDesc = '" & Trim(dr("PartMaterial")) & "'"
+								Data.dvMaterials.RowFilter = "MatDesc = '" & Trim(dr("PartMaterial")).Replace("'", "''") & "'"
 								If Data.dvMaterials.Count > 0 Then
 									dr("MaterialId") = Data.dvMaterials.Item(0).Item("MaterialId")
 								End If
@@ -952,7 +952,7 @@ ImportData_Error:
 							Else
 								dr("PartMaterial") = pdr("PartMaterial")
 
-								Data.dvMaterials.RowFilter = "MatDesc = '" & Trim(pdr("partmaterial")) & "'"
+								Data.dvMaterials.RowFilter = "MatDesc = '" & Trim(pdr("partmaterial")).Replace("'", "''") & "'"
 								If Data.dvMaterials.Count > 0 Then
 									dr("MaterialId") = Data.dvMaterials.Item(0).Item("MaterialId")
 								End If
