@@ -76,6 +76,8 @@ Module modStartUp
       MsgBox("StartProcess failed with the following error: " & sProcName & " failed with: " & ex.Message.ToString & vbCrLf & vbCrLf & _
              "Parameters passed are " & sProcName & " and " & sArgList)
       Return False
+    Finally
+      process.Dispose()
     End Try
 
   End Function
@@ -284,9 +286,14 @@ Module modStartUp
       Dim proces As Process
       For Each proces In processes
           If proces.Id <> currentProcess.Id Then
-              If System.Reflection.Assembly.GetExecutingAssembly.Location = currentProcess.MainModule.FileName Then
-                  Return proces
-              End If
+              ' A process whose module cannot be read (another user's, or one that has just
+              ' ended) is not taken for this copy.
+              Try
+                  If System.Reflection.Assembly.GetExecutingAssembly.Location = proces.MainModule.FileName Then
+                      Return proces
+                  End If
+              Catch ex As Exception
+              End Try
           End If
       Next
 
@@ -412,7 +419,7 @@ Module modStartUp
     Data.ds.Tables.Add(dt)
 
     ' Check for ACAD 2006
-    If Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\AutoDesk\AutoCAD\R16.2", "", "N/A") = "" Then
+    If SubKeyExists("SOFTWARE\AutoDesk\AutoCAD\R16.2") Then
       dr = dt.NewRow
       dr("AcadVersion") = "AutoCAD 2006"
       ' Ids follow the numbering used in DetermineACADVersion and AutoCADPath: 4 is 2006, 5 is
@@ -422,7 +429,7 @@ Module modStartUp
     End If
 
     ' Check for ACAD 2007
-    If Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\AutoDesk\AutoCAD\R17.0", "", "N/A") = "" Then
+    If SubKeyExists("SOFTWARE\AutoDesk\AutoCAD\R17.0") Then
       dr = dt.NewRow
       dr("AcadVersion") = "AutoCAD 2007"
       dr("Id") = "5"
@@ -430,7 +437,7 @@ Module modStartUp
     End If
 
     ' Check for ACAD 2008
-    If Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\AutoDesk\AutoCAD\R17.1", "", "N/A") = "" Then
+    If SubKeyExists("SOFTWARE\AutoDesk\AutoCAD\R17.1") Then
       dr = dt.NewRow
       dr("AcadVersion") = "AutoCAD 2008"
       dr("Id") = "6"
@@ -438,7 +445,7 @@ Module modStartUp
     End If
 
     ' Check for ACAD 2009
-    If Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\AutoDesk\AutoCAD\R17.2", "", "N/A") = "" Then
+    If SubKeyExists("SOFTWARE\AutoDesk\AutoCAD\R17.2") Then
       dr = dt.NewRow
       dr("AcadVersion") = "AutoCAD 2009"
       dr("Id") = "7"
@@ -446,7 +453,7 @@ Module modStartUp
     End If
 
     ' Check for ACAD 2010
-    If Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\AutoDesk\AutoCAD\R18.0", "", "N/A") = "" Then
+    If SubKeyExists("SOFTWARE\AutoDesk\AutoCAD\R18.0") Then
       dr = dt.NewRow
       dr("AcadVersion") = "AutoCAD 2010"
       dr("Id") = "8"
@@ -455,6 +462,15 @@ Module modStartUp
 
     Return dt
 
+  End Function
+
+  ''' <summary>
+  ''' True when the HKEY_CURRENT_USER key exists, whether or not it holds a default value.
+  ''' </summary>
+  Private Function SubKeyExists(ByVal psKeyPath As String) As Boolean
+    Using key As RegistryKey = CurrentUser.OpenSubKey(psKeyPath)
+      Return key IsNot Nothing
+    End Using
   End Function
 
   '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -474,22 +490,22 @@ Module modStartUp
     ' so the later release wins when several exist.
     Dim iVersion As Integer = 0, iRetVal As Integer
 
-    If Not CurrentUser.GetValue("Software\Autodesk\AutoCAD\R16.1") Is Nothing Then
+    If SubKeyExists("Software\Autodesk\AutoCAD\R16.1") Then
       iVersion = iVersion + 1
       iRetVal = 3
     End If
 
-    If Not CurrentUser.GetValue("Software\Autodesk\AutoCAD\R16.2") Is Nothing Then
+    If SubKeyExists("Software\Autodesk\AutoCAD\R16.2") Then
       iVersion = iVersion + 1
       iRetVal = 4
     End If
 
-    If Not CurrentUser.GetValue("Software\Autodesk\AutoCAD\R17.0") Is Nothing Then
+    If SubKeyExists("Software\Autodesk\AutoCAD\R17.0") Then
       iVersion = iVersion + 1
       iRetVal = 5
     End If
 
-    If Not CurrentUser.GetValue("Software\Autodesk\AutoCAD\R17.1") Is Nothing Then
+    If SubKeyExists("Software\Autodesk\AutoCAD\R17.1") Then
       iVersion = iVersion + 1
       iRetVal = 6
     End If
@@ -533,39 +549,46 @@ Module modStartUp
     Dim sVal As String = "", sReturn As String
     Dim sValueNames() As String
     Dim i As Integer
+    Dim rkRelease As RegistryKey
 
     ' Only versions 5, 6 and 7 are handled, and any other value returns an empty string.
     Select Case Data.Defaults.AcadVersion
       Case Is = 5
         ' The first subkey under the release that has an AcadLocation value is used.
-        sValueNames = CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R17.0", True).GetSubKeyNames()
+        rkRelease = CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R17.0")
+        If rkRelease Is Nothing Then Exit Select
+        sValueNames = rkRelease.GetSubKeyNames()
         For i = 0 To (sValueNames.Length() - 1)
           If Not (Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.0\" & sValueNames(i), "AcadLocation", Nothing) Is Nothing) Then
             sVal = Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.0\" & sValueNames(i), "AcadLocation", Nothing) & "\acad.exe"
             Exit For
           End If
         Next
-        CurrentUser.Close()
+        rkRelease.Close()
 
       Case Is = 6
-        sValueNames = CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R17.1", True).GetSubKeyNames()
+        rkRelease = CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R17.1")
+        If rkRelease Is Nothing Then Exit Select
+        sValueNames = rkRelease.GetSubKeyNames()
         For i = 0 To (sValueNames.Length() - 1)
           If Not (Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.1\" & sValueNames(i), "AcadLocation", Nothing) Is Nothing) Then
             sVal = Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.1\" & sValueNames(i), "AcadLocation", Nothing) & "\acad.exe"
             Exit For
           End If
         Next
-        CurrentUser.Close()
+        rkRelease.Close()
 
       Case Is = 7
-        sValueNames = CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R17.2", True).GetSubKeyNames()
+        rkRelease = CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R17.2")
+        If rkRelease Is Nothing Then Exit Select
+        sValueNames = rkRelease.GetSubKeyNames()
         For i = 0 To (sValueNames.Length() - 1)
           If Not (Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.2\" & sValueNames(i), "AcadLocation", Nothing) Is Nothing) Then
             sVal = Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.2\" & sValueNames(i), "AcadLocation", Nothing) & "\acad.exe"
             Exit For
           End If
         Next
-        CurrentUser.Close()
+        rkRelease.Close()
 
     End Select
 
