@@ -20,6 +20,7 @@
         DataCollection = New rcIWDataCollection.clsDataCollection
         frm.DataCollection = DataCollection
         frm.ShowDialog()
+        frm.Dispose()
         CabVismain = DataCollection
     End Function
     Public Function ReturnVersion() As String

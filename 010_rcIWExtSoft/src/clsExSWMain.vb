@@ -10,6 +10,7 @@ Public Class clsExSWMain
         DataCollection = New rcIWDataCollection.clsDataCollection
         frm.DataCollection = DataCollection
         frm.ShowDialog()
+        frm.Dispose()
         ExSWmain = DataCollection
     End Function
 End Class

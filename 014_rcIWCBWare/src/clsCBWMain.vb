@@ -10,6 +10,7 @@ Public Class clsCBWMain
         DataCollection = New rcIWDataCollection.clsDataCollection
         frm.DataCollection = DataCollection
         frm.ShowDialog()
+        frm.Dispose()
         CBWmain = DataCollection
     End Function
 End Class

@@ -10,6 +10,7 @@ Public Class clsPatSysMain
         DataCollection = New rcIWDataCollection.clsDataCollection
         frm.DataCollection = DataCollection
         frm.ShowDialog()
+        frm.Dispose()
         PatSysMain = DataCollection
     End Function
 End Class
