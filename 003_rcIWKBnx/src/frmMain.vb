@@ -43,6 +43,10 @@ Friend Class frmMain
         FileOpen(FileNumber, InFile, OpenMode.Input)
 
         ItemID = 1
+        If EOF(FileNumber) Then
+            FileClose(FileNumber)
+            Exit Sub
+        End If
         InputData = LineInput(FileNumber)
         ' Header lines start with "^". Only the first one's text from column 16 on becomes
         ' JobInfo, and ItemID counts the header lines. If line one has no caret, ItemID stays 1
@@ -53,6 +57,7 @@ Friend Class frmMain
                 JobInfo = RTrim(LTrim(JobInfo))
                 'Stores the job information string
             End If
+            If EOF(FileNumber) Then Exit Do
             InputData = LineInput(FileNumber)
             If Not Mid$(InputData, 1, 1) = "^" Then Exit Do
 
@@ -91,7 +96,7 @@ Friend Class frmMain
                 Input(FileNumber, BullNoseFlag) 'bullnose flag
 
 
-                If InStr(CabinetFileLocation, ".dxf") <> 0 Then
+                If InStr(CabinetFileLocation, ".dxf", CompareMethod.Text) <> 0 Then
                 Else
                     CabinetFileLocation = CabinetFileLocation & ".dxf"
                 End If

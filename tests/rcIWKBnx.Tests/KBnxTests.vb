@@ -48,6 +48,13 @@ Public Class KBnxTests
         dc = RunWizard(f.Replace("/", "\"), msgs)
         Assert.Equal(0, dc.ImpDataItems.Count)
         Assert.True(msgs.Any(Function(m) m.Contains("Invalid file format.")), String.Join(";", msgs))
+
+        ' a job file with its header lines only: no parts, no error
+        File.WriteAllLines(f, {"^JOB HEADER    X", "^SECOND HEADER"})
+        msgs.Clear()
+        dc = RunWizard(f.Replace("/", "\"), msgs)
+        Assert.Equal(0, dc.ImpDataItems.Count)
+        Assert.Empty(msgs)
         Directory.Delete(d, True)
     End Sub
 End Class
