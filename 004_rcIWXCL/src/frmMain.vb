@@ -321,6 +321,9 @@ Partial Friend Class frmMain
                 Throw New Exception("Error: Could not determine the name of the first worksheet.")
         Catch ExcelError As Exception
             MessageBox.Show(ExcelError.Message, "Router-SELTEVIA Automation Suite", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            dbConnection.Close()
+            dbConnection.Dispose()
+            dbConnection = Nothing
             Exit Sub
         End Try
 
@@ -346,6 +349,10 @@ Partial Friend Class frmMain
 
         If Not bValid Then
             MsgBox("The Worksheet entered does not exist.  Please select one from the dropdown list.")
+            mbLoadingData = False
+            dbConnection.Close()
+            dbConnection.Dispose()
+            dbConnection = Nothing
             Exit Sub
         End If
 
@@ -374,12 +381,15 @@ Partial Friend Class frmMain
         oleDatareader.Close()
 
         'now reload the connection, go to the first record, take the first record, and get the qty of columns to create the datagridview.
+        dbConnection.Close()
+        dbConnection.Dispose()
 
         dbConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data " & _
         "Source=" & ImportFile & ";Extended Properties=""Excel 8.0;HDR=No;;IMEX=1""")
 
         dbConnection.Open()
         i = dbConnection.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
+        cmd.Connection = dbConnection
 
 
         oleDatareader = cmd.ExecuteReader()
@@ -1402,7 +1412,8 @@ Partial Friend Class frmMain
                                     sTempClusterName, _
                                     sTempClusterLocPoint, _
                                     sTempClusterNormVector, _
-                                    sTempClusterRotation)
+                                    sTempClusterRotation, _
+                                    sKey)
                     Else
                         AddDataItem(sTempName, _
                                     sTempMaterial, _
@@ -1556,8 +1567,8 @@ Partial Friend Class frmMain
                 End If
 
                 ' Copies this part's variables into ds VarItems, linked to the DataItems row by
-                ' PartGUID. Any exception here is discarded, and the remaining variables of the
-                ' row are not copied.
+                ' PartGUID. Any exception here is passed on to the outer handler, which ends the
+                ' import.
                 Try
                     Dim nTempRowCounter As Integer
                     For nTempRowCounter = 0 To dtVarItems.Rows.Count - 1
@@ -1572,7 +1583,9 @@ Partial Friend Class frmMain
                                    sTempVarGUID)
                         dtVarItems.Rows(nTempRowCounter).Item("PartGUID") = sTempPartGUID
                     Next
+                    dtVarItems.Clear()
                 Catch ex As Exception
+                    Throw
                 End Try
 
                 j = j + 1
