@@ -165,8 +165,10 @@ Public Class clsACAD2007
     Private Sub ACADApp_EndOpen(ByVal FileName As String) Handles ACADApp.EndOpen
         RaiseEvent EndOpen(FileName)
 
+        AcadDoc = ACADApp.ActiveDocument
+
         ' MY STANDARD LISP
-        ActiveDocSendCommand("(load "" c:/Jalremex/ZalrelioImageMaker.lsp"") ")
+        ActiveDocSendCommand("(load ""c:/Jalremex/ZalrelioImageMaker.lsp"") ")
 
 
     End Sub
@@ -203,7 +205,7 @@ Public Class clsACAD2007
 #Region "ACAD Document Events"
 
 
-    Private Sub AcadDoc_BeginClose()
+    Private Sub AcadDoc_BeginClose() Handles AcadDoc.BeginClose
 
         ' raise event that this document is closing
         ' single-doc interface cleaner
@@ -225,6 +227,7 @@ Public Class clsACAD2007
     ''' GetInterfaceObject.
     ''' </summary>
     Public Sub InitObjectDBX()
+        If oDBXDoc IsNot Nothing Then KillObjectDBX()
         oDBXDoc = ACADApp.GetInterfaceObject("ObjectDBX.AxDbDocument.17")
     End Sub
 
@@ -239,7 +242,8 @@ Public Class clsACAD2007
 
 
     ''' <summary>
-    ''' Repeats KillAcad until no running AutoCAD instance can be found.
+    ''' Repeats KillAcad until no running AutoCAD instance can be found or a step fails. Returns
+    ''' True when no instance is left running.
     ''' </summary>
     Public Function ClearACADStack() As Boolean
 
@@ -247,12 +251,17 @@ Public Class clsACAD2007
 
         End While
 
+        Try
+            Marshal.ReleaseComObject(Marshal.GetActiveObject("AutoCAD.Application"))
+        Catch
+            Return True
+        End Try
 
     End Function
 
     ''' <summary>
-    ''' Acts on whatever instance GetActiveObject returns, not on ACADApp. It returns False only
-    ''' when no instance is running. All closes discard unsaved changes.
+    ''' Acts on whatever instance GetActiveObject returns, not on ACADApp. It returns False when
+    ''' no instance is running or a step fails. All closes discard unsaved changes.
     ''' </summary>
     Private Function KillAcad() As Boolean
 
@@ -273,6 +282,10 @@ Public Class clsACAD2007
             Select Case oAcadApp.Documents.Count
 
                 Case 0
+                    If objDim.nHeight > 0 And objDim.nWidth > 0 Then
+                        oAcadApp.Height() = objDim.nHeight
+                        oAcadApp.Width() = objDim.nWidth
+                    End If
                     oAcadApp.Quit()
                     Marshal.FinalReleaseComObject(oAcadApp)
 
@@ -289,12 +302,17 @@ Public Class clsACAD2007
                     While oAcadApp.Documents.Count <> 1
 
                         oAcadApp.Documents.Item(0).Close(False)
+                        If Err.Number <> 0 Then Exit While
 
                     End While
 
                     oAcadApp.Preferences.System.SingleDocumentMode = True
                     oAcadApp.Documents.Item(0).Close(False)
 
+                    If objDim.nHeight > 0 And objDim.nWidth > 0 Then
+                        oAcadApp.Height() = objDim.nHeight
+                        oAcadApp.Width() = objDim.nWidth
+                    End If
                     oAcadApp.Quit()
                     Marshal.FinalReleaseComObject(oAcadApp)
 
@@ -302,8 +320,7 @@ Public Class clsACAD2007
 
         End If
 
-        oAcadApp.Height() = objDim.nHeight
-        oAcadApp.Width() = objDim.nWidth
+        If Err.Number <> 0 Then bReturn = False
 
         oAcadApp = Nothing
 
@@ -312,14 +329,16 @@ Public Class clsACAD2007
     End Function
 
     ''' <summary>
-    ''' objDim is filled only on the New AcadApplication path. After a successful CreateObject it
-    ''' stays 0 x 0, and RestoreAcadDimensions uses those values.
+    ''' objDim is filled with the window size on either creation path, and RestoreAcadDimensions
+    ''' uses those values.
     ''' </summary>
     Public Sub InitACAD()
 
         ' instantiate the AutoCAD application
         Try
             ACADApp = CreateObject("AutoCAD.Application")
+            objDim.nHeight = ACADApp.Height
+            objDim.nWidth = ACADApp.Width
 
         Catch ex As Exception
             Try
@@ -464,7 +483,12 @@ aaaa:
 
         InitObjectDBX()
 
-        oDBXDoc.Open(psFileName)
+        Try
+            oDBXDoc.Open(psFileName)
+        Catch
+            KillObjectDBX()
+            Throw
+        End Try
 
         For Each Rootdog In oDBXDoc.Layouts
             Blockname = Rootdog.Block

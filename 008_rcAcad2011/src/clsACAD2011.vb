@@ -38,8 +38,9 @@ Public Class clsACAD2011
 
         '20160805 Crushes N-Gen
         Try
-            ' ACADApp must already be running (InitACAD) for this to work. On failure the error is
-            ' only shown and oDBXDoc keeps its previous value.
+            ' ACADApp must already be running (InitACAD) for this to work. A previous document is
+            ' released first; on failure the error is only shown and oDBXDoc is left Nothing.
+            If oDBXDoc IsNot Nothing Then KillObjectDBX()
             oDBXDoc = ACADApp.GetInterfaceObject("ObjectDBX.AxDbDocument.18")
             '2016 = 20.1
             '2018 = 22.0
@@ -201,16 +202,21 @@ Public Class clsACAD2011
 
 
     Public Function ClearACADStack() As Boolean
-        ' Each pass quits one running instance. The loop ends only when GetObject finds no
-        ' instance left.
+        ' Each pass works on one running instance. The loop ends when GetObject finds no
+        ' instance left or a step fails. Returns True when no instance is left running.
         Do While KillAcad()
             'NOP
         Loop
+        Try
+            Marshal.ReleaseComObject(GetObject(, "AutoCAD.Application"))
+        Catch
+            Return True
+        End Try
     End Function
     ''' <summary>
-    ''' Attaches to one running instance, closes all of its documents without saving and quits it.
-    ''' Returns False only when no instance is running. On Error Resume Next means every later
-    ''' failure in this function is skipped silently.
+    ''' Attaches to one running instance, closes its documents without saving and quits it; with
+    ''' exactly one document it only closes that one, and the next call quits. Returns False when
+    ''' no instance is running or a step fails.
     ''' </summary>
     Private Function KillAcad() As Boolean
         Dim oAC As AcadApplication
@@ -226,6 +232,10 @@ Public Class clsACAD2011
         Else
             Select Case oAC.Documents.Count
                 Case Is = 0
+                    If objDim.nHeight > 0 And objDim.nWidth > 0 Then
+                        oAC.Height = objDim.nHeight
+                        oAC.Width = objDim.nWidth
+                    End If
                     oAC.Quit()
                     Marshal.FinalReleaseComObject(oAC)
                     Exit Select
@@ -239,16 +249,20 @@ Public Class clsACAD2011
                     ' below, after single-document mode is turned on.
                     Do Until (oAC.Documents.Count = 1)
                         oAC.Documents.Item(0).Close(False)
+                        If Err.Number <> 0 Then Exit Do
                     Loop
+                    oAC.Preferences.System.SingleDocumentMode = True
+                    oAC.Documents.Item(0).Close(False)
+                    If objDim.nHeight > 0 And objDim.nWidth > 0 Then
+                        oAC.Height = objDim.nHeight
+                        oAC.Width = objDim.nWidth
+                    End If
+                    oAC.Quit()
+                    Marshal.FinalReleaseComObject(oAC)
             End Select
-            oAC.Preferences.System.SingleDocumentMode = True
-            oAC.Documents.Item(0).Close(False)
-            oAC.Quit()
-            Marshal.FinalReleaseComObject(oAC)
 
         End If
-        oAC.Height = objDim.nHeight
-        oAC.Width = objDim.nWidth
+        If Err.Number <> 0 Then KillAcad = False
         oAC = Nothing
     End Function
 
@@ -332,7 +346,12 @@ Public Class clsACAD2011
         ' Creates and releases its own ObjectDBX document on both the found and the not-found
         ' path. Returns Nothing when no NC_PARTNAME text exists.
         InitObjectDBX()
-        oDBXDoc.Open(psFileName)
+        Try
+            oDBXDoc.Open(psFileName)
+        Catch
+            KillObjectDBX()
+            Throw
+        End Try
         For Each oLayout As AcadLayout In oDBXDoc.Layouts
             ACADBlk = oLayout.Block
             For Each ACADEnt In ACADBlk

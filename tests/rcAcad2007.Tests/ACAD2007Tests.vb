@@ -15,7 +15,7 @@ Public Class ACAD2007Tests
         acad.DocOpen(dwg)
         Assert.Equal(2, acad.DocCount())
         ' Every opened drawing gets the standard LISP loaded.
-        Assert.Equal({"(load "" c:/Jalremex/ZalrelioImageMaker.lsp"")"}, lisp)
+        Assert.Equal({"(load ""c:/Jalremex/ZalrelioImageMaker.lsp"")"}, lisp)
         acad.ActiveDocSendCommand("_QSAVE ")
         Assert.Equal({"QSAVE"}, commands)
         acad.SetVariable("FileDia", 0)
