@@ -6,11 +6,12 @@ Public Class frmLockLocation
     Public sLockDetected As Boolean
 
     ''' <summary>
-    ''' Blocks in ShowDialog until a button closes the form, then returns the status those buttons
-    ''' store: 0 local, 1 shared, 2 cancelled.
+    ''' Blocks in ShowDialog until the form closes, then returns the status the buttons
+    ''' store (cancelled when closed any other way): 0 local, 1 shared, 2 cancelled.
     ''' </summary>
     Public Function ShowMe() As Byte
 
+        nHardwareLockStatus = 2
         Me.ShowDialog()
         Return CByte(nHardwareLockStatus)
 

@@ -20,14 +20,15 @@ Public Class SentLibTests
         End Try
     End Function
 
-    ' Presses a button of the lock-location dialog once it shows (the dialog is modal, so from a timer).
+    ' Presses a button of the lock-location dialog once it shows (the dialog is modal, so from a timer);
+    ' with no button, closes it by its window box.
     Private Shared Function PressWhenShown(button As String) As Timer
         Dim t As New Timer With {.Interval = 300}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
                                    If f.Name = "frmLockLocation" AndAlso f.Visible Then
                                        t.Stop()
-                                       CType(f.Controls(button), Button).PerformClick()
+                                       If button Is Nothing Then f.Close() Else CType(f.Controls(button), Button).PerformClick()
                                        Exit For
                                    End If
                                Next
@@ -50,6 +51,15 @@ Public Class SentLibTests
             Assert.Equal(CInt(clsSentLib.LockReturnCodes.LockNotFound), rc)
         End Using
         Assert.Equal("1", saved)
+        ' Closed by its window box after that OK: cancelled, nothing saved.
+        Using PressWhenShown(Nothing)
+            Assert.Equal(CInt(clsSentLib.LockReturnCodes.LockNotSelected), WithLockType(Nothing, Function()
+                                                                                                  Dim r = sent.DetermineLockLocation()
+                                                                                                  saved = Registry.GetValue(BRAVINOR, "LockType", Nothing)
+                                                                                                  Return r
+                                                                                              End Function))
+        End Using
+        Assert.True(saved Is Nothing OrElse CStr(saved) = "")
     End Sub
 
     <Fact>
