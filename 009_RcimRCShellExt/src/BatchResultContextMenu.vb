@@ -66,8 +66,8 @@ Public Class BatchResultContextMenu
         End If
 
 
-        ' idCmd is one past the single command ID used.
-        Return idCmd
+        ' The count of command IDs used, measured from idCmdFirst.
+        Return idCmd - idCmdFirst
     End Function
 
     Public Sub GetCommandString(idCmd As Integer, uFlags As UInt32, pwReserved As Integer, commandString As StringBuilder, cchMax As Integer) Implements IContextMenu.GetCommandString
@@ -152,6 +152,7 @@ exitTag:
                     frmSplash.sVersion = ""
                     frmSplash.Show()
                     frmSplash.Refresh()
+                    Try
 
                     Data = New alraLio.clsData
 
@@ -189,7 +190,9 @@ exitTag:
                         System.Diagnostics.Process.Start("C:\Router-SELTEVIA Automation Suite\Automation_RunJob.exe", strJobGUID)
                     End Try
 
-                    frmSplash.Close()
+                    Finally
+                        frmSplash.Close()
+                    End Try
 
                 End If
             End If
@@ -231,7 +234,7 @@ exitTag:
             End If
 
             Data.AddPart(strPartGUID, Data.dvJobRecords(0).Item("JobGUID"), strPartPath, MatDesc, Data.ReturnMaterialId(MatDesc), "", "", "", Data.dvJobRecords(0).Item("DefaultQty"), "", False, strNestCode, "", "", "", "", "", "", "", "", "", "", "", "", "", Data.dvJobRecords(0).Item("ShapeDone"), 0, Utilities.GetPartType(strPartPath), False, "", Data.dvJobRecords(0).Item("DOITFile"), Data.dvJobRecords(0).Item("DOITFile"), Data.dvJobRecords(0).Item("PrimaryDrawing"), Data.dvJobRecords(0).Item("SecondaryDrawing"), Data.dvJobRecords(0).Item("PrimaryPost"), Data.dvJobRecords(0).Item("SecondaryPost"), False, 0, intPartNum, intPartNum, "", "", "", False, False, False, True, Data.dvJobRecords(0).Item("StartPointLong"), False, "", True, True, True, True, True, True, "Same as Material", Data.dvJobRecords(0).Item("DefaultFillerQty"), False, "0")
-            strNewName = Utilities.GetPartNameFromPath(Data.dvPartRecords(intPartNum - 1).Item("PARTNAME"))
+            strNewName = Utilities.GetPartNameFromPath(Data.dvPartRecords(Data.dvPartRecords.Count - 1).Item("PARTNAME"))
             strNewName = Utilities.StripExtension(strNewName)
             blnGroupCopy = False
             strJobName = CStr(Data.dvJobRecords(0).Item("JobName"))
@@ -344,10 +347,10 @@ exitTag:
                 m_hDrop = medium.unionmember
             End If
         Catch ex As Exception
-
+            Return Marshal.GetHRForException(ex)
         End Try
 
-        ' Always returns 0. If GetData fails, m_hDrop keeps its previous value.
+        ' Returns 0 on success. If GetData fails, the error code is returned instead.
         Return 0
     End Function
 
@@ -423,44 +426,43 @@ exitTag:
         Try
             Dim shellExtKey As Microsoft.Win32.RegistryKey
             shellExtKey = Microsoft.Win32.Registry.ClassesRoot
-            ' DeleteSubKey throws when the key is absent, and the empty Catch then skips every
-            ' removal after it.
-            shellExtKey.DeleteSubKey(".scn\\shellex\\ContextMenuHandlers\\scn")
+            ' An absent key is skipped, so the removals after it still run.
+            shellExtKey.DeleteSubKey(".scn\\shellex\\ContextMenuHandlers\\scn", False)
             shellExtKey = Microsoft.Win32.Registry.ClassesRoot
-            shellExtKey.DeleteSubKey(".xls\\shellex\\ContextMenuHandlers\\xls")
+            shellExtKey.DeleteSubKey(".xls\\shellex\\ContextMenuHandlers\\xls", False)
 
             If Microsoft.Win32.Registry.GetValue("HKEY_CLASSES_ROOT\Excel.Sheet", "", "BLAH") IsNot Nothing Then
-                shellExtKey.DeleteSubKey("Excel.Sheet\\shellex\\ContextMenuHandlers\\xls")
+                shellExtKey.DeleteSubKey("Excel.Sheet\\shellex\\ContextMenuHandlers\\xls", False)
             End If
 
             If Microsoft.Win32.Registry.GetValue("HKEY_CLASSES_ROOT\Excel.Sheet.12", "", "BLAH") IsNot Nothing Then
-                shellExtKey.DeleteSubKey("Excel.Sheet.12\\shellex\\ContextMenuHandlers\\xls")
+                shellExtKey.DeleteSubKey("Excel.Sheet.12\\shellex\\ContextMenuHandlers\\xls", False)
             End If
 
             If Microsoft.Win32.Registry.GetValue("HKEY_CLASSES_ROOT\Excel.Sheet.5", "", "BLAH") IsNot Nothing Then
-                shellExtKey.DeleteSubKey("Excel.Sheet.5\\shellex\\ContextMenuHandlers\\xls")
+                shellExtKey.DeleteSubKey("Excel.Sheet.5\\shellex\\ContextMenuHandlers\\xls", False)
             End If
 
             If Microsoft.Win32.Registry.GetValue("HKEY_CLASSES_ROOT\Excel.Sheet.8", "", "BLAH") IsNot Nothing Then
-                shellExtKey.DeleteSubKey("Excel.Sheet.8\\shellex\\ContextMenuHandlers\\xls")
+                shellExtKey.DeleteSubKey("Excel.Sheet.8\\shellex\\ContextMenuHandlers\\xls", False)
             End If
 
             shellExtKey = Microsoft.Win32.Registry.ClassesRoot
             If Microsoft.Win32.Registry.GetValue("HKEY_CLASSES_ROOT\AutoCAD.Drawing.16", "", "BLAH") IsNot Nothing Then
-                shellExtKey.DeleteSubKey("AutoCAD.Drawing.16\\shellex\\ContextMenuHandlers\\dwg")
+                shellExtKey.DeleteSubKey("AutoCAD.Drawing.16\\shellex\\ContextMenuHandlers\\dwg", False)
             End If
 
             If Microsoft.Win32.Registry.GetValue("HKEY_CLASSES_ROOT\AutoCAD.Drawing.17", "", "BLAH") IsNot Nothing Then
-                shellExtKey.DeleteSubKey("AutoCAD.Drawing.17\\shellex\\ContextMenuHandlers\\dwg")
+                shellExtKey.DeleteSubKey("AutoCAD.Drawing.17\\shellex\\ContextMenuHandlers\\dwg", False)
             End If
 
             shellExtKey = Microsoft.Win32.Registry.ClassesRoot
             If Microsoft.Win32.Registry.GetValue("HKEY_CLASSES_ROOT\AutoCADDrawingInterchange.16", "", "BLAH") IsNot Nothing Then
-                shellExtKey.DeleteSubKey("AutoCADDrawingInterchange.16\\shellex\\ContextMenuHandlers\\dxf")
+                shellExtKey.DeleteSubKey("AutoCADDrawingInterchange.16\\shellex\\ContextMenuHandlers\\dxf", False)
             End If
 
             If Microsoft.Win32.Registry.GetValue("HKEY_CLASSES_ROOT\AutoCADDrawingInterchange.17", "", "BLAH") IsNot Nothing Then
-                shellExtKey.DeleteSubKey("AutoCADDrawingInterchange.17\\shellex\\ContextMenuHandlers\\dxf")
+                shellExtKey.DeleteSubKey("AutoCADDrawingInterchange.17\\shellex\\ContextMenuHandlers\\dxf", False)
             End If
 
         Catch ex As Exception

@@ -142,7 +142,9 @@ Public Class ShellExtTests
     <Fact>
     Public Sub TheItemOnDrawingsAndAnScnMakesAJobOfThemAndRunsIt()
         Dim d As New alraLio.clsData()
-        NewMaterial(d, "Maple " & NewTag(), "M" & NewTag())
+        Dim maple As String = "Maple " & NewTag()
+        ' A part of another job is already in the library.
+        NewPart(d, NewJob(d, "Other " & NewTag()), 1, NewMaterial(d, maple, "M" & NewTag()), maple, "0")
         d.CloseConn()
         Dim folder As String = "C:\Temp\Selected " & NewTag() & "\"
         Directory.CreateDirectory(folder)
@@ -157,15 +159,16 @@ Public Class ShellExtTests
         Assert.Equal({"Cut with Router-SELTEVIA Automation Suite", ""}, RightClickAndCut(files, messages))
 
         Assert.Empty(messages)
-        Dim parts As New List(Of String), jobGUID As String = ""
+        Dim parts As New List(Of String), names As New List(Of String), jobGUID As String = ""
         Using cn As New SqlConnection(SqlFixture.Master.Replace("catalog=master", "catalog=Automation"))
             cn.Open()
-            Dim cmd As New SqlCommand("SELECT p.JobGUID, p.PartType, p.XDim, p.YDim, p.ZDim, (SELECT COUNT(*) FROM TagVars t WHERE t.PartGUID = p.PartGUID AND t.VarName = 'HOLES') FROM PartRecord p WHERE p.PartName LIKE @f ORDER BY p.PartNum", cn)
+            Dim cmd As New SqlCommand("SELECT p.JobGUID, p.PartType, p.XDim, p.YDim, p.ZDim, (SELECT COUNT(*) FROM TagVars t WHERE t.PartGUID = p.PartGUID AND t.VarName = 'HOLES'), p.PassedPartName FROM PartRecord p WHERE p.PartName LIKE @f ORDER BY p.PartNum", cn)
             cmd.Parameters.AddWithValue("@f", folder & "%")
             Using r As SqlDataReader = cmd.ExecuteReader
                 While r.Read
                     jobGUID = CStr(r(0))
                     parts.Add(String.Join(" ", r(1), r(2), r(3), r(4), r(5)))
+                    names.Add(CStr(r(6)))
                 End While
             End Using
             Dim job As New SqlCommand("SELECT COUNT(*) FROM JobRecord WHERE JobGUID = @j", cn)
@@ -175,6 +178,8 @@ Public Class ShellExtTests
         Assert.Equal("DWG", parts(0).Split(" "c)(0))
         Assert.Equal("DXF", parts(1).Split(" "c)(0))
         Assert.Equal("SCN 24 12 0.75 1", parts(2))
+        ' Each part is named after its own drawing.
+        Assert.Equal({"Door", "Side", "Shelf"}, names)
         Assert.True(RunnerStartedWith(jobGUID), "Automation_RunJob.exe was not started with the job")
     End Sub
 
