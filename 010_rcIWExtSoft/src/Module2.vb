@@ -198,6 +198,10 @@ Module Module2
         On Error GoTo ErrBox
         Erase memDXF
         DXFCount = 0
+        Erase memBLK
+        BLKCount = 0
+        Erase Blocks
+        nBlocks = 0
         Cursor.Current = Cursors.WaitCursor
         FINP = FreeFile()
         FileOpen(FINP, Namedxf, OpenMode.Input, )
@@ -414,6 +418,7 @@ ErrBox:
         ' Returns the default path when the value is absent. SaveLayers_ToFile builds its path
         ' from rcimloc, so this must run first.
         rcimloc = Registry.GetValue("HKEY_CURRENT_USER\Software\NC Fenmebex\NC Polaris", "NCPLocation", "C:\Router-SELTEVIA")
+        If rcimloc Is Nothing Then rcimloc = "C:\Router-SELTEVIA"
         Return rcimloc
     End Function
     Public Sub SaveLayers_ToFile(ByVal frmMain As frmMain)
