@@ -34,6 +34,7 @@ Public Class ExposerTests
         File.WriteAllText("C:\Router-SELTEVIA\Automation\startup.lsp",
             "(setvar ""MODEMACRO"" ""Cutting part 1"")" & vbLf &
             "(setvar ""MODEMACRO"" "" <&>Error on part 2"")" & vbLf &
+            "(setvar ""MODEMACRO"" "" <&>Part 3 done"")" & vbLf &
             "(setvar ""HYPERLINKBASE"" ""Quit"")" & vbLf)
         Dim psi As New ProcessStartInfo("mono", """" & acad & """ C:/Router-SELTEVIA/Automation/startup.dwg /nologo")
         psi.UseShellExecute = False
@@ -57,6 +58,8 @@ Public Class ExposerTests
                 End While
             End Using
         End Using
-        Assert.Equal({job & "|Cutting part 1|0|Black", job & "|Error on part 2|0|Red", "Done|Done|0|Black"}, rows)
+        ' No cut came between two <&> messages: the warning is logged before the second.
+        Assert.Equal({job & "|Cutting part 1|0|Black", job & "|Error on part 2|0|Red",
+                      job & "|No Cuts where made on this part. There may be a problem|0|Red", job & "|Part 3 done|0|Red", "Done|Done|0|Black"}, rows)
     End Sub
 End Class

@@ -18,6 +18,8 @@ Public Class autoCADExposer
     Implements IExtensionApplication
 
     Private bCutMade As Boolean
+    Private bPartWorked As Boolean
+    Private bMsgHasBeenAdded As Boolean
     Private strJobGUID() As String
     ''' <summary>
     ''' The database is the default one in DBSettings.xml, the one whose SysVarChangedEntries the job
@@ -47,7 +49,7 @@ Public Class autoCADExposer
             ' The file is deleted before the job runs, so the next load does not start the same
             ' job again.
             My.Computer.FileSystem.DeleteFile("C:\Router-SELTEVIA\Automation\job.txt")
-            RunJob(line)
+            If line IsNot Nothing Then RunJob(line)
 
         End If
 
@@ -58,8 +60,6 @@ Public Class autoCADExposer
     End Sub
 
     Public Sub SysVarChanged(ByVal sender As Object, ByVal e As Autodesk.AutoCAD.ApplicationServices.SystemVariableChangedEventArgs)
-        Dim bPartWorked As Boolean
-        Dim bMsgHasBeenAdded As Boolean
         Try
 
             If e.Name.ToString = "MODEMACRO" Then
