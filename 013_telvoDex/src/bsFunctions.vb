@@ -132,6 +132,8 @@ Module bsFunctions
         Catch ex As SqlClient.SqlException
             MsgBox(ex.Message.ToString)
             Return False
+        Catch ex As InvalidOperationException
+            Return False
         End Try
     End Function
 
@@ -187,6 +189,8 @@ Module bsFunctions
             Return True
         Catch ex As System.Exception
             Return False
+        Finally
+            myConnection.Dispose()
         End Try
     End Function
 
@@ -223,6 +227,8 @@ Module bsFunctions
             Return True
         Catch ex As System.Exception
             Return False
+        Finally
+            myConnection.Dispose()
         End Try
     End Function
 
@@ -264,8 +270,8 @@ Module bsFunctions
                     regParentKey = Microsoft.Win32.Registry.Users
             End Select
 
-            ' The key is opened writable and created when absent. Any exception is swallowed, so
-            ' the result is True even when nothing was written.
+            ' The key is opened writable and created when absent. Any exception makes the
+            ' result False.
             regKey = regParentKey.OpenSubKey(SubKeyName, True)
             If regKey Is Nothing Then
                 'Create sub key.
@@ -275,7 +281,7 @@ Module bsFunctions
             regKey.SetValue(ValueName, Value)
 
         Catch ex As Exception
-
+            Return False
         End Try
         Return True
     End Function
@@ -366,6 +372,7 @@ Module bsFunctions
                 dtTable.WriteXmlSchema(objCommonSettings.RCIMWork & "\Automation\bin\DBSettings.xsd")
             End If
             dtTable.Dispose()
+            Return True
         Catch ex As Exception
             MsgBox("Failure in UpdateDatabaseList. Error reported was: " & ex.Message)
         End Try
