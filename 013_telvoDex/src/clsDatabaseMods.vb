@@ -93,7 +93,9 @@ Public Class clsDatabaseMods
 
         CreateString = mystring & ControlChars.Cr & strIndex
 
-        ExecuteQuery("AddLayerExcludeTable", mystring)
+        If ExecuteQuery("AddLayerExcludeTable", mystring) = True Then
+            ExecuteQuery("AddLayerExcludeTable", strIndex)
+        End If
     End Function
 
     ''' <summary>
@@ -115,7 +117,9 @@ Public Class clsDatabaseMods
 
         CreateString = mystring & ControlChars.Cr & strIndex
 
-        ExecuteQuery("AddLayerIncludeTable", mystring)
+        If ExecuteQuery("AddLayerIncludeTable", mystring) = True Then
+            ExecuteQuery("AddLayerIncludeTable", strIndex)
+        End If
     End Function
 
     ''' <summary>
@@ -139,7 +143,9 @@ Public Class clsDatabaseMods
 
         CreateString = mystring & ControlChars.Cr & strIndex
 
-        ExecuteQuery("AddMatCrossRefTable", mystring)
+        If ExecuteQuery("AddMatCrossRefTable", mystring) = True Then
+            ExecuteQuery("AddMatCrossRefTable", strIndex)
+        End If
     End Function
 
 
@@ -1681,7 +1687,7 @@ Public Class clsDatabaseMods
     Public Function IncreaseMaterialDescriptionColumnSize() As Boolean
         Dim mystring As String
 
-        mystring = "ALTER TABLE Materials Alter COLUMN MatDesc varchar(MAX)"
+        mystring = "ALTER TABLE Materials Alter COLUMN MatDesc Memo"
 
         ExecuteQuery("IncreaseMaterialDescriptionColumnSize", mystring)
 
@@ -1963,7 +1969,7 @@ Public Class clsDatabaseMods
                    "Add Column DefaultImpWizard char(50)"
 
         If ExecuteQuery("AddDefaultImpWizardSystemDefault", mystring) = True Then
-            mystring = "UPDATE SystemDefaults SET DefaultImpWiz = ''"
+            mystring = "UPDATE SystemDefaults SET DefaultImpWizard = ''"
             ExecuteQuery("UpdateDefaultImpWiz", mystring)
         End If
     End Function
@@ -2038,6 +2044,7 @@ Public Class clsDatabaseMods
 
         If ExecuteQuery("AddLabels5_8JobDefaults", mystring) = True Then
             mystring = "UPDATE JobDefaults SET LabelInfo5 = '' "
+            ExecuteQuery("AddLabels5_8JobDefaults", mystring)
         End If
 
 
@@ -2046,6 +2053,7 @@ Public Class clsDatabaseMods
 
         If ExecuteQuery("AddLabels5_8JobDefaults", mystring) = True Then
             mystring = "UPDATE JobDefaults SET LabelInfo6 = '' "
+            ExecuteQuery("AddLabels5_8JobDefaults", mystring)
         End If
 
 
@@ -2054,6 +2062,7 @@ Public Class clsDatabaseMods
 
         If ExecuteQuery("AddLabels5_8JobDefaults", mystring) = True Then
             mystring = "UPDATE JobDefaults SET LabelInfo7 = '' "
+            ExecuteQuery("AddLabels5_8JobDefaults", mystring)
         End If
 
 
@@ -2062,6 +2071,7 @@ Public Class clsDatabaseMods
 
         If ExecuteQuery("AddLabels5_8JobDefaults", mystring) = True Then
             mystring = "UPDATE JobDefaults SET LabelInfo8 = '' "
+            ExecuteQuery("AddLabels5_8JobDefaults", mystring)
         End If
 
     End Function
