@@ -375,6 +375,7 @@ Public Class frmFileOpen
                         End If
                         LoaddgLocalDrawings()
                     Else
+                        txtFileName.Text = .SelectedItems(0).Text
                         bOK = True
                         Me.Close()
                     End If
