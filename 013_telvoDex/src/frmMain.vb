@@ -92,7 +92,7 @@ Public Class frmMain
     Private Sub txtDatabaseName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
 
         If e.KeyChar = " "c Then
-            e.Handled = False
+            e.Handled = True
         End If
     End Sub
 
