@@ -8,6 +8,7 @@ Public Class clsEncryption
     Private strOutputDecrypt As String
     Private fsInput As System.IO.FileStream
     Private fsOutput As System.IO.FileStream
+    Private blnSuccess As Boolean
     Private Enum CryptoAction
         ActionEncrypt = 1
         ActionDecrypt = 2
@@ -75,6 +76,7 @@ Public Class clsEncryption
                                         ByVal bytIV As Byte(), _
                                         ByVal Direction As CryptoAction)
 
+        blnSuccess = False
         Try
             fsInput = New System.IO.FileStream(strInputFile, FileMode.Open, FileAccess.Read)
             fsOutput = New System.IO.FileStream(strOutputFile, FileMode.OpenOrCreate, FileAccess.Write)
@@ -118,6 +120,7 @@ Public Class clsEncryption
             cs.Close() 'Close the CryptoStream.
             fsInput.Close() 'Close the input file stream.
             fsOutput.Close() 'Close the output file stream.
+            blnSuccess = True
         Catch fnfEx As Exception When Err.Number = 53
             MsgBox("Please check to make sure the path and filename " & _
                     "are correct and if the file exists.", _
@@ -144,7 +147,7 @@ Public Class clsEncryption
         Dim bytIV() As Byte = CreateIV("ENCRYPTION_PASSWORD_PLACEHOLDER")
         EncryptOrDecryptFile(psInputFileName, psOutputFileName, _
                 bytKey, bytIV, CryptoAction.ActionEncrypt)
-        Return True
+        Return blnSuccess
     End Function
 
     Function DecryptFile(ByVal psInputFileName As String, ByVal psOutputFileName As String) As Boolean
@@ -152,6 +155,6 @@ Public Class clsEncryption
         Dim bytIV() As Byte = CreateIV("ENCRYPTION_PASSWORD_PLACEHOLDER")
         EncryptOrDecryptFile(psInputFileName, psOutputFileName, _
                 bytKey, bytIV, CryptoAction.ActionDecrypt)
-        Return True
+        Return blnSuccess
     End Function
 End Class

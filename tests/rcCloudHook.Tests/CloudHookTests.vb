@@ -123,4 +123,23 @@ Public Class CloudHookTests
         WithRegistry(New Dictionary(Of String, String) From {{SEAT & "\RCIMSerial", Nothing}},
                      Sub() Assert.False(hook.CheckAuthStatus()))
     End Sub
+
+    <Fact>
+    Public Sub TokenFileEncryptionReportsWhetherItWorked()
+        ' A token encrypted and read back is reported done; a file that was never encrypted is not.
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "rcCloudHook" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Try
+            Dim plain = IO.Path.Combine(dir, "token.txt"), sealed = IO.Path.Combine(dir, "token.rtf"), back = IO.Path.Combine(dir, "back.txt")
+            IO.File.WriteAllText(plain, "8200123|RS|False|2")
+            Dim enc As New clsEncryption, ok As Boolean
+            Assert.Empty(Dialogs(Sub() ok = enc.EncryptFile(plain, sealed) AndAlso enc.DecryptFile(sealed, back)))
+            Assert.True(ok)
+            Assert.Equal("8200123|RS|False|2", IO.File.ReadAllText(back))
+            Assert.Equal({"Invalid Password"}, Dialogs(Sub() ok = enc.DecryptFile(plain, back)))
+            Assert.False(ok)
+        Finally
+            IO.Directory.Delete(dir, True)
+        End Try
+    End Sub
 End Class
