@@ -614,9 +614,13 @@
 
         Else
 
-            lsExt = UCase$(Mid$(psFileName, liLen - 2, 3))
+            If liLen > 3 Then
 
-            lsPeriod = Mid$(psFileName, liLen - 3, 1)
+                lsExt = UCase$(Mid$(psFileName, liLen - 2, 3))
+
+                lsPeriod = Mid$(psFileName, liLen - 3, 1)
+
+            End If
 
             If lsPeriod = "." Then
 
@@ -669,7 +673,7 @@
 
         Else
 
-            lsTemp = psString
+            lsTemp = UCase$(psString)
 
         End If
 
@@ -777,7 +781,7 @@
 
         Else
 
-            lsTemp = psString
+            lsTemp = UCase$(psString)
 
         End If
 
@@ -1137,8 +1141,7 @@
 
     ''' <summary>
     ''' Any three-character extension is removed, and the path is kept. A four-character extension
-    ''' such as ".step" is left as is. A non-empty name must be at least four characters long, or
-    ''' Mid$ starts at zero or below.
+    ''' such as ".step" is left as is, and so is a name of three characters or fewer.
     ''' </summary>
     Public Function StripExt(ByVal psFileName As String) As String
 
@@ -1152,9 +1155,13 @@
 
         Else
 
-            lsExt = UCase$(Mid$(psFileName, liLen - 2, 3))
+            If liLen > 3 Then
 
-            lsPeriod = Mid$(psFileName, liLen - 3, 1)
+                lsExt = UCase$(Mid$(psFileName, liLen - 2, 3))
+
+                lsPeriod = Mid$(psFileName, liLen - 3, 1)
+
+            End If
 
             If lsPeriod = "." Then
 
