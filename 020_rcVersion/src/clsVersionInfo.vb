@@ -1,6 +1,6 @@
 Public Class clsVersionInfo
     Private mRCIMVersion As String = ".2.15"
-    Private mRCIMBuildVersion As String = My.Application.Info.Version.Major & "." & My.Application.Info.Version.MajorRevision & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.MinorRevision & "."
+    Private mRCIMBuildVersion As String = My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Build & "." & My.Application.Info.Version.Revision
     Private bIsRCIM2011 As Boolean = False
     Public ReadOnly Property RCIMVersion()
         Get
