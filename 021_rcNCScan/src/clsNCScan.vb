@@ -44,6 +44,7 @@ Public Class clsNCScan
         End If
 
         FileOpen(nFFile, InFile, OpenMode.Input)
+        Try
         ' Each job record holds six comma-separated fields. Only the second, a program file name
         ' relative to the job file's folder, is used.
         Do While Not EOF(nFFile)
@@ -57,7 +58,9 @@ Public Class clsNCScan
             ScanCodeFile(sFolder + s2, psScanParms, psJobName)
         Loop
         ProcessNCCodeFiles = EventList
-        FileClose(nFFile)
+        Finally
+            FileClose(nFFile)
+        End Try
 
     End Function
 
@@ -74,6 +77,7 @@ Public Class clsNCScan
         ' in the file.
         nLinenumber = 1
         sreader = New System.IO.StreamReader(psFileName)
+        Try
         Do While Not sreader.EndOfStream
             sLine = sreader.ReadLine
             ' Lines starting with ':' or '(' are not scanned.
@@ -82,7 +86,9 @@ Public Class clsNCScan
             End If
             nLinenumber = nLinenumber + 1
         Loop
-        sreader.Close()
+        Finally
+            sreader.Close()
+        End Try
 
     End Function
 
