@@ -38,7 +38,7 @@ Public Class CRegistry
     Const REG_CREATED_NEW_KEY As Short = &H1S
     Const REG_OPENED_EXISTING_KEY As Short = &H2S
 
-    Const KEY_ALL_ACCESS As Boolean = True
+    Const KEY_ALL_ACCESS As Integer = ((STANDARD_RIGHTS_ALL Or KEY_QUERY_VALUE Or KEY_SET_VALUE Or KEY_CREATE_SUB_KEY Or KEY_ENUMERATE_SUB_KEYS Or KEY_NOTIFY Or KEY_CREATE_LINK) And (Not SYNCHRONIZE))
 
     ''' <summary>
     ''' FILETIME and SYSTEMTIME are passed by reference, so their field order and sizes must match
@@ -209,6 +209,7 @@ Public Class CRegistry
     Public Sub CloseKey()
         If m_hCurrentKey Then
             RegCloseKey(m_hCurrentKey)
+            m_hCurrentKey = 0
             m_blnSelected = False
             m_strCurrentKey = ""
         End If
@@ -253,7 +254,7 @@ Public Class CRegistry
             strTmp = Space(255)
             lngLeng = 255
             ' Any failure, not only a missing value, returns False.
-            lngResult = RegQueryValueExString(m_hCurrentKey, strValueName, 0, 0, strTmp, lngLeng)
+            lngResult = RegQueryValueExString(m_hCurrentKey, strValueName, 0, 0, vbNullString, lngLeng)
             If lngResult = ERROR_SUCCESS Then
                 DoesValueExist = True
             Else
@@ -318,9 +319,9 @@ Public Class CRegistry
             Exit Sub
         End If
 
-        ' Guards Left against a negative length when the key has no class name.
-        If lngKeyClassSize > 0 Then
-            m_strKeyClass = Left(m_strKeyClass, lngKeyClassSize - 1)
+        ' Guards Left against a negative length; the returned size excludes the terminating null.
+        If lngKeyClassSize >= 0 Then
+            m_strKeyClass = Left(m_strKeyClass, lngKeyClassSize)
         End If
     End Sub
 
@@ -348,24 +349,24 @@ Public Class CRegistry
     '-----------------------------------------------------------------------------------
     Public ReadOnly Property LastWriteTime() As DateTime
         Get
-            ' Errors here, including a failed RefreshKeyInfo, do not reach the caller.
+            RefreshKeyInfo()
+
+            ' Errors after RefreshKeyInfo do not reach the caller.
             On Error Resume Next
 
             Dim lngResult As Integer, typSysTime As SYSTEMTIME, typLocalTime As FILETIME
-
-            RefreshKeyInfo()
 
             ' The registry stores UTC; it is converted to local time before being split into
             ' fields.
             lngResult = FileTimeToLocalFileTime(m_typLastWriteTime, typLocalTime)
             lngResult = FileTimeToSystemTime(typLocalTime, typSysTime)
 
-            LastWriteTime = typSysTime.wMonth & "/" _
-                & typSysTime.wDay & "/" _
-                & typSysTime.wYear & " " _
-                & typSysTime.wHour & ":" _
-                & typSysTime.wMinute & ":" _
-                & typSysTime.wSecond
+            LastWriteTime = New DateTime(typSysTime.wYear, _
+                typSysTime.wMonth, _
+                typSysTime.wDay, _
+                typSysTime.wHour, _
+                typSysTime.wMinute, _
+                typSysTime.wSecond)
         End Get
     End Property
 
