@@ -19,7 +19,7 @@ Module basRegistry
         Dim lngResult As Integer
 
         lngResult = RegOpenKeyEx(lngRootKey, strRegKeyPath, 0, _
-                          KEY_ENUMERATE_SUB_KEYS + KEY_ALL_ACCESS, lngKeyHandle)
+                          KEY_ENUMERATE_SUB_KEYS, lngKeyHandle)
 
         Select Case lngResult
             Case 0
