@@ -155,7 +155,7 @@ Friend Module bsAPILinks
                         lResult = EnumProcessModules(hkey, ProcessEnum(1), 200, lpcbNeeded)
                         If lResult Then
                             sToken = Space(MAX_PATH)
-                            lPos = 500
+                            lPos = MAX_PATH
                             lResult = GetModuleFileNameExA(hkey, ProcessEnum(1), sToken, lPos)
                             sFirstAppName = Left(sToken, lResult)
                             ' The leading backslash makes the match cover the whole file name.
@@ -168,7 +168,7 @@ Friend Module bsAPILinks
                             Do
                                 i1 = i1 + 1
                                 sToken = Space(MAX_PATH)
-                                lPos = 500
+                                lPos = MAX_PATH
                                 lResult = GetModuleFileNameExA(hkey, ProcessEnum(i1), sToken, lPos)
                                 sToken = Left(sToken, lResult)
 
@@ -194,9 +194,12 @@ Friend Module bsAPILinks
                     uProcess.dwSize = Len(uProcess)
                     PEnum = ProcessFirst(hkey, uProcess)
                     Do While PEnum
-                        ' Only the first AppLen characters of szExeFile are compared, so any name
-                        ' starting with psAppName also matches.
-                        If UCase(Mid(uProcess.szExeFile, 1, AppLen)) = psAppName Then
+                        ' Only the first AppLen characters of the file name in szExeFile are
+                        ' compared, so any name starting with psAppName also matches.
+                        sToken = New String(uProcess.szExeFile)
+                        If InStr(sToken, vbNullChar) > 0 Then sToken = Left(sToken, InStr(sToken, vbNullChar) - 1)
+                        sToken = Mid(sToken, InStrRev(sToken, "\") + 1)
+                        If UCase(Mid(sToken, 1, AppLen)) = psAppName Then
                             bFound = True
                         End If
                         PEnum = ProcessNext(hkey, uProcess)
