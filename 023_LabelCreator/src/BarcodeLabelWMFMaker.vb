@@ -22,11 +22,14 @@ Public Class BarcodeLabelWMFMaker
         ' before anything is drawn into it.
         InitializeMetafile(filename, CInt(LabelTemplate.LabelWidth), CInt(LabelTemplate.LabelHeight))
 
-        Dim barcodeLabel = New ZALRELIOBarcodeLabel(stockSize, ncCodeFile, sheetsToRun)
-        barcodeLabel.SetOutputResolution(outputDPIx, outputDPIy)
-        barcodeLabel.GenerateBarcodeImage(labelGraphicsObj, LabelTemplate, border)
-        ' Called only after drawing, so that all of the barcode label is in the file.
-        DisposeMetaFile()
+        Try
+            Dim barcodeLabel = New ZALRELIOBarcodeLabel(stockSize, ncCodeFile, sheetsToRun)
+            barcodeLabel.SetOutputResolution(outputDPIx, outputDPIy)
+            barcodeLabel.GenerateBarcodeImage(labelGraphicsObj, LabelTemplate, border)
+        Finally
+            ' Called only after drawing, so that all of the barcode label is in the file.
+            DisposeMetaFile()
+        End Try
 
     End Sub
 

@@ -19,11 +19,14 @@ Public Class MaterialLabelWMFMaker
         ' The metafile has to be opened before anything is drawn into it.
         InitializeMetafile(filename, CInt(LabelTemplate.LabelWidth), CInt(LabelTemplate.LabelHeight))
 
-        Dim partLabel = New ZALRELIOMaterialLabel(jobRecord, materialRecord)
-        partLabel.SetOutputResolution(outputDPIx, outputDPIy)
-        partLabel.GeneratePartImage(labelGraphicsObj, LabelTemplate, border)
-        ' Called only after drawing, so that all of the label is in the file.
-        DisposeMetaFile()
+        Try
+            Dim partLabel = New ZALRELIOMaterialLabel(jobRecord, materialRecord)
+            partLabel.SetOutputResolution(outputDPIx, outputDPIy)
+            partLabel.GeneratePartImage(labelGraphicsObj, LabelTemplate, border)
+        Finally
+            ' Called only after drawing, so that all of the label is in the file.
+            DisposeMetaFile()
+        End Try
 
     End Sub
 

@@ -21,11 +21,14 @@ Public Class JobLabelWMFMaker
         ' The metafile has to be opened before anything is drawn into it.
         InitializeMetafile(filename, CInt(LabelTemplate.LabelWidth), CInt(LabelTemplate.LabelHeight))
 
-        Dim jobLabel = New ZALRELIOJobLabel(jobrecord, version, acadversion)
-        jobLabel.SetOutputResolution(outputDPIx, outputDPIy)
-        jobLabel.GeneratePartImage(labelGraphicsObj, LabelTemplate, border)
-        ' Called only after drawing, so that all of the label is in the file.
-        DisposeMetaFile()
+        Try
+            Dim jobLabel = New ZALRELIOJobLabel(jobrecord, version, acadversion)
+            jobLabel.SetOutputResolution(outputDPIx, outputDPIy)
+            jobLabel.GeneratePartImage(labelGraphicsObj, LabelTemplate, border)
+        Finally
+            ' Called only after drawing, so that all of the label is in the file.
+            DisposeMetaFile()
+        End Try
 
     End Sub
 
