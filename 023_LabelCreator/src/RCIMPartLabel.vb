@@ -207,12 +207,16 @@ Public Class RCIMPartLabel
                             Dim sf As StringFormat = New StringFormat()
                             sf.Alignment = StringAlignment.Center
                             labelGraphicsObj.DrawString(CompleteString, textItem.Font, brColor, centerPoint, sf)
+                            sf.Dispose()
                         Else
                             Dim leftUpperPoint As Point = New Point(textItem.Location.X * outputLocationConversionFactorX, textItem.Location.Y * outputLocationConversionFactorY + YPAD)
                             labelGraphicsObj.DrawString(CompleteString, textItem.Font, brColor, leftUpperPoint)
                         End If
 
                     Catch ex As Exception
+                        objErrorHandler.ReportAndLogError(objErrorHandler.ReportErrorToGlobalHandler(ex, , , System.Reflection.MethodInfo.GetCurrentMethod.Name))
+                    Finally
+                        brColor.Dispose()
                     End Try
                 ElseIf graphicItem.GetType Is GetType(ShapeGraphic) Then
                     Dim blackBrush = New SolidBrush(Drawing.Color.Black)
@@ -221,6 +225,8 @@ Public Class RCIMPartLabel
                     ' The box is always 400 by 400 template units, scaled like its location,
                     ' whatever size the shape has.
                     labelGraphicsObj.DrawRectangle(p, New Rectangle(shapeItem.Location.X * outputLocationConversionFactorX, shapeItem.Location.Y * outputLocationConversionFactorY, 400.0F * outputLocationConversionFactorX, 400.0F * outputLocationConversionFactorY))
+                    p.Dispose()
+                    blackBrush.Dispose()
                 ElseIf graphicItem.GetType Is GetType(ImageGraphic) Then
                     Dim imageItem As ImageGraphic = graphicItem
                     Dim newImage As Object
@@ -256,6 +262,8 @@ Public Class RCIMPartLabel
                     Dim resizedImage As Image = ResizeImage(newImage, New Size(imageItem.Width * CInt(outputLocationConversionFactorX), imageItem.Height * CInt(outputLocationConversionFactorY)), True)
                     ' The original image is drawn, scaled into the size worked out by ResizeImage.
                     labelGraphicsObj.DrawImage(newImage, imageItem.Location.X * CInt(outputLocationConversionFactorX), imageItem.Location.Y * CInt(outputLocationConversionFactorY) + YPAD, resizedImage.Width, resizedImage.Height)
+                    resizedImage.Dispose()
+                    DirectCast(newImage, Image).Dispose()
                 End If
             Next
             If border Then
