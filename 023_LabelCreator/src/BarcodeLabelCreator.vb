@@ -46,6 +46,7 @@ Public Class BarcodeLabelCreator
     Public Sub SetPrinterResolution(dpix As Integer, dpiy As Integer)
         printerDPIx = dpix
         printerDPIy = dpiy
+        printImageMaker.SetOutputResolution(printerDPIx, printerDPIy)
     End Sub
 
     Private Sub LoadLabelTemplate(ByVal labelTemplateFilename As String)

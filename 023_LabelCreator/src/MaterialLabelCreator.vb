@@ -43,6 +43,7 @@ Public Class MaterialLabelCreator
     Public Sub SetPrinterResolution(dpix As Integer, dpiy As Integer)
         printerDPIx = dpix
         printerDPIy = dpiy
+        printImageMaker.SetOutputResolution(printerDPIx, printerDPIy)
     End Sub
 
     Private Sub LoadLabelTemplate(ByVal labelTemplateFilename As String)
