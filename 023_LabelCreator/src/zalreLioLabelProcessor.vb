@@ -121,15 +121,17 @@ Public Class ZALRELIOLabelProcessor
     End Sub
 
     Public Function RemoveLabel(label As IRCIMLabel) As Boolean
-        labelList.Remove(label)
+        Return labelList.Remove(label)
     End Function
 
     Public Function RemoveLabelAt(index As Integer) As Boolean
         labelList.RemoveAt(index)
+        Return True
     End Function
 
     Public Function Clear() As Boolean
         labelList.Clear()
+        Return True
     End Function
 
     Public Function Count() As Integer
@@ -200,7 +202,7 @@ Public Class ZALRELIOLabelProcessor
             Return False
         End If
 
-        If (sheetFN IsNot "") Then
+        If Not String.IsNullOrEmpty(sheetFN) Then
             sheetFilename = sheetFN
         End If
 
