@@ -17,11 +17,14 @@ Partial Public Class clsData
 
         ' Open a connection to the SQL.
         cmdQuery.Connection = New SqlConnection(strConn)
-        ' One connection serves all three passes. No transaction wraps the calls, so each
-        ' procedure call takes effect on its own. If any call throws, rows already sent stay
-        ' written in the database. The method then leaves before AcceptChanges, so every row,
-        ' including those already sent, keeps its pending state.
+        ' One connection and one transaction serve all three passes. The transaction is committed
+        ' only after every procedure call has succeeded. If any call throws, the connection is
+        ' closed without a commit, so nothing sent by this call stays written. The method then
+        ' leaves before AcceptChanges, so every row keeps its pending state.
+        Try
         cmdQuery.Connection.Open()
+        Dim trnSave As SqlTransaction = cmdQuery.Connection.BeginTransaction()
+        cmdQuery.Transaction = trnSave
 
         ' Loop through and save each row.
         Dim i As Integer
@@ -1116,15 +1119,15 @@ Partial Public Class clsData
 
                 dvJobRecords(i)("LabelRepParts") = Utilities.CheckNull(dvJobRecords(i)("LabelRepParts"), clsUtility.nVarType.vbNumber, Nothing)
 
-                dvJobRecords(i)("LabelTextSize") = Utilities.CheckNull(dvJobRecords(i)("LabelTextSize"), clsUtility.nVarType.vbNumber, Nothing)
+                dvJobRecords(i)("LabelTextSize") = Utilities.CheckNull(dvJobRecords(i)("LabelTextSize"), clsUtility.nVarType.vbString, Nothing)
 
                 dvJobRecords(i)("SummaryReport") = Utilities.CheckNull(dvJobRecords(i)("SummaryReport"), clsUtility.nVarType.vbNumber, Nothing)
 
-                dvJobRecords(i)("SummaryTextSize") = Utilities.CheckNull(dvJobRecords(i)("SummaryTextSize"), clsUtility.nVarType.vbNumber, Nothing)
+                dvJobRecords(i)("SummaryTextSize") = Utilities.CheckNull(dvJobRecords(i)("SummaryTextSize"), clsUtility.nVarType.vbString, Nothing)
 
                 dvJobRecords(i)("Accuracy") = Utilities.CheckNull(dvJobRecords(i)("Accuracy"), clsUtility.nVarType.vbNumber, Nothing)
 
-                dvJobRecords(i)("FileFormat") = Utilities.CheckNull(dvJobRecords(i)("FileFormat"), clsUtility.nVarType.vbNumber, Nothing)
+                dvJobRecords(i)("FileFormat") = Utilities.CheckNull(dvJobRecords(i)("FileFormat"), clsUtility.nVarType.vbString, Nothing)
 
                 dvJobRecords(i)("ShapeDone") = Utilities.CheckNull(dvJobRecords(i)("ShapeDone"), clsUtility.nVarType.vbNumber, Nothing)
 
@@ -1229,8 +1232,12 @@ Partial Public Class clsData
         ' cmdQuery.Connection keeps pointing at this closed and disposed connection until the next
         ' call of this method assigns a new one. Any other use of cmdQuery in between needs its
         ' own connection.
+        trnSave.Commit()
+        Finally
+        cmdQuery.Transaction = Nothing
         cmdQuery.Connection.Close()
         cmdQuery.Connection.Dispose()
+        End Try
 
         ' The filter goes back to CurrentRows so the view shows added, modified and unchanged rows
         ' again. If it stayed on Deleted, it would show nothing once AcceptChanges drops the
