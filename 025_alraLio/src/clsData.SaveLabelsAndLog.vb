@@ -8,9 +8,8 @@ Partial Public Class clsData
 
     ''' <summary>
     ''' Sends changed, then new, then removed caption rows, and only then marks the table as saved.
-    ''' There is no transaction, so each procedure call commits on its own. If any call throws,
-    ''' AcceptChanges is not reached and every row stays pending, including rows the database
-    ''' already took.
+    ''' All procedure calls run in one transaction, so if any call throws, nothing is committed,
+    ''' AcceptChanges is not reached and every row stays pending.
     ''' </summary>
     Public Sub SaveLabelCaptions()
         With dvLabelCaptions
@@ -18,7 +17,9 @@ Partial Public Class clsData
             ' was edited, the update is keyed on the new id, not the one the database holds.
             .RowStateFilter = DataViewRowState.ModifiedCurrent
             cmdQuery.Connection = New SqlConnection(strConn)
+            Try
             cmdQuery.Connection.Open()
+            cmdQuery.Transaction = cmdQuery.Connection.BeginTransaction()
             For i As Integer = 0 To dvLabelCaptions.Count - 1
                 cmdQuery.CommandType = CommandType.StoredProcedure
                 cmdQuery.CommandText = "spUpdateLabelCaptions"
@@ -145,9 +146,13 @@ Partial Public Class clsData
                 cmdQuery.Parameters.Add(param)
                 cmdQuery.ExecuteNonQuery()
             Next
+            cmdQuery.Transaction.Commit()
+            Finally
             ' Closed before AcceptChanges, so the connection is released even if accepting throws.
+            cmdQuery.Transaction = Nothing
             cmdQuery.Connection.Close()
             cmdQuery.Connection.Dispose()
+            End Try
             ' Restored so views bound to this table show the live rows again after the save.
             .RowStateFilter = DataViewRowState.CurrentRows
             ' AcceptChanges marks added and modified rows as unchanged and drops deleted rows for
@@ -165,6 +170,7 @@ Partial Public Class clsData
             ' A row whose LabelGUID was edited is updated under the new GUID value.
             .RowStateFilter = DataViewRowState.ModifiedCurrent
             cmdQuery.Connection = New SqlConnection(strConn)
+            Try
             cmdQuery.Connection.Open()
             For i As Integer = 0 To dvLabels.Count - 1
                 cmdQuery.CommandType = CommandType.StoredProcedure
@@ -263,8 +269,10 @@ Partial Public Class clsData
                 cmdQuery.Parameters.Add(param)
                 cmdQuery.ExecuteNonQuery()
             Next
+            Finally
             cmdQuery.Connection.Close()
             cmdQuery.Connection.Dispose()
+            End Try
             .RowStateFilter = DataViewRowState.CurrentRows
             ' Must follow all three passes, or the Added and Deleted filters would already be
             ' empty.
@@ -279,6 +287,7 @@ Partial Public Class clsData
         With dvLimitCheckerResults
             .RowStateFilter = DataViewRowState.ModifiedCurrent
             cmdQuery.Connection = New SqlConnection(strConn)
+            Try
             cmdQuery.Connection.Open()
             For i As Integer = 0 To dvLimitCheckerResults.Count - 1
                 cmdQuery.CommandType = CommandType.StoredProcedure
@@ -351,8 +360,10 @@ Partial Public Class clsData
                 cmdQuery.Parameters.Add(param)
                 cmdQuery.ExecuteNonQuery()
             Next
+            Finally
             cmdQuery.Connection.Close()
             cmdQuery.Connection.Dispose()
+            End Try
             .RowStateFilter = DataViewRowState.CurrentRows
             ' Must follow all three passes, or the Added and Deleted filters would already be
             ' empty.
@@ -368,6 +379,7 @@ Partial Public Class clsData
         With dvLogEntries
             .RowStateFilter = DataViewRowState.ModifiedCurrent
             cmdQuery.Connection = New SqlConnection(strConn)
+            Try
             cmdQuery.Connection.Open()
             For i As Integer = 0 To dvLogEntries.Count - 1
                 cmdQuery.CommandType = CommandType.StoredProcedure
@@ -429,8 +441,10 @@ Partial Public Class clsData
                 cmdQuery.Parameters.Add(param)
                 cmdQuery.ExecuteNonQuery()
             Next
+            Finally
             cmdQuery.Connection.Close()
             cmdQuery.Connection.Dispose()
+            End Try
             .RowStateFilter = DataViewRowState.CurrentRows
             ' Must follow all three passes, or the Added and Deleted filters would already be
             ' empty.
