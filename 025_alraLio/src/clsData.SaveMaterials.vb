@@ -19,10 +19,11 @@ Partial Public Class clsData
 		' connection object is replaced here, not closed.
 		cmdQuery.Connection = New SqlConnection(strConn)
 		cmdQuery.Connection.Open()
+		Try
+		cmdQuery.Transaction = cmdQuery.Connection.BeginTransaction()
 
-		' Each ExecuteNonQuery commits on its own and no transaction spans the three loops. A
-		' failure part way through leaves the earlier updates, inserts and deletes in the
-		' database.
+		' One transaction spans the three loops and is committed after the last one. A
+		' failure part way through rolls back the earlier updates, inserts and deletes.
 		For i = 0 To dvMatCrossRefs.Count - 1
 			' Update the table
 			cmdQuery.CommandType = CommandType.StoredProcedure
@@ -104,14 +105,18 @@ Partial Public Class clsData
 			cmdQuery.ExecuteNonQuery()
 		Next i
 
+		cmdQuery.Transaction.Commit()
+		Finally
+		cmdQuery.Transaction = Nothing
 		cmdQuery.Connection.Close()
 		cmdQuery.Connection.Dispose()
+		End Try
         ' The filter is set back before accepting so the view shows every current row again.
         dvMatCrossRefs.RowStateFilter = DataViewRowState.CurrentRows
         ' This must run only after all three loops. Accepting earlier would reset the row states,
         ' and the Added and Deleted filters would then match nothing. If any call above throws,
         ' this line is never reached, so every pending row keeps its state and the next save sends
-        ' rows that were already written again.
+        ' those rows again.
         ds.Tables("MatCrossRefs").AcceptChanges()
         ' This rewrites the shared adapter's select command, so a later Fill through da runs the
         ' last procedure set here unless its text is set again. Fill opens and closes the select
@@ -145,6 +150,7 @@ Partial Public Class clsData
 
         cmdQuery.Connection = New SqlConnection(strConn)
 		cmdQuery.Connection.Open()
+		Try
 
         dvMaterials.RowStateFilter = DataViewRowState.ModifiedCurrent
 		' handle modified records
@@ -467,8 +473,10 @@ Partial Public Class clsData
                 cmdQuery.ExecuteNonQuery()
             End If
         Next i
+		Finally
 		cmdQuery.Connection.Close()
 		cmdQuery.Connection.Dispose()
+		End Try
 		' The filter is set back before accepting so the view shows every current row again.
 		dvMaterials.RowStateFilter = DataViewRowState.CurrentRows
         ds.Tables("Materials").AcceptChanges()
@@ -500,6 +508,7 @@ Partial Public Class clsData
         dvMergedJobs.RowStateFilter = DataViewRowState.ModifiedCurrent
         cmdQuery.Connection = New SqlConnection(strConn)
 		cmdQuery.Connection.Open()
+		Try
 
 		For i = 0 To dvMergedJobs.Count - 1
 			' Update the table
@@ -558,8 +567,10 @@ Partial Public Class clsData
             cmdQuery.ExecuteNonQuery()
         Next i
 
+        Finally
         cmdQuery.Connection.Close()
         cmdQuery.Connection.Dispose()
+        End Try
 
         dvMergedJobs.RowStateFilter = DataViewRowState.CurrentRows
 		' Accepting here drops the deleted rows from the table for good and marks added and
