@@ -24,6 +24,7 @@ Partial Public Class clsData
         dvMergeLists.RowStateFilter = DataViewRowState.ModifiedCurrent
         cmdQuery.Connection = New SqlConnection(strConn)
         cmdQuery.Connection.Open()
+        Try
         For i = 0 To dvMergeLists.Count - 1
             cmdQuery.CommandType = CommandType.StoredProcedure
 
@@ -87,8 +88,10 @@ Partial Public Class clsData
 
         Next
 
+        Finally
         cmdQuery.Connection.Close()
         cmdQuery.Connection.Dispose()
+        End Try
         ' Puts the view back to showing current rows for anything bound to it.
         dvMergeLists.RowStateFilter = DataViewRowState.CurrentRows
 
@@ -107,6 +110,7 @@ Partial Public Class clsData
         dvOutsideLayers.RowStateFilter = DataViewRowState.ModifiedCurrent
         cmdQuery.Connection = New SqlConnection(strConn)
         cmdQuery.Connection.Open()
+        Try
         For i = 0 To dvOutsideLayers.Count - 1
             cmdQuery.CommandType = CommandType.StoredProcedure
 
@@ -168,8 +172,10 @@ Partial Public Class clsData
 
         Next
 
+        Finally
         cmdQuery.Connection.Close()
         cmdQuery.Connection.Dispose()
+        End Try
         dvOutsideLayers.RowStateFilter = DataViewRowState.CurrentRows
         ' Also clears any text filter, so the view shows every current row.
         dvOutsideLayers.RowFilter = ""
