@@ -7,18 +7,21 @@ Partial Public Class clsData
     ''' <summary>
     ''' Sends the pending PartRecords changes in three passes through one shared command and
     ''' connection: modified rows first, then added rows, then deleted rows. The view's row state
-    ''' filter picks the rows for each pass. No transaction wraps the calls. If one throws, rows
-    ''' already sent stay written in the database, every row in the table keeps its pending state,
-    ''' and the closing and AcceptChanges steps below are skipped.
+    ''' filter picks the rows for each pass. One transaction wraps the calls. If one throws, rows
+    ''' already sent are rolled back when the connection closes, every row in the table keeps its
+    ''' pending state, and the AcceptChanges step below is skipped.
     ''' </summary>
     Sub SavePartRecords()
         Dim i As Integer
         'save updated records
         dvPartRecords.RowStateFilter = DataViewRowState.ModifiedCurrent
-        ' A new connection is opened for this save and used by all three passes. It is closed and
-        ' disposed only at the end of the normal path; an exception from any call leaves it open.
+        ' A new connection is opened for this save and used by all three passes inside one
+        ' transaction. It is closed and disposed in the Finally block below, and closing it rolls
+        ' back a transaction that was not committed.
         cmdQuery.Connection = New System.Data.SqlClient.SqlConnection(strConn)
+        Try
         cmdQuery.Connection.Open()
+        cmdQuery.Transaction = cmdQuery.Connection.BeginTransaction()
         ' Rows are read by index through the filtered view. An empty view gives a Count of 0, so
         ' the loop runs For 0 To -1, executes no times, and no procedure is called.
         For i = 0 To dvPartRecords.Count - 1
@@ -507,8 +510,12 @@ Partial Public Class clsData
             cmdQuery.ExecuteNonQuery()
         Next
 
+        cmdQuery.Transaction.Commit()
+        Finally
+        cmdQuery.Transaction = Nothing
         cmdQuery.Connection.Close()
         cmdQuery.Connection.Dispose()
+        End Try
         ' The filter is reset to CurrentRows so anything bound to this view shows all live rows
         ' again. AcceptChanges afterwards removes deleted rows from the table and marks the rest
         ' Unchanged, so the next save sends only later edits.
