@@ -21,6 +21,7 @@ Partial Public Class clsData
         cmdQuery.Connection = New SqlConnection(strConn)
         cmdQuery.Connection.Open()
 
+        Try
         For i = 0 To dvReservedWords.Count - 1
             cmdQuery.CommandType = CommandType.StoredProcedure
             cmdQuery.CommandText = "spUpdateReservedWords"
@@ -73,9 +74,11 @@ Partial Public Class clsData
             cmdQuery.ExecuteNonQuery()
         Next
 
+        Finally
         ' The connection is closed only after all three passes have used it.
         cmdQuery.Connection.Close()
         cmdQuery.Connection.Dispose()
+        End Try
 
         ' The filter goes back to CurrentRows so the view shows all live rows again instead of
         ' only the last filtered set.
@@ -102,6 +105,8 @@ Partial Public Class clsData
         cmdQuery.Connection.Open()
 
         Dim e1, e2, e3 As Exception
+
+        Try
 
         For i = 0 To dvScraps.Count - 1
             'Update the changed data
@@ -179,11 +184,11 @@ Partial Public Class clsData
             cmdQuery.Parameters.Add(param)
 
             param = New SqlParameter("@Qty", SqlDbType.BigInt)
-            param.Value = dvScraps(i)("Qty").ToString
+            param.Value = dvScraps(i)("Qty")
             cmdQuery.Parameters.Add(param)
 
             param = New SqlParameter("@Priority", SqlDbType.BigInt)
-            param.Value = dvScraps(i)("Priority").ToString
+            param.Value = dvScraps(i)("Priority")
             cmdQuery.Parameters.Add(param)
 
             param = New SqlParameter("@Description", SqlDbType.VarChar)
@@ -219,8 +224,10 @@ Partial Public Class clsData
             cmdQuery.ExecuteNonQuery()
         Next
 
+        Finally
         cmdQuery.Connection.Close()
         cmdQuery.Connection.Dispose()
+        End Try
 
         'Refresh dataview
         Try

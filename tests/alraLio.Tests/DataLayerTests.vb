@@ -117,4 +117,20 @@ Public Class DataLayerTests
         Assert.Equal(DataRowState.Unchanged, row.RowState)
         d.CloseConn()
     End Sub
+
+    <Fact>
+    Public Sub ScrapWithoutAQuantityOrPriorityIsSaved()
+        Dim d As New alraLio.clsData()
+        Dim note As String = "offcut " & NewGuid().Substring(0, 8)
+        Dim scrap As DataRow = d.ds.Tables("Scraps").NewRow
+        scrap("MaterialId") = 0 : scrap("XDim") = "20" : scrap("YDim") = "30" : scrap("Description") = note
+        d.ds.Tables("Scraps").Rows.Add(scrap)
+        d.SaveScrap()
+        d.CloseConn()
+        Dim r As New alraLio.clsData()
+        Assert.Equal(1, Rows(r, "Scraps", "Description = '" & note & "' AND Qty IS NULL AND Priority IS NULL"))
+        r.ds.Tables("Scraps").Select("Description = '" & note & "'")(0).Delete()
+        r.SaveScrap()
+        r.CloseConn()
+    End Sub
 End Class
