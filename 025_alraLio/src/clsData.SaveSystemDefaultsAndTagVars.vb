@@ -12,6 +12,7 @@ Partial Public Class clsData
         ' own.
         cmdQuery.Connection = New SqlClient.SqlConnection(strConn)
         cmdQuery.Connection.Open()
+        Try
 
         For i As Integer = 0 To dvSystemDefaults.Count - 1
 
@@ -309,8 +310,10 @@ Partial Public Class clsData
             cmdQuery.ExecuteNonQuery()
         Next
 
+        Finally
         cmdQuery.Connection.Close()
         cmdQuery.Connection.Dispose()
+        End Try
         ' AcceptChanges must follow the loop. It marks every row Unchanged, after which a
         ' ModifiedCurrent filter would find nothing to send.
         dvSystemDefaults.RowStateFilter = DataViewRowState.CurrentRows
@@ -328,6 +331,7 @@ Partial Public Class clsData
 
         cmdQuery.Connection = New SqlClient.SqlConnection(strConn)
         cmdQuery.Connection.Open()
+        Try
 
         'modified
         For i As Integer = 0 To dvTagVars.Count - 1
@@ -411,8 +415,10 @@ Partial Public Class clsData
         Next
 
 
+        Finally
         cmdQuery.Connection.Close()
         cmdQuery.Connection.Dispose()
+        End Try
         dvTagVars.RowStateFilter = DataViewRowState.CurrentRows
         ' From here on, deleted rows are gone from the table and added rows count as unchanged.
         ' With AppClosing True they keep whatever local values they had.
@@ -457,6 +463,7 @@ Partial Public Class clsData
 
         cmdQuery.Connection = New SqlClient.SqlConnection(strConn)
         cmdQuery.Connection.Open()
+        Try
 
         For i As Integer = 0 To dvUserButtons.Count - 1
 
@@ -515,8 +522,10 @@ Partial Public Class clsData
             cmdQuery.ExecuteNonQuery()
         Next
 
+        Finally
         cmdQuery.Connection.Close()
         cmdQuery.Connection.Dispose()
+        End Try
         dvUserButtons.RowStateFilter = DataViewRowState.CurrentRows
         ds.Tables("UserButtons").AcceptChanges()
     End Sub
