@@ -40,6 +40,7 @@ Partial Public Class clsData
         dvWizFormats.RowStateFilter = DataViewRowState.ModifiedCurrent
         cmdQuery.Connection = New SqlConnection(strConn)
         cmdQuery.Connection.Open()
+        Try
 
         ' Update existing Wizard Parts
 
@@ -115,8 +116,10 @@ Partial Public Class clsData
 
         ' Clean up
 
-        cmdQuery.Connection.Close()
-        cmdQuery.Connection.Dispose()
+        Finally
+            cmdQuery.Connection.Close()
+            cmdQuery.Connection.Dispose()
+        End Try
         dvWizFormats.RowStateFilter = DataViewRowState.CurrentRows
         ' AcceptChanges is reached only after all three passes have run; it clears the Added and
         ' Modified states and drops Deleted rows, so the next save does not resend them.
@@ -127,7 +130,7 @@ Partial Public Class clsData
     Public Function IsReservedWord(ByVal strVariable As String) As Boolean
 
         With dvReservedWords
-            .RowFilter = "Word = '" & strVariable & "'"
+            .RowFilter = "Word = '" & strVariable.Replace("'", "''") & "'"
 
             If .Count > 0 Then
                 IsReservedWord = True
@@ -159,26 +162,27 @@ Partial Public Class clsData
             .Columns.Add("AcadVersion", GetType(String))
             .Columns.Add("Id", GetType(String))
         End With
-        ' A DataSet cannot hold two tables with the same name, so a second call on the same ds
-        ' throws once "Acad" is present.
+        ' A DataSet cannot hold two tables with the same name, so an earlier "Acad" table is
+        ' removed before this one is added.
+        If ds.Tables.Contains("Acad") Then ds.Tables.Remove("Acad")
         ds.Tables.Add(acadListTable)
         ' now determine if acad size is a match
         ' acad 2007 is r17.0
-        If Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\AutoDesk\AutoCAD\R17.0") IsNot Nothing Then
+        If SubKeyExists("SOFTWARE\AutoDesk\AutoCAD\R17.0") Then
             acadListTableRow = acadListTable.NewRow
             acadListTableRow.Item("AcadVersion") = "AutoCAD 2007"
             acadListTableRow.Item("Id") = "5"
             acadListTable.Rows.Add(acadListTableRow)
         End If
         Microsoft.Win32.Registry.CurrentUser.Close()
-        If Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\AutoDesk\AutoCAD\R17.1") IsNot Nothing Then
+        If SubKeyExists("SOFTWARE\AutoDesk\AutoCAD\R17.1") Then
             acadListTableRow = acadListTable.NewRow
             acadListTableRow.Item("AcadVersion") = "AutoCAD 2008"
             acadListTableRow.Item("Id") = "6"
             acadListTable.Rows.Add(acadListTableRow)
         End If
         Microsoft.Win32.Registry.CurrentUser.Close()
-        If Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\AutoDesk\AutoCAD\R17.2") IsNot Nothing Then
+        If SubKeyExists("SOFTWARE\AutoDesk\AutoCAD\R17.2") Then
             acadListTableRow = acadListTable.NewRow
             acadListTableRow.Item("AcadVersion") = "AutoCAD 2009"
             acadListTableRow.Item("Id") = "7"
@@ -186,7 +190,7 @@ Partial Public Class clsData
         End If
         Microsoft.Win32.Registry.CurrentUser.Close()
 
-        If Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\AutoDesk\AutoCAD\R18.0") IsNot Nothing Then
+        If SubKeyExists("SOFTWARE\AutoDesk\AutoCAD\R18.0") Then
             acadListTableRow = acadListTable.NewRow
             acadListTableRow.Item("AcadVersion") = "AutoCAD 2010"
             acadListTableRow.Item("Id") = "8"
@@ -199,7 +203,7 @@ Partial Public Class clsData
         If rcimver = 1 Then
 
             ' acad 2011 is r18.1
-            If Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\AutoDesk\AutoCAD\R18.1") IsNot Nothing Then
+            If SubKeyExists("SOFTWARE\AutoDesk\AutoCAD\R18.1") Then
                 acadListTableRow = acadListTable.NewRow
                 acadListTableRow.Item("AcadVersion") = "AutoCAD 2011"
                 acadListTableRow.Item("Id") = "9"
@@ -209,7 +213,7 @@ Partial Public Class clsData
         End If ' check for later Rc ver
 
         ' acad 2012 is r18.2
-        If Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\AutoDesk\AutoCAD\R18.2") IsNot Nothing Then
+        If SubKeyExists("SOFTWARE\AutoDesk\AutoCAD\R18.2") Then
             acadListTableRow = acadListTable.NewRow
             acadListTableRow.Item("AcadVersion") = "AutoCAD 2012"
             acadListTableRow.Item("Id") = "10"
@@ -217,6 +221,12 @@ Partial Public Class clsData
         End If
         Microsoft.Win32.Registry.CurrentUser.Close()
         Return acadListTable
+    End Function
+
+    Private Function SubKeyExists(ByVal psKeyPath As String) As Boolean
+        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(psKeyPath)
+            Return key IsNot Nothing
+        End Using
     End Function
 
 
@@ -333,6 +343,7 @@ Partial Public Class clsData
         If My.Computer.FileSystem.FileExists(appPost) Then
 
             Dim PostFile As New System.IO.StreamReader(appPost)
+            Try
 
             ' Read the file until it's empty.
 
@@ -366,7 +377,9 @@ Partial Public Class clsData
                 End If
 
             Loop
-            PostFile.Close()
+            Finally
+                PostFile.Close()
+            End Try
 
         End If
 
@@ -379,11 +392,11 @@ Partial Public Class clsData
         Dim strControl As String
         Dim myArray() As String
 
-        ' Remove throws if TagVars is not in ds. Until GetJobData fills it again, GetTaggedVars
-        ' has no table to clear.
-        ds.Tables.Remove("TagVars")
+        ' TagVars is emptied but kept in ds, so GetTaggedVars and dvTagVars still find the table.
+        If ds.Tables.Contains("TagVars") Then ds.Tables("TagVars").Clear()
 
         Dim TaggedVarInput As System.IO.StreamReader = My.Computer.FileSystem.OpenTextFileReader("C:\Router-SELTEVIA\Automation\taggedVars.csv")
+        Try
 
         ' Read the file until it's empty.
 
@@ -398,6 +411,7 @@ Partial Public Class clsData
                 ' A new connection is opened and closed for each line of the file.
                 .Connection = New SqlConnection(strConn)
                 .Connection.Open()
+                Try
                 .CommandType = CommandType.StoredProcedure
                 .CommandText = "spInsertTagVars"
                 .Parameters.Clear()
@@ -408,14 +422,19 @@ Partial Public Class clsData
                 .Parameters.AddWithValue("@VarFormula", myArray(4))
 
                 .ExecuteNonQuery()
-                .Connection.Close()
+                Finally
+                    .Connection.Close()
+                End Try
 
             End With
 
         Loop
 
-        TaggedVarInput.Close()
+        Finally
+            TaggedVarInput.Close()
+        End Try
         TaggedVarInput = Nothing
+        BulkInsertTaggedVars = True
 
     End Function
 
@@ -501,7 +520,7 @@ Partial Public Class clsData
         ' The caller's filter is saved here and put back after the check.
         Dim ls_filter As String = dvDynVars.RowFilter
         Dim varRecord As System.Data.DataRowView
-        dvDynVars.RowFilter = "DynVarName = '" & psVarName & "'"
+        dvDynVars.RowFilter = "DynVarName = '" & psVarName.Replace("'", "''") & "'"
         DynVarExists = False
         For Each varRecord In dvDynVars
             ' Columns are read by position, 1 as the job GUID and 2 as the name, so this follows
