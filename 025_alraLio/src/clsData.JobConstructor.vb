@@ -257,8 +257,11 @@ Partial Public Class clsData
             .CommandText = "DELETE FROM PartRecord WHERE JobGUID NOT IN (SELECT JobGUID FROM JobRecord)"
             .CommandType = CommandType.Text
             .Connection.Open()
-            .ExecuteNonQuery()
-            .Connection.Close()
+            Try
+                .ExecuteNonQuery()
+            Finally
+                .Connection.Close()
+            End Try
 
 
             ' This update covers parts of all jobs. It runs before the PartRecords select, so the
@@ -266,8 +269,11 @@ Partial Public Class clsData
             .CommandText = "UPDATE PartRecord SET MaterialId = " & Defaults.DeletedMaterialId & " WHERE MaterialId IS NULL"
             .CommandType = CommandType.Text
             .Connection.Open()
-            .ExecuteNonQuery()
-            .Connection.Close()
+            Try
+                .ExecuteNonQuery()
+            Finally
+                .Connection.Close()
+            End Try
 
 
             .CommandText = "SELECT * FROM PartRecord WHERE JobGUID = @JobGUID"
