@@ -205,15 +205,21 @@ Partial Public Class clsData
                 .CommandText = "DELETE FROM PartRecord WHERE JobGUID NOT IN (SELECT JobGUID FROM JobRecord)"
                 .CommandType = CommandType.Text
                 .Connection.Open()
-                .ExecuteNonQuery()
-                .Connection.Close()
+                Try
+                    .ExecuteNonQuery()
+                Finally
+                    .Connection.Close()
+                End Try
 
                 ' After this, no loaded part record has a null MaterialId.
                 .CommandText = "UPDATE PartRecord SET MaterialId = " & Defaults.DeletedMaterialId & " WHERE MaterialId IS NULL"
                 .CommandType = CommandType.Text
                 .Connection.Open()
-                .ExecuteNonQuery()
-                .Connection.Close()
+                Try
+                    .ExecuteNonQuery()
+                Finally
+                    .Connection.Close()
+                End Try
 
                 ' CommandType must go back to StoredProcedure after the two Text statements,
                 ' because every fill shares this one command.
@@ -512,6 +518,7 @@ Partial Public Class clsData
 
                 If My.Computer.FileSystem.FileExists("c:\Router-SELTEVIA\ncpost\" & SequenceTasks(index, subIndex)) = True Then
                     sr = New System.IO.StreamReader("c:\Router-SELTEVIA\ncpost\" & SequenceTasks(index, subIndex))
+                    Try
 
                     ' A .TSL without this marker makes ReadLine return Nothing at end of file, and
                     ' ToUpper then throws; nothing here catches it.
@@ -538,7 +545,9 @@ Partial Public Class clsData
                         lastTrim = strline
                     Loop
 
-                    sr.Close()
+                    Finally
+                        sr.Close()
+                    End Try
                     ' index advances only when the .TSL exists, so the next post reuses the row of
                     ' a post that has none.
                     index += 1
