@@ -15,8 +15,8 @@ Partial Public Class clsData
 #Region " Methods "
   ''' <summary>
   ''' Releases the views, connection, command, adapter and dataset in that order. Each stage has its
-  ''' own Try, so a failure writes one report file and the next stage still runs. If da is already
-  ''' Nothing, each of the four adapter stages writes its own report.
+  ''' own Try, so a failure writes one report and the next stage still runs. If da is already
+  ''' Nothing, each of the three stages that use its SelectCommand writes its own report.
   ''' </summary>
   Public Sub CloseConn()
     Try
@@ -57,8 +57,8 @@ Partial Public Class clsData
     Catch ex As Exception
       ' The report name is the prefix plus Now() as text in the current culture, with spaces,
       ' slashes and colons removed. For example, an "M/d/yyyy h:mm:ss tt" time gives digits ending
-      ' in AM or PM. Reports written in the same second share a name, and StreamWriter overwrites
-      ' the earlier file.
+      ' in AM or PM. Reports written in the same second share a name, and StreamWriter appends
+      ' to the earlier file.
       Dim fn As String
       fn = "RCIMErrorReport"
       fn += Now()
@@ -68,10 +68,10 @@ Partial Public Class clsData
       Dim sw As StreamWriter
       Try
         fn = "C:\Router-SELTEVIA\Automation\" & fn & ".txt"
-        sw = New StreamWriter(fn)
+        sw = New StreamWriter(fn, True)
       Catch ex2 As Exception
-        fn = "C:\Router-SELTEVIA\Automation\" & fn & ".txt"
-        sw = New StreamWriter(fn)
+        fn = Path.Combine(Path.GetTempPath(), Path.GetFileName(fn))
+        sw = New StreamWriter(fn, True)
       End Try
       sw.WriteLine("Message:   ERROR DISPOSING DATAVIEWS - " & ex.Message.ToString)
       sw.WriteLine("Module:    clsData.vb")
@@ -98,10 +98,10 @@ Partial Public Class clsData
       Dim sw As StreamWriter
       Try
         fn = "C:\Router-SELTEVIA\Automation\" & fn & ".txt"
-        sw = New StreamWriter(fn)
+        sw = New StreamWriter(fn, True)
       Catch ex2 As Exception
-        fn = "C:\Router-SELTEVIA\Automation\" & fn & ".txt"
-        sw = New StreamWriter(fn)
+        fn = Path.Combine(Path.GetTempPath(), Path.GetFileName(fn))
+        sw = New StreamWriter(fn, True)
       End Try
       sw.WriteLine("Message:   ERROR CLOSING/DISPOSING CONNECTION - " & ex.Message.ToString)
       sw.WriteLine("Module:    clsData.vb")
@@ -127,10 +127,10 @@ Partial Public Class clsData
       Dim sw As StreamWriter
       Try
         fn = "C:\Router-SELTEVIA\Automation\" & fn & ".txt"
-        sw = New StreamWriter(fn)
+        sw = New StreamWriter(fn, True)
       Catch ex2 As Exception
-        fn = "C:\Router-SELTEVIA\Automation\" & fn & ".txt"
-        sw = New StreamWriter(fn)
+        fn = Path.Combine(Path.GetTempPath(), Path.GetFileName(fn))
+        sw = New StreamWriter(fn, True)
       End Try
       sw.WriteLine("Message:   ERROR CONNECTION=NOTHING - " & ex.Message.ToString)
       sw.WriteLine("Module:    clsData.vb")
@@ -157,10 +157,10 @@ Partial Public Class clsData
       Dim sw As StreamWriter
       Try
         fn = "C:\Router-SELTEVIA\Automation\" & fn & ".txt"
-        sw = New StreamWriter(fn)
+        sw = New StreamWriter(fn, True)
       Catch ex2 As Exception
-        fn = "C:\Router-SELTEVIA\Automation\" & fn & ".txt"
-        sw = New StreamWriter(fn)
+        fn = Path.Combine(Path.GetTempPath(), Path.GetFileName(fn))
+        sw = New StreamWriter(fn, True)
       End Try
       sw.WriteLine("Message:   ERROR DISPOSING SELECTCOMMAND - " & ex.Message.ToString)
       sw.WriteLine("Module:    clsData.vb")
@@ -175,7 +175,7 @@ Partial Public Class clsData
     Try
       ' The adapter is released before the dataset it filled. A failure in the table loop leaves
       ' ds set and not disposed.
-      da.Dispose()
+      If da IsNot Nothing Then da.Dispose()
       da = Nothing
       ' Each table is disposed before the dataset itself. Count is read once, so the loop covers
       ' the tables present when it starts.
@@ -194,10 +194,10 @@ Partial Public Class clsData
       Dim sw As StreamWriter
       Try
         fn = "C:\Router-SELTEVIA\Automation\" & fn & ".txt"
-        sw = New StreamWriter(fn)
+        sw = New StreamWriter(fn, True)
       Catch ex2 As Exception
-        fn = "C:\Router-SELTEVIA\Automation\" & fn & ".txt"
-        sw = New StreamWriter(fn)
+        fn = Path.Combine(Path.GetTempPath(), Path.GetFileName(fn))
+        sw = New StreamWriter(fn, True)
       End Try
       sw.WriteLine("Message:   ERROR DISPOSING DS - " & ex.Message.ToString)
       sw.WriteLine("Module:    clsData.vb")
