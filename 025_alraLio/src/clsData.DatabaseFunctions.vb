@@ -245,7 +245,7 @@ Partial Public Class clsData
 
         DoesMaterialExistByDesc = False
         With dvMaterials
-            .RowFilter = "MatDesc = '" & Utilities.AllTrim(psDesc, True) & "'"
+            .RowFilter = "MatDesc = '" & Replace(Utilities.AllTrim(psDesc, True), "'", "''") & "'"
             If .Count > 0 Then
                 DoesMaterialExistByDesc = True
             End If
@@ -297,11 +297,11 @@ lerror:
 
             ' Tries the value as a description first and then as a code. It returns 0 when neither
             ' matches.
-            .RowFilter = "MatDesc = '" & pstrMatDesc & "'"
+            .RowFilter = "MatDesc = '" & Replace(pstrMatDesc, "'", "''") & "'"
             If .Count > 0 Then
                 ReturnMaterialId = .Item(0).Item("MaterialId")
             Else
-                .RowFilter = "MatCode = '" & pstrMatDesc & "'"
+                .RowFilter = "MatCode = '" & Replace(pstrMatDesc, "'", "''") & "'"
                 If .Count > 0 Then
                     ReturnMaterialId = .Item(0).Item("MaterialId")
                 Else
@@ -401,7 +401,7 @@ lerror:
 
         With dvMaterials
             ' Returns the trimmed code, or the input unchanged when no description matches.
-            .RowFilter = "MatDesc = '" & pstrMaterialDesc & "'"
+            .RowFilter = "MatDesc = '" & Replace(pstrMaterialDesc, "'", "''") & "'"
             If .Count > 0 Then
                 ReturnMaterialCode = .Item(0)("MatCode").ToString().Trim()
             Else

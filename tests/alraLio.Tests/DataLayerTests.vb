@@ -83,6 +83,16 @@ Public Class DataLayerTests
         Return d.ds.Tables(table).Select(filter).Length
     End Function
 
+    ' Materials made here would show in the other programs' tests, which share the database.
+    Private Shared Sub DeleteMaterial(code As String)
+        Using cn As New System.Data.SqlClient.SqlConnection(SqlFixture.Master.Replace("initial catalog=master", "initial catalog=Automation"))
+            cn.Open()
+            Dim cmd As New System.Data.SqlClient.SqlCommand("DELETE FROM Materials WHERE MatCode = @c", cn)
+            cmd.Parameters.AddWithValue("@c", code)
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub AddJobAddPartAndImportBuildTheirRows()
         Dim d As New alraLio.clsData()
@@ -132,5 +142,23 @@ Public Class DataLayerTests
         r.ds.Tables("Scraps").Select("Description = '" & note & "'")(0).Delete()
         r.SaveScrap()
         r.CloseConn()
+    End Sub
+
+    <Fact>
+    Public Sub AMaterialWhoseDescriptionHoldsAnApostropheIsFound()
+        Dim d As New alraLio.clsData()
+        Dim code As String = "Q" & NewGuid().Substring(0, 8), desc As String = "Oak 3/4' " & code
+        Dim mat As DataRow = d.ds.Tables("Materials").NewRow
+        mat("MatDesc") = desc : mat("MatCode") = code : mat("Thickness") = "0.75" : mat("XDim") = "96" : mat("YDim") = "48"
+        mat("Deleted") = False : mat("CutScrap") = True
+        d.ds.Tables("Materials").Rows.Add(mat)
+        d.SaveMaterials()
+        Dim id As Long = d.ReturnMaterialIdByCode(code)
+        Assert.NotEqual(0L, id)
+        Assert.Equal(id, d.ReturnMaterialId(desc))
+        Assert.Equal(code, d.ReturnMaterialCode(desc))
+        Assert.True(d.DoesMaterialExistByDesc(desc))
+        d.CloseConn()
+        DeleteMaterial(code)
     End Sub
 End Class
