@@ -28,17 +28,18 @@ Partial Public Class clsData
 
         'check the post processed file
         lsTempPath = psPostLocation & "\" & psPostName
-        Dim lsr As New StreamReader(lsTempPath)
-        While Not (lsr.EndOfStream)
-            lsLine = lsr.ReadLine
-            ' Mid on a line shorter than 12 characters gives a shorter string, so short lines
-            ' simply fail the match.
-            If Mid(lsLine, 2, 11) = "=NESTCORNER" Then
-                FindNestCorner = Mid(lsLine, 1, 1)
-                FindNestCorner = Utilities.AllTrim(FindNestCorner)
-                Exit While
-            End If
-        End While
+        Using lsr As New StreamReader(lsTempPath)
+            While Not (lsr.EndOfStream)
+                lsLine = lsr.ReadLine
+                ' Mid on a line shorter than 12 characters gives a shorter string, so short lines
+                ' simply fail the match.
+                If Mid(lsLine, 2, 11) = "=NESTCORNER" Then
+                    FindNestCorner = Mid(lsLine, 1, 1)
+                    FindNestCorner = Utilities.AllTrim(FindNestCorner)
+                    Exit While
+                End If
+            End While
+        End Using
 
     End Function
 
@@ -53,15 +54,16 @@ Partial Public Class clsData
 
         'check the post processed file
         lsTempPath = psPostLocation & "\" & psPostName
-        Dim lsr As New StreamReader(lsTempPath)
-        While Not (lsr.EndOfStream)
-            lsLine = lsr.ReadLine
-            If Mid(lsLine, 2, 12) = "=SHEETCORNER" Then
-                FindSheetCorner = Mid(lsLine, 1, 1)
-                FindSheetCorner = Utilities.AllTrim(FindSheetCorner)
-                Exit While
-            End If
-        End While
+        Using lsr As New StreamReader(lsTempPath)
+            While Not (lsr.EndOfStream)
+                lsLine = lsr.ReadLine
+                If Mid(lsLine, 2, 12) = "=SHEETCORNER" Then
+                    FindSheetCorner = Mid(lsLine, 1, 1)
+                    FindSheetCorner = Utilities.AllTrim(FindSheetCorner)
+                    Exit While
+                End If
+            End While
+        End Using
 
     End Function
 
@@ -77,17 +79,18 @@ Partial Public Class clsData
 
         'check the post processed file
         lsTempPath = psPostLocation & "\" & psPostName
-        Dim lsr As New StreamReader(lsTempPath)
-        While Not (lsr.EndOfStream)
-            lsLine = lsr.ReadLine
-            If Mid(lsLine, 1, 6) = "NCEXT=" Then
-                ' Mid without a length takes the rest of the line from character 7, right after
-                ' the six characters "NCEXT=".
-                FindNCExt = Mid(lsLine, 7)
-                FindNCExt = Utilities.AllTrim(FindNCExt)
-                Exit While
-            End If
-        End While
+        Using lsr As New StreamReader(lsTempPath)
+            While Not (lsr.EndOfStream)
+                lsLine = lsr.ReadLine
+                If Mid(lsLine, 1, 6) = "NCEXT=" Then
+                    ' Mid without a length takes the rest of the line from character 7, right after
+                    ' the six characters "NCEXT=".
+                    FindNCExt = Mid(lsLine, 7)
+                    FindNCExt = Utilities.AllTrim(FindNCExt)
+                    Exit While
+                End If
+            End While
+        End Using
 
     End Function
 
@@ -149,7 +152,6 @@ Partial Public Class clsData
             ' stored-procedure call that uses da.SelectCommand.
             cmd1.Parameters.Clear()
             cmd1.Connection.Close()
-            cmd1.Connection.Dispose()
         End Try
         cmd1 = Nothing
 
@@ -197,6 +199,7 @@ Partial Public Class clsData
         ' Each save opens its own connection from strConn. cmdQuery itself must already exist.
         cmdQuery.Connection = New SqlClient.SqlConnection(strConn)
         cmdQuery.Connection.Open()
+        Try
         For i = 0 To dvAuditTrails.Count - 1
             cmdQuery.CommandType = CommandType.StoredProcedure
             cmdQuery.CommandText = "spUpdateAuditTrail"
@@ -227,8 +230,10 @@ Partial Public Class clsData
             cmdQuery.Parameters.Add(param)
             cmdQuery.ExecuteNonQuery()
         Next
-        cmdQuery.Connection.Close()
-        cmdQuery.Connection.Dispose()
+        Finally
+            cmdQuery.Connection.Close()
+            cmdQuery.Connection.Dispose()
+        End Try
         ' Puts the view back to normal rows before AcceptChanges makes the saved rows Unchanged.
         dvAuditTrails.RowStateFilter = DataViewRowState.CurrentRows
         ds.Tables("AuditTrails").AcceptChanges()
@@ -246,6 +251,7 @@ Partial Public Class clsData
         dvBatchedJobs.RowStateFilter = DataViewRowState.ModifiedCurrent
         cmdQuery.Connection = New SqlClient.SqlConnection(strConn)
         cmdQuery.Connection.Open()
+        Try
         For i = 0 To dvBatchedJobs.Count - 1
             cmdQuery.CommandType = CommandType.StoredProcedure
             cmdQuery.CommandText = "spUpdateBatchedJobs"
@@ -285,8 +291,10 @@ Partial Public Class clsData
             cmdQuery.Parameters.Add(param)
             cmdQuery.ExecuteNonQuery()
         Next
-        cmdQuery.Connection.Close()
-        cmdQuery.Connection.Dispose()
+        Finally
+            cmdQuery.Connection.Close()
+            cmdQuery.Connection.Dispose()
+        End Try
         dvBatchedJobs.RowStateFilter = DataViewRowState.CurrentRows
         ds.Tables("BatchedJobs").AcceptChanges()
 
@@ -304,6 +312,7 @@ Partial Public Class clsData
         dvBatchLists.RowStateFilter = DataViewRowState.ModifiedCurrent
         cmdQuery.Connection = New SqlClient.SqlConnection(strConn)
         cmdQuery.Connection.Open()
+        Try
         For i = 0 To dvBatchLists.Count - 1
             cmdQuery.CommandType = CommandType.StoredProcedure
             cmdQuery.CommandText = "spUpdateBatchList"
@@ -347,8 +356,10 @@ Partial Public Class clsData
             cmdQuery.Parameters.Add(param)
             cmdQuery.ExecuteNonQuery()
         Next
-        cmdQuery.Connection.Close()
-        cmdQuery.Connection.Dispose()
+        Finally
+            cmdQuery.Connection.Close()
+            cmdQuery.Connection.Dispose()
+        End Try
         dvBatchLists.RowStateFilter = DataViewRowState.CurrentRows
         ds.Tables("BatchLists").AcceptChanges()
 
@@ -383,6 +394,7 @@ Partial Public Class clsData
         dvDefaultDynVars.RowStateFilter = DataViewRowState.ModifiedCurrent
         cmdQuery.Connection = New SqlClient.SqlConnection(strConn)
         cmdQuery.Connection.Open()
+        Try
         For i = 0 To dvDefaultDynVars.Count - 1
             cmdQuery.CommandType = CommandType.StoredProcedure
             cmdQuery.CommandText = "spUpdateDefaultDynVars"
@@ -432,8 +444,10 @@ Partial Public Class clsData
             cmdQuery.Parameters.Add(param)
             cmdQuery.ExecuteNonQuery()
         Next
-        cmdQuery.Connection.Close()
-        cmdQuery.Connection.Dispose()
+        Finally
+            cmdQuery.Connection.Close()
+            cmdQuery.Connection.Dispose()
+        End Try
         dvDefaultDynVars.RowStateFilter = DataViewRowState.CurrentRows
         ds.Tables("DefaultDynVars").AcceptChanges()
 
@@ -452,6 +466,7 @@ Partial Public Class clsData
         dvDynVars.RowStateFilter = DataViewRowState.ModifiedCurrent
         cmdQuery.Connection = New SqlClient.SqlConnection(strConn)
         cmdQuery.Connection.Open()
+        Try
         For i = 0 To dvDynVars.Count - 1
             cmdQuery.CommandType = CommandType.StoredProcedure
             cmdQuery.CommandText = "spUpdateDynVars"
@@ -501,8 +516,10 @@ Partial Public Class clsData
             cmdQuery.Parameters.Add(param)
             cmdQuery.ExecuteNonQuery()
         Next
-        cmdQuery.Connection.Close()
-        cmdQuery.Connection.Dispose()
+        Finally
+            cmdQuery.Connection.Close()
+            cmdQuery.Connection.Dispose()
+        End Try
         dvDynVars.RowStateFilter = DataViewRowState.CurrentRows
         ds.Tables("DynVars").AcceptChanges()
 
@@ -536,6 +553,7 @@ Partial Public Class clsData
         dvExcLayers.RowStateFilter = DataViewRowState.ModifiedCurrent
         cmdQuery.Connection = New SqlClient.SqlConnection(strConn)
         cmdQuery.Connection.Open()
+        Try
         For i = 0 To dvExcLayers.Count - 1
             cmdQuery.CommandType = CommandType.StoredProcedure
             cmdQuery.CommandText = "spUpdateExcLayer"
@@ -573,8 +591,10 @@ Partial Public Class clsData
             cmdQuery.Parameters.Add(param)
             cmdQuery.ExecuteNonQuery()
         Next
-        cmdQuery.Connection.Close()
-        cmdQuery.Connection.Dispose()
+        Finally
+            cmdQuery.Connection.Close()
+            cmdQuery.Connection.Dispose()
+        End Try
         dvExcLayers.RowStateFilter = DataViewRowState.CurrentRows
         ' Unlike the other Save methods, this one also clears any RowFilter the caller set on the
         ' view.

@@ -145,6 +145,16 @@ Public Class DataLayerTests
     End Sub
 
     <Fact>
+    Public Sub AMaterialInsertedDirectlyIsListedAfterARefresh()
+        Dim d As New alraLio.clsData()
+        Dim code As String = "I" & NewGuid().Substring(0, 8)
+        d.InsertMaterial("Ply " & code, code, 0.75, 0, 96, 48, 0.125, 0, "ALL", "", "", "", "", "", False, "")
+        Assert.Equal(1, d.RefreshMaterialList().Select("MatCode = '" & code & "'").Length)
+        d.CloseConn()
+        DeleteMaterial(code)
+    End Sub
+
+    <Fact>
     Public Sub AMaterialWhoseDescriptionHoldsAnApostropheIsFound()
         Dim d As New alraLio.clsData()
         Dim code As String = "Q" & NewGuid().Substring(0, 8), desc As String = "Oak 3/4' " & code
