@@ -15,6 +15,7 @@ Partial Public Class clsData
         ' three.
         cmdQuery.Connection = New SqlClient.SqlConnection(strConn)
         cmdQuery.Connection.Open()
+        Try
 
         ' Each row matches exactly one of the three state filters, so each pending row goes to
         ' exactly one procedure.
@@ -32,13 +33,13 @@ Partial Public Class clsData
             cmdQuery.Parameters.Add(param)
 
             param = New System.Data.SqlClient.SqlParameter("@FolderDesc", SqlDbType.VarChar)
-            ' FolderDesc and CreateDate go through ToString, so a DBNull is sent as an empty
+            ' FolderDesc goes through ToString, so a DBNull is sent as an empty
             ' string. The other columns pass DBNull through unchanged.
             param.Value = dvFolderStructures(i)("FolderDesc").ToString
             cmdQuery.Parameters.Add(param)
 
             param = New System.Data.SqlClient.SqlParameter("@CreateDate", SqlDbType.DateTime)
-            param.Value = dvFolderStructures(i)("CreateDate").ToString
+            param.Value = dvFolderStructures(i)("CreateDate")
             cmdQuery.Parameters.Add(param)
 
             param = New System.Data.SqlClient.SqlParameter("@SubordinateTo", SqlDbType.VarChar)
@@ -83,7 +84,7 @@ Partial Public Class clsData
             cmdQuery.Parameters.Add(param)
 
             param = New System.Data.SqlClient.SqlParameter("@CreateDate", SqlDbType.DateTime)
-            param.Value = dvFolderStructures(i)("CreateDate").ToString
+            param.Value = dvFolderStructures(i)("CreateDate")
             cmdQuery.Parameters.Add(param)
 
             param = New System.Data.SqlClient.SqlParameter("@SubordinateTo", SqlDbType.VarChar)
@@ -121,8 +122,10 @@ Partial Public Class clsData
             cmdQuery.ExecuteNonQuery()
 
         Next
+        Finally
         cmdQuery.Connection.Close()
         cmdQuery.Connection.Dispose()
+        End Try
 
         'update changed to false
 
@@ -144,9 +147,11 @@ Partial Public Class clsData
 
         'save changes
 
+        dvIncLayers.RowFilter = ""
         dvIncLayers.RowStateFilter() = DataViewRowState.ModifiedCurrent
         cmdQuery.Connection = New SqlClient.SqlConnection(strConn)
         cmdQuery.Connection.Open()
+        Try
 
         For i = 0 To dvIncLayers.Count - 1
 
@@ -209,8 +214,10 @@ Partial Public Class clsData
             cmdQuery.ExecuteNonQuery()
 
         Next
+        Finally
         cmdQuery.Connection.Close()
         cmdQuery.Connection.Dispose()
+        End Try
 
         'update changed to false
 

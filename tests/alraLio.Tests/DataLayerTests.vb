@@ -129,6 +129,22 @@ Public Class DataLayerTests
     End Sub
 
     <Fact>
+    Public Sub AFolderWithoutACreateDateIsSaved()
+        Dim d As New alraLio.clsData()
+        Dim folderGuid As String = NewGuid()
+        Dim folder As DataRow = d.ds.Tables("FolderStructures").NewRow
+        folder("FolderGUID") = folderGuid : folder("FolderName") = "Undated" : folder("SubordinateTo") = "" : folder("Level") = 1
+        d.ds.Tables("FolderStructures").Rows.Add(folder)
+        d.SaveFolderStructure()
+        d.CloseConn()
+        Dim r As New alraLio.clsData()
+        Assert.Equal(1, Rows(r, "FolderStructures", "FolderGUID = '" & folderGuid & "' AND CreateDate IS NULL"))
+        r.ds.Tables("FolderStructures").Select("FolderGUID = '" & folderGuid & "'")(0).Delete()
+        r.SaveFolderStructure()
+        r.CloseConn()
+    End Sub
+
+    <Fact>
     Public Sub ScrapWithoutAQuantityOrPriorityIsSaved()
         Dim d As New alraLio.clsData()
         Dim note As String = "offcut " & NewGuid().Substring(0, 8)
