@@ -29,6 +29,7 @@ Partial Public Class clsData
         ' The connection is opened before the loop so all rows share it. It is opened and closed
         ' even when no row was modified.
         cmdQuery.Connection.Open()
+        Try
 
         ' The view is read by index while the filter is active. Nothing in the loop edits a row,
         ' so the count stays fixed until the filter is reset below.
@@ -461,10 +462,11 @@ Partial Public Class clsData
             ' accepted, so the same rows are sent again on the next save.
             cmdQuery.ExecuteNonQuery()
         Next
-
-        ' Close and Dispose run only when every row has executed without an exception.
+        Finally
+        ' Close and Dispose run whether or not a row's call throws.
         cmdQuery.Connection.Close()
         cmdQuery.Connection.Dispose()
+        End Try
 
         ' The filter must go back to CurrentRows so the view shows every job again. Once
         ' AcceptChanges runs, no row is Modified, so a view left on ModifiedCurrent would be
