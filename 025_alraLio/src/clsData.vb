@@ -463,15 +463,21 @@ Partial Public Class clsData : Inherits rcNewDataLayer.clsInterface
             ' itself. Closing again right away keeps later Fill calls on the same connection
             ' working as before.
             .Connection.Open()
-            .ExecuteNonQuery()
-            .Connection.Close()
+            Try
+                .ExecuteNonQuery()
+            Finally
+                .Connection.Close()
+            End Try
 
             'Show parts that are missing materials
             .CommandText = "UPDATE PartRecord SET MaterialId = " & Defaults.DeletedMaterialId & " WHERE MaterialId IS NULL"
             .CommandType = CommandType.Text
             .Connection.Open()
-            .ExecuteNonQuery()
-            .Connection.Close()
+            Try
+                .ExecuteNonQuery()
+            Finally
+                .Connection.Close()
+            End Try
             ' Parts are loaded after the orphan cleanup and the material update, and only for
             ' merged jobs.
             .CommandText = "SELECT * FROM PartRecord WHERE JobGUID IN " & strJobQuery
@@ -578,6 +584,7 @@ Partial Public Class clsData : Inherits rcNewDataLayer.clsInterface
         dtMachines = dtsMachines.Tables(0)
         dtMachines.TableName = "Machines"
         ds.Tables.Add(dtMachines.Copy)
+        dvMachines.Table = ds.Tables("Machines")
 
     End Sub
 

@@ -187,4 +187,24 @@ Public Class DataLayerTests
         d.CloseConn()
         DeleteMaterial(code)
     End Sub
+
+    <Fact>
+    Public Sub TheDataLayerOfARunningJobListsTheInstalledMachines()
+        Dim d As New alraLio.clsData()
+        Const machinesFile As String = "C:\Router-SELTEVIA\ncpost\Machines.XML"
+        Dim before As String = System.IO.File.ReadAllText(machinesFile)
+        Dim name As String = "Router " & NewGuid().Substring(0, 8)
+        Dim m As DataRow = d.dvMachines.Table.NewRow()
+        m("MachineGUID") = NewGuid() : m("MachineName") = name
+        d.dvMachines.Table.Rows.Add(m)
+        d.SaveInstalledMachines()
+        d.CloseConn()
+        Try
+            Dim r As New alraLio.clsData(True)
+            Assert.Equal(1, r.dvMachines.Cast(Of DataRowView).Count(Function(v) CStr(v("MachineName")) = name))
+            r.CloseConn()
+        Finally
+            System.IO.File.WriteAllText(machinesFile, before)
+        End Try
+    End Sub
 End Class
