@@ -28,7 +28,7 @@ Module bsGlobal
             ' The registry value is read once and then cached. If the value is empty, it is read
             ' again on every call, because the cache test is on length.
             If _RCIMROOT.Length = 0 Then
-                _RCIMROOT = Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "AppFolder", "")
+                _RCIMROOT = If(Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "AppFolder", ""), "").ToString()
 
                 _RCIMROOT = _RCIMROOT.Replace("/", "\")
             End If
@@ -42,7 +42,7 @@ Module bsGlobal
     Public ReadOnly Property RCIMROOT_Slash As String
         Get
             If _RCIMROOT_Slash.Length = 0 Then
-                _RCIMROOT_Slash = Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "AppFolder", "")
+                _RCIMROOT_Slash = If(Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "AppFolder", ""), "").ToString()
 
                 _RCIMROOT_Slash = _RCIMROOT_Slash.Replace("\", "/")
             End If

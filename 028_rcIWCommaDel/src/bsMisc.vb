@@ -26,7 +26,7 @@ Public Module bsMisc
             ' Cached after the first non-empty read. If the registry value is missing, the cache
             ' stays empty and the registry is read again on every call.
             If _RCIMROOT.Length = 0 Then
-                _RCIMROOT = CStr(Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "AppFolder", ""))
+                _RCIMROOT = CStr(If(Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "AppFolder", ""), ""))
                 ' Backslash form for Windows file paths.
                 _RCIMROOT = _RCIMROOT.Replace("/", "\")
             End If
@@ -39,7 +39,7 @@ Public Module bsMisc
     Public ReadOnly Property RCIMROOT_Slash() As String
         Get
             If _RCIMROOT_Slash.Length = 0 Then
-                _RCIMROOT_Slash = CStr(Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "AppFolder", ""))
+                _RCIMROOT_Slash = CStr(If(Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "AppFolder", ""), ""))
                 ' Same registry value with forward slashes, cached separately from RCIMROOT.
                 _RCIMROOT_Slash = _RCIMROOT_Slash.Replace("\", "/")
             End If

@@ -30,7 +30,7 @@ Module bsPublicProperties
             ' An empty string doubles as "not loaded", so an empty AppFolder value is read from
             ' the registry again on every call.
             If _RCIMROOT.Length = 0 Then
-                _RCIMROOT = Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "AppFolder", "")
+                _RCIMROOT = If(Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "AppFolder", ""), "").ToString()
                 ' Normalised to backslashes for Windows paths. RCIMROOT_Slash keeps its own cache
                 ' of the same value with forward slashes.
                 _RCIMROOT = _RCIMROOT.Replace("/", "\")
@@ -43,7 +43,7 @@ Module bsPublicProperties
     Public ReadOnly Property RCIMROOT_Slash() As String
         Get
             If _RCIMROOT_Slash.Length = 0 Then
-                _RCIMROOT_Slash = Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "AppFolder", "")
+                _RCIMROOT_Slash = If(Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "AppFolder", ""), "").ToString()
                 ' Forward-slash form of the same AppFolder value, cached separately, so each
                 ' property reads the registry once when the value is not empty.
                 _RCIMROOT_Slash = _RCIMROOT_Slash.Replace("\", "/")
