@@ -20,6 +20,7 @@ Public Class clsGenKNO
     ''' </summary>
     Public Function CloseOutputFile() As Boolean
         oFile.Close()
+        Return True
     End Function
     ''' <summary>
     ''' A StreamWriter opened on a path overwrites any existing file. Failure is shown in a message
@@ -292,6 +293,7 @@ Public Class clsGenKNO
                 TempString = TempString & CurrentLineStr + vbCrLf
             Loop
         Catch Ex As Exception
+            Exit Sub
         Finally
             rsr.Close()
         End Try
@@ -351,6 +353,7 @@ Public Class clsGenKNO
                 End Select
             Loop
         Catch Ex As Exception
+            Exit Sub
         Finally
             rsr.Close()
         End Try

@@ -93,6 +93,22 @@ Public Class FileGenTests
     End Sub
 
     <Fact>
+    Public Sub AnAnestSysLineThatCannotBeRead_LeavesTheFileAsItWas()
+        Dim sys As String = "@TEXT_DISPLAY_CONTROL" & vbCrLf & "1  # angle" & vbCrLf & "1     width" & vbCrLf & "1   # length" & vbCrLf & "@OTHER" & vbCrLf & "7" & vbCrLf
+        File.WriteAllText(Root & "Anest.sys", sys)
+        Dim d As New alraLio.clsData()
+        Dim t As String = NewTag()
+        Dim job As JobRecord = NewJob(d, "JN" & t)
+        NewPart(d, job, 1, NewMaterial(d, "Elm " & t, "E" & t), "Elm " & t, "0")
+
+        Run(d, job.JobGUID)
+
+        Assert.Equal(sys, File.ReadAllText(Root & "Anest.sys"))
+        Assert.StartsWith("1.1 1      #horz", File.ReadAllLines(Root & "Anest.set")(1))    ' the other settings file is still written
+        d.CloseConn()
+    End Sub
+
+    <Fact>
     Public Sub AJobWhoseMaterialIsMissing_IsReportedAndItsPartIsNotWritten()
         Dim d As New alraLio.clsData()
         Dim t As String = NewTag()
