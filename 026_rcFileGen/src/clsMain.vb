@@ -279,6 +279,7 @@ Public Class clsMain
                         ' A DBNull UseScrap is stored as False on the record, so later reads see a
                         ' Boolean.
                         If IsDBNull(R.Item(i).UseScrap) Then R.Item(i).UseScrap = False
+                        cut_scrapexists = False
                         If R.Item(i).UseScrap = True Then
                             cut_scrapexists = True
                         Else
@@ -464,9 +465,10 @@ Public Class clsMain
 
             'All that is needed to clear in_queue is delete all files in the folder
             bsGlobal.objCommonSettings.DeleteFilesFromFolder(bsGlobal.objCommonSettings.sDefaultInQueue)
+            Return True
         Catch ex As Exception
-            ' A failed delete is logged, not thrown. Callers check that the folder is empty
-            ' instead of relying on this call.
+            ' A failed delete is logged, not thrown, and the result is False. Callers also check
+            ' that the folder is empty.
             bsGlobal.objErrorHandler.ReportAndLogError(bsGlobal.objErrorHandler.ReportErrorToGlobalHandler(ex, RCIMSerialNum, ReturnApplicationNameAndBuildVersion, System.Reflection.MethodBase.GetCurrentMethod().Name, False, ""))
         End Try
 
@@ -538,11 +540,13 @@ Public Class clsMain
             Dim strMatl As String
             Dim numParts As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
 
-            ' Repeats until the in-queue is empty, since ClearInQueue does not report failed
-            ' deletes. Nothing is written before this point.
+            ' Repeats until the in-queue is empty, and stops with an error when ClearInQueue
+            ' reports a failed delete. Nothing is written before this point.
             While Not bDone
 
-                ClearInQueue()
+                If Not ClearInQueue() Then
+                    Throw New IOException("The in-queue could not be cleared.")
+                End If
                 numParts = My.Computer.FileSystem.GetFiles(bsGlobal.objCommonSettings.sDefaultInQueue)
                 If numParts.Count = 0 Then
                     bDone = True
@@ -1232,10 +1236,10 @@ Public Class clsMain
                                                      bsGlobal.objCommonSettings.CheckNull(rPR.Description, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
                                                      IIf(rPR.IgnorePanel, "1", "0"), _
                                                      sBack, _
-                                                     bsGlobal.objCommonSettings.CheckNull(rPR.LabelInfo1, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
-                                                     bsGlobal.objCommonSettings.CheckNull(rPR.LabelInfo2, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
-                                                     bsGlobal.objCommonSettings.CheckNull(rPR.LabelInfo3, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
-                                                     bsGlobal.objCommonSettings.CheckNull(rPR.LabelInfo4, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
+                                                     bsGlobal.objCommonSettings.CheckNull(sLabel1Use.Trim, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
+                                                     bsGlobal.objCommonSettings.CheckNull(sLabel2Use.Trim, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
+                                                     bsGlobal.objCommonSettings.CheckNull(sLabel3Use.Trim, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
+                                                     bsGlobal.objCommonSettings.CheckNull(sLabel4Use.Trim, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
                                                      varcoll, _
                                                      sDOITFile, _
                                                      sDOITFile, _
@@ -1251,10 +1255,10 @@ Public Class clsMain
                                                      sCNCNameNest, _
                                                      sCNCNameSP, _
                                                      sCompStatus, _
-                                                     bsGlobal.objCommonSettings.CheckNull(rPR.LabelInfo5, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
-                                                     bsGlobal.objCommonSettings.CheckNull(rPR.LabelInfo6, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
-                                                     bsGlobal.objCommonSettings.CheckNull(rPR.LabelInfo7, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
-                                                     bsGlobal.objCommonSettings.CheckNull(rPR.LabelInfo8, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
+                                                     bsGlobal.objCommonSettings.CheckNull(sLabel5Use.Trim, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
+                                                     bsGlobal.objCommonSettings.CheckNull(sLabel6Use.Trim, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
+                                                     bsGlobal.objCommonSettings.CheckNull(sLabel7Use.Trim, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
+                                                     bsGlobal.objCommonSettings.CheckNull(sLabel8Use.Trim, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
                                                       bsGlobal.objCommonSettings.CheckNull(rPR.NestPartRotation, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString), _
                                                      bsGlobal.objCommonSettings.CheckNull(rPR.FillerQty, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVInt), _
                                                         rPR.OpenCartControlKey, _
@@ -1641,7 +1645,7 @@ Public Class clsMain
                 sCNCPartName = bsGlobal.objCommonSettings.CheckNull(Data.Container_JobRecord.LabelInfo2, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString)
                 ' The digits are joined as in CreateCNCNameSP: 2, 0, 0, 0 and 0 give 20000.
                 nNestNum = CInt(sNestNum1 & sNestNum2 & sNestNum3 & sNestNum4 & sNestNum5)
-                'CNC_File_Naming=JobName[NoComma]-MaterialCode[NoComma]-Attribute1[NoComma]-Label1[NoComma]-CNCFileNameComponent-NumberingSeries
+                'CNC_File_Naming=JobName[NoComma]-MaterialCode[NoComma]-Attribute1[NoComma]-Label1[NoComma]-Label2-NumberingSeries
                 sCNCNameNestJobPart = bsGlobal.objCommonSettings.GenCNCSheetName(sJobName, sMatCode, sAttribute1, sLabel1, sCNCPartName, nNestNum)
                 CreateCNCNameNest = sCNCNameNestJobPart
             End If
@@ -1717,7 +1721,9 @@ Public Class clsMain
         Dim numParts As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
         ' Repeats until the in-queue is empty, the same as in GenerateSingleJobRun.
         While Not bDone
-            ClearInQueue()
+            If Not ClearInQueue() Then
+                Throw New IOException("The in-queue could not be cleared.")
+            End If
             numParts = My.Computer.FileSystem.GetFiles(bsGlobal.objCommonSettings.sDefaultInQueue)
             If numParts.Count = 0 Then
                 bDone = True

@@ -93,6 +93,25 @@ Public Class FileGenTests
     End Sub
 
     <Fact>
+    Public Sub AMaterialWithoutScrapAfterOneWithScrap_IsWrittenWithScrapExistsOff()
+        Dim d As New alraLio.clsData()
+        Dim t As String = NewTag()
+        Dim ashId As Long = NewMaterial(d, "Ash " & t, "A" & t)
+        Dim birchId As Long = NewMaterial(d, "Birch " & t, "B" & t)
+        d.ds.Tables("Materials").Select("MatCode = 'B" & t & "'")(0)("UseScrap") = False
+        d.SaveMaterials()
+        Dim job As JobRecord = NewJob(d, "JS" & t)
+        NewPart(d, job, 1, ashId, "Ash " & t, "0")
+        NewPart(d, job, 2, birchId, "Birch " & t, "0")
+
+        Run(d, job.JobGUID)
+
+        Dim mats As String() = File.ReadAllLines(InQ & "material.txt")
+        Assert.Equal({"A" & t, "ON", "B" & t, "OFF"}, {Fld(mats(0), 0, 10), Fld(mats(0), 416, 3), Fld(mats(1), 0, 10), Fld(mats(1), 416, 3)})
+        d.CloseConn()
+    End Sub
+
+    <Fact>
     Public Sub AnAnestSysLineThatCannotBeRead_LeavesTheFileAsItWas()
         Dim sys As String = "@TEXT_DISPLAY_CONTROL" & vbCrLf & "1  # angle" & vbCrLf & "1     width" & vbCrLf & "1   # length" & vbCrLf & "@OTHER" & vbCrLf & "7" & vbCrLf
         File.WriteAllText(Root & "Anest.sys", sys)
@@ -105,6 +124,28 @@ Public Class FileGenTests
 
         Assert.Equal(sys, File.ReadAllText(Root & "Anest.sys"))
         Assert.StartsWith("1.1 1      #horz", File.ReadAllLines(Root & "Anest.set")(1))    ' the other settings file is still written
+        d.CloseConn()
+    End Sub
+
+    <Fact>
+    Public Sub AChildAssemblyPartWithItsOwnRotation_TakesTheAssemblyLabel()
+        Dim d As New alraLio.clsData()
+        Dim t As String = NewTag()
+        Dim matId As Long = NewMaterial(d, "Maple " & t, "M" & t)
+        Dim master As JobRecord = NewJob(d, "JM" & t), child As JobRecord = NewJob(d, "JC" & t)
+        Dim asm As PartRecord = NewPart(d, master, 1, matId, "Maple " & t, "0")
+        NewPart(d, child, 2, matId, "Maple " & t, "90")
+        Dim asmRow As DataRow = d.ds.Tables("PartRecords").Select("PartGUID = '" & asm.PartGUID & "'")(0)
+        asmRow("IsAssembly") = True : asmRow("AssemblyGUID") = child.JobGUID
+        For Each r As DataRow In d.ds.Tables("PartRecords").Select("JobGUID IN ('" & master.JobGUID & "', '" & child.JobGUID & "')")
+            For n As Integer = 5 To 8 : r("LabelInfo" & n) = "" : Next
+        Next
+        d.SavePartRecords()
+
+        Run(d, master.JobGUID)
+
+        ' The master job has no label 1, so the child part takes the assembly part's label 1.
+        Assert.Equal("PL1", Fld(File.ReadAllLines(InQ & child.JobName & "1.prn")(0), 314, 25))
         d.CloseConn()
     End Sub
 
