@@ -57,6 +57,7 @@ Public Class clsDesignPro
         Catch ex As Exception
 
             sFile.Close()
+            dataAdapter.SelectCommand.Connection.Close()
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, Reflection.MethodBase.GetCurrentMethod.Name, "", "")
             Exit Sub
 
@@ -114,6 +115,7 @@ Public Class clsDesignPro
                 Catch ex As Exception
 
                     sFile.Close()
+                    dataAdapter.SelectCommand.Connection.Close()
                     ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, Reflection.MethodBase.GetCurrentMethod.Name, "", "")
                     Exit Sub
 
@@ -128,6 +130,7 @@ Public Class clsDesignPro
         Catch ex As Exception
 
             sFile.Close()
+            dataAdapter.SelectCommand.Connection.Close()
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, Reflection.MethodBase.GetCurrentMethod.Name, "", "")
 
         End Try
