@@ -20,6 +20,7 @@ Public Class clsEncryption
     Private strOutputDecrypt As String
     Dim fsInput As System.IO.FileStream
     Dim fsOutput As System.IO.FileStream
+    Private bLastOperationSucceeded As Boolean
 
     Private Enum CryptoAction
         ActionEncrypt = 1
@@ -97,6 +98,7 @@ Public Class clsEncryption
     ByVal bytIV() As Byte, _
     ByVal Direction As CryptoAction)
 
+        bLastOperationSucceeded = False
         Try
 
             fsInput = New System.IO.FileStream(strInputFile, FileMode.Open, FileAccess.Read)
@@ -135,6 +137,7 @@ Public Class clsEncryption
             csMyCryptoStream.Close()
             fsInput.Close()
             fsOutput.Close()
+            bLastOperationSucceeded = True
             Dim strCrLf As String = ControlChars.CrLf
             If Direction = CryptoAction.ActionEncrypt Then
                 MsgBox("Encryption Complete" & strCrLf & strCrLf & _
@@ -183,7 +186,7 @@ Public Class clsEncryption
               bytKey, _
               bytIV, _
               CryptoAction.ActionEncrypt)
-        bReturn = True
+        bReturn = bLastOperationSucceeded
         Return bReturn
     End Function
     ' ----- <summary>
@@ -201,7 +204,7 @@ Public Class clsEncryption
               bytKey, _
               bytIV, _
               CryptoAction.ActionDecrypt)
-        bReturn = True
+        bReturn = bLastOperationSucceeded
         Return bReturn
 
     End Function
