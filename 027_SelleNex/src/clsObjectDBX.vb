@@ -590,6 +590,7 @@ Public Class clsObjectDBX
             GetSecKnow = True
         Catch ex As System.Exception
             Dim nErr As Int32 = Err.Number
+            ReleaseDBX()
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Function
@@ -624,6 +625,7 @@ Public Class clsObjectDBX
             '-----------------------------------------------------------------------
         Catch ex As System.Exception
             Dim nErr As Int32 = Err.Number
+            ReleaseDBX()
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Function
@@ -661,6 +663,7 @@ Public Class clsObjectDBX
             GetPost = sTmp
         Catch ex As System.Exception
             Dim nErr As Int32 = Err.Number
+            ReleaseDBX()
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Function
@@ -844,8 +847,7 @@ Public Class clsObjectDBX
     ' Calls        : KillACADByProcessID
     '--------------------------------------------------------------------------------
     Public Function KillACADInstance() As Boolean
-        ' No value is assigned to the result, so it is always False. AutoCAD is shown and its
-        ' dimensions restored before its documents are closed.
+        ' AutoCAD is shown and its dimensions restored before its documents are closed.
         Select Case Data.Defaults.AcadVersion
             Case 5
             Case 6
@@ -955,6 +957,7 @@ Public Class clsObjectDBX
         ' Runs for every version, including 5 and unknown values, using the process ID recorded in
         ' New.
         KillAcadByProcessID(My.Application.nACADProcessID, True)
+        KillACADInstance = True
     End Function
 
     '--------------------------------------------------------------------------------
@@ -1163,54 +1166,79 @@ Public Class clsObjectDBX
     ''' <summary>
     ''' Returns the drawing's layer names. ReDim to DBXLayerCount makes one slot more than there are
     ''' layers, so the last element stays Nothing. For example, 3 layers give indexes 0 to 3 with
-    ''' index 3 empty. There is no Try here, so wrapper errors reach the caller before KillObjectDBX
-    ''' runs. Version 5 returns Nothing.
+    ''' index 3 empty. Wrapper errors release ObjectDBX and then reach the caller. Version 5
+    ''' returns Nothing.
     ''' </summary>
     Public Function GetPartLayers(ByVal pstrDrawing As String) As String()
         Dim lDBXCount As Integer
         Dim strTemp() As String
 
         '--------------------------------------------------------------------------------------
-        OpenDBXDoc(pstrDrawing)
-        Select Case Data.Defaults.AcadVersion
-            Case 5
-            Case 6
-                ReDim strTemp(Acad2008.DBXLayerCount())
-                For lDBXCount = 0 To Acad2008.DBXLayerCount() - 1
-                    strTemp(lDBXCount) = Acad2008.DBXLayerName(lDBXCount)
-                Next lDBXCount
-                Acad2008.KillObjectDBX()
-                GetPartLayers = strTemp
-            Case 7
-                ReDim strTemp(Acad2009.DBXLayerCount())
-                For lDBXCount = 0 To Acad2009.DBXLayerCount() - 1
-                    strTemp(lDBXCount) = Acad2009.DBXLayerName(lDBXCount)
-                Next lDBXCount
-                Acad2009.KillObjectDBX()
-                GetPartLayers = strTemp
-            Case 8
-                ReDim strTemp(Acad2010.DBXLayerCount())
-                For lDBXCount = 0 To Acad2010.DBXLayerCount() - 1
-                    strTemp(lDBXCount) = Acad2010.DBXLayerName(lDBXCount)
-                Next lDBXCount
-                Acad2010.KillObjectDBX()
-                GetPartLayers = strTemp
-            Case 9
-                ReDim strTemp(Acad2011.DBXLayerCount())
-                For lDBXCount = 0 To Acad2011.DBXLayerCount() - 1
-                    strTemp(lDBXCount) = Acad2011.DBXLayerName(lDBXCount)
-                Next lDBXCount
-                Acad2011.KillObjectDBX()
-                GetPartLayers = strTemp
-            Case 10
-                ReDim strTemp(Acad2012.DBXLayerCount())
-                For lDBXCount = 0 To Acad2012.DBXLayerCount() - 1
-                    strTemp(lDBXCount) = Acad2012.DBXLayerName(lDBXCount)
-                Next lDBXCount
-                Acad2012.KillObjectDBX()
-                GetPartLayers = strTemp
-        End Select
+        Try
+            OpenDBXDoc(pstrDrawing)
+            Select Case Data.Defaults.AcadVersion
+                Case 5
+                Case 6
+                    ReDim strTemp(Acad2008.DBXLayerCount())
+                    For lDBXCount = 0 To Acad2008.DBXLayerCount() - 1
+                        strTemp(lDBXCount) = Acad2008.DBXLayerName(lDBXCount)
+                    Next lDBXCount
+                    Acad2008.KillObjectDBX()
+                    GetPartLayers = strTemp
+                Case 7
+                    ReDim strTemp(Acad2009.DBXLayerCount())
+                    For lDBXCount = 0 To Acad2009.DBXLayerCount() - 1
+                        strTemp(lDBXCount) = Acad2009.DBXLayerName(lDBXCount)
+                    Next lDBXCount
+                    Acad2009.KillObjectDBX()
+                    GetPartLayers = strTemp
+                Case 8
+                    ReDim strTemp(Acad2010.DBXLayerCount())
+                    For lDBXCount = 0 To Acad2010.DBXLayerCount() - 1
+                        strTemp(lDBXCount) = Acad2010.DBXLayerName(lDBXCount)
+                    Next lDBXCount
+                    Acad2010.KillObjectDBX()
+                    GetPartLayers = strTemp
+                Case 9
+                    ReDim strTemp(Acad2011.DBXLayerCount())
+                    For lDBXCount = 0 To Acad2011.DBXLayerCount() - 1
+                        strTemp(lDBXCount) = Acad2011.DBXLayerName(lDBXCount)
+                    Next lDBXCount
+                    Acad2011.KillObjectDBX()
+                    GetPartLayers = strTemp
+                Case 10
+                    ReDim strTemp(Acad2012.DBXLayerCount())
+                    For lDBXCount = 0 To Acad2012.DBXLayerCount() - 1
+                        strTemp(lDBXCount) = Acad2012.DBXLayerName(lDBXCount)
+                    Next lDBXCount
+                    Acad2012.KillObjectDBX()
+                    GetPartLayers = strTemp
+            End Select
+        Catch ex As System.Exception
+            ReleaseDBX()
+            Throw
+        End Try
     End Function
+    ''' <summary>
+    ''' Releases the ObjectDBX document of the active wrapper. Errors while releasing are ignored.
+    ''' </summary>
+    Private Sub ReleaseDBX()
+        Try
+            Select Case Data.Defaults.AcadVersion
+                Case 6
+                    Acad2008.KillObjectDBX()
+                Case 7
+                    Acad2009.KillObjectDBX()
+                Case 8
+                    Acad2010.KillObjectDBX()
+                Case 9
+                    Acad2011.KillObjectDBX()
+                Case 10
+                    Acad2012.KillObjectDBX()
+            End Select
+        Catch ex As System.Exception
+        End Try
+    End Sub
     ''' <summary>
     ''' Passes the file name straight to the wrapper, with no OpenDBXDoc or KillObjectDBX here.
     ''' Version 5 returns False.
