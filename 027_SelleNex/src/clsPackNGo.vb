@@ -672,7 +672,7 @@ Public Class clsPackNGo
                         Next
 
                         'Sort id array
-                        For intCounter1 = 1 To CInt(intCounter1 < intCounter2)
+                        For intCounter1 = 1 To intCounter2 - 1
                             intTempId = aMatIdArray(intCounter1)
                             intCounter3 = intCounter1
                             Do While intCounter3 > 0 And aMatIdArray(intCounter3 - 1) > intTempId
@@ -689,18 +689,20 @@ Public Class clsPackNGo
                         rsMaterials.Sort = "MaterialId"
                         If rsMaterials.RecordCount > 0 Then
                             rsMaterials.MoveFirst()
-                            Do While intCounter1 <= rsMaterials.RecordCount - 1 And intCounter2 < intCounter4
+                            Do While rsMaterials.EOF = False And intCounter2 < intCounter4
                                 If rsMaterials.Fields("MaterialId").Value = aMatIdArray(intCounter2) Then
                                     'Move to the next record in the recordset
                                     intCounter1 += 1
+                                    rsMaterials.MoveNext()
                                     'Move to the next id in the list
-                                    If intCounter2 <> intCounter4 Then intCounter2 += 1
+                                    If intCounter2 <> intCounter4 - 1 Then intCounter2 += 1
                                 ElseIf rsMaterials.Fields("MaterialId").Value > aMatIdArray(intCounter2) Then
                                     'Out of records in the id list
-                                    If intCounter2 = intCounter4 Then
+                                    If intCounter2 = intCounter4 - 1 Then
                                         'delete the record
                                         rsMaterials.Delete(AffectEnum.adAffectCurrent)
                                         rsMaterials.Update()
+                                        rsMaterials.MoveNext()
                                     Else
                                         'Otherwise, move to the next id in the list
                                         intCounter2 += 1
@@ -709,8 +711,8 @@ Public Class clsPackNGo
                                     'Delete records whose id is not in the list
                                     rsMaterials.Delete(AffectEnum.adAffectCurrent)
                                     rsMaterials.Update()
+                                    rsMaterials.MoveNext()
                                 End If
-                                If rsMaterials.EOF = False Then rsMaterials.MoveNext()
                             Loop
 
                             If rsMaterials.RecordCount > 0 Then
@@ -1099,7 +1101,7 @@ Public Class clsPackNGo
         Do While File <> ""
             bFound = False
             For intCounter = 0 To InQueueFiles.GenStrings.Rows.Count - 1
-                If File = InQueueFiles.GenStrings.Rows(intCounter).Item("String") Then bFound = True
+                If psString & "\" & File = InQueueFiles.GenStrings.Rows(intCounter).Item("String") Then bFound = True
             Next intCounter
             'Add file to string collection if it is not already in the collection.
             If bFound = False Then
@@ -1396,6 +1398,9 @@ Public Class clsPackNGo
                 'Display message telling the user where the problem is.
                 MessageBox.Show("The following file is missing; therefore, the Pack and Go can not be created:" & vbCrLf & vbCrLf & File.GenStrings.Rows(intCounter)("String"), MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 bSuccessfulPAG = False
+                zipFile.Close()
+                zipFile = Nothing
+                My.Computer.FileSystem.DeleteDirectory(TEMPDIR, FileIO.DeleteDirectoryOption.DeleteAllContents)
                 Exit Sub
             End If
         Next
