@@ -25,6 +25,7 @@ Public Class clsSCNPreview
             ' leaves no job file from an earlier part behind.
             bSuccess = Utilities.KillFile(PREVIEW_DIR & PREVIEW_JOB)
             Data.dvPartRecords.RowFilter = "PartGUID = '" & psPartGUID & "'"
+            bSuccess = True
             If Data.dvPartRecords.Count > 0 Then
                 ' Order matters: the startup file names the .prn path, and the .prn and .dyn files
                 ' must be written before the CAD program is started.
@@ -33,7 +34,7 @@ Public Class clsSCNPreview
                 GenDYNFile(psJobGUID)
                 ' When editing an SCN the files are still written, but the CAD program is not
                 ' started here.
-                If Not psIsEditSCN Then
+                If Not psIsEditSCN AndAlso bSuccess Then
                     Process.Start(AutoCADPath(), " /nologo")
                 End If
             End If
@@ -41,6 +42,7 @@ Public Class clsSCNPreview
             ' Data.dvPartRecords is shared, so its filter is put back to the whole job. If an
             ' exception is thrown above, this line is skipped and the part filter stays in place.
             Data.dvPartRecords.RowFilter = "JobGUID = '" & psJobGUID & "'"
+            UpdatePreview_Click = bSuccess
         Catch ex As Exception
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name, "", "")
         End Try
@@ -61,6 +63,7 @@ Public Class clsSCNPreview
             oFile.Dispose()
         Catch ex As Exception
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name, "", "")
+            bSuccess = False
         End Try
     End Sub
 
@@ -75,7 +78,10 @@ Public Class clsSCNPreview
             ' The header record carries the number of variable records that follow, so the count
             ' is taken before anything is written.
             lngVarCount = Data.dvTagVars.Count
-            GenPrn.OpenOutputFile(PREVIEW_DIR & PREVIEW_JOB)
+            If Not GenPrn.OpenOutputFile(PREVIEW_DIR & PREVIEW_JOB) Then
+                bSuccess = False
+                Exit Sub
+            End If
             With Data.dvPartRecords
                 .RowFilter = "PartGUID= '" & psPartGUID & "'"
                 If .Count > 0 Then
@@ -98,6 +104,8 @@ Public Class clsSCNPreview
             GenPrn.CloseOutputFile()
         Catch ex As Exception
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name, "", "")
+            bSuccess = False
+            GenPrn.CloseOutputFile()
         End Try
 
     End Sub
@@ -128,6 +136,8 @@ Public Class clsSCNPreview
             oFile.Dispose()
         Catch ex As Exception
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name, "", "")
+            bSuccess = False
+            If oFile IsNot Nothing Then oFile.Dispose()
         End Try
 
     End Sub
