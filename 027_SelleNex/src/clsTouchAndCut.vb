@@ -15,6 +15,7 @@ Public Class clsTouchAndCut
     Public Event IsDone(ByVal bComplete As Boolean)
 
     Private oFile As IO.StreamWriter
+    Private mbDOITLocWritten As Boolean
 
 
 
@@ -59,6 +60,7 @@ Public Class clsTouchAndCut
         End Try
     End Sub
     Private Sub WriteDOITLOCDAT(ByVal psDOITFile As String)
+        mbDOITLocWritten = False
         Try
 
             ' The existing DOITLoc.dat is removed first, so the file holds only the current DOIT
@@ -73,6 +75,7 @@ Public Class clsTouchAndCut
             oFile.WriteLine(psDOITFile)
             oFile.Close()
             oFile.Dispose()
+            mbDOITLocWritten = True
         Catch ex As Exception
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name, "", "")
         End Try
@@ -109,6 +112,7 @@ Public Class clsTouchAndCut
             oFile.Close()
             ' Both hand-off files are written before the CAD program is started.
             WriteDOITLOCDAT(psDOITFile)
+            If Not mbDOITLocWritten Then Exit Sub
             Process.Start(AutoCADPath(), " /nologo")
 
         Catch ex As Exception
