@@ -7,8 +7,8 @@ Imports System.Windows.Forms
 Public Class frmBatchSave
 
     Public Function ShowMe() As String
-        ShowDialog()
-        ' The caller gets "" after Cancel, because Cancel clears the text box before closing.
+        ' The caller gets "" unless Save accepted the name (Cancel or the close box).
+        If ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Return ""
         Return txtBatchedJobName.Text
     End Function
 
@@ -53,6 +53,7 @@ Public Class frmBatchSave
                         'Clean up the batchlist DV
                         Data.dvBatchLists.RowFilter = ""
                         ' Closing keeps the typed name in the text box, and ShowMe returns it.
+                        Me.DialogResult = System.Windows.Forms.DialogResult.OK
                         Me.Close()
                     Else
                         ' LanguageId 2 shows Chinese; any other value shows English.
