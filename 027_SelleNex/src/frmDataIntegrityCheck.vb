@@ -36,10 +36,13 @@ Public Class frmDataIntegrityCheck
                 Debug.Print("sdf")
             End If
 
-            ' Only a carriage return resets the count; a following line feed is copied like any
-            ' other character.
+            ' A carriage return resets the count; a line feed right after it is skipped, since the
+            ' break is already written.
             If Asc(Me.txtErrorList.Text(i)) = 13 Then
                 stfOutputString = stfOutputString + Chr(13) + Chr(10)
+                boolFlag = False
+                Line = 0
+            ElseIf Asc(Me.txtErrorList.Text(i)) = 10 AndAlso i > 0 AndAlso Asc(Me.txtErrorList.Text(i - 1)) = 13 Then
                 Line = 0
             Else
                 If Line = 80 Then
@@ -69,6 +72,8 @@ Public Class frmDataIntegrityCheck
         ' All text goes on one page below the header, since HasMorePages is never set.
         g.DrawString(stfOutputString, font2, _
                             Brushes.Black, 60, 80)
+        font1.Dispose()
+        font2.Dispose()
     End Sub
 
     Private Sub pd_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
