@@ -54,7 +54,11 @@ Public Class frmDatabaseList
     End Sub
 
     Private Sub lvDbs_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvDbs.DoubleClick
-        strDatabase = lvDbs.SelectedItems(0).Text
+        If mbNewDb = True Then
+            strDatabase = txtNewDB.Text
+        Else
+            strDatabase = lvDbs.SelectedItems(0).Text
+        End If
         Me.Close()
     End Sub
 
