@@ -33,10 +33,15 @@ Public Class frmDrawingEdit
     Private Sub frmDrawingEdit_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             If bEditMacro Then
-                Dim strPartName As String = Data.dvPartRecords.RowFilter = "PartGUID = '" & strPartGUID & "'"
+                ' The shared part view is narrowed to this part only to read its name, and its
+                ' filter is put back afterwards.
+                Dim strFilter As String = Data.dvPartRecords.RowFilter
+                Data.dvPartRecords.RowFilter = "PartGUID = '" & strPartGUID & "'"
+                Dim strPartName As String = ""
                 If Data.dvPartRecords.Count > 0 Then
                     strPartName = Data.dvPartRecords(0).Item("PartName")
                 End If
+                Data.dvPartRecords.RowFilter = strFilter
 
                 lblEditDrawing.Text = "Editing Macro"
 
@@ -48,7 +53,7 @@ Public Class frmDrawingEdit
 
             Else
                 ' This branch only starts the CAD program. Nothing here closes the form.
-                Process.Start(AutoCADPath, strDrawingName & " /nologo")
+                Process.Start(AutoCADPath, Chr(34) & strDrawingName & Chr(34) & " /nologo")
             End If
         Catch ex As Exception
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.name, "", "")
