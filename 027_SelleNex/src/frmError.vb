@@ -20,8 +20,8 @@ Public Class frmError
         ' Send blocks the UI thread, so the wait cursor stays until the form closes.
         Cursor.Current = Cursors.WaitCursor
 
-        Dim mailClass As System.Net.Mail.MailMessage
-        Dim mailer As System.Net.Mail.SmtpClient
+        Dim mailClass As System.Net.Mail.MailMessage = Nothing
+        Dim mailer As System.Net.Mail.SmtpClient = Nothing
         Dim message As String
 
         Try
@@ -71,6 +71,9 @@ Public Class frmError
             End Select
 
             ErrorWrapper(ex.Message, ex.GetBaseException().ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod().Name, "", "")
+        Finally
+            If mailClass IsNot Nothing Then mailClass.Dispose()
+            If mailer IsNot Nothing Then mailer.Dispose()
         End Try
 
         ' The form closes whether or not the send succeeded, and the failure message has already
