@@ -343,9 +343,8 @@ Public Class frmFileOpen
     End Sub
 
     Private Sub lvLocalDrawings_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lvLocalDrawings.KeyUp
-        ' Keyboard moves preview the item they land on.
+        ' The item a keyboard move lands on is previewed by the selection handler.
         If (e.KeyCode = Keys.PageUp Or e.KeyCode = Keys.PageDown Or e.KeyCode = Keys.End Or e.KeyCode = Keys.Home Or e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down) AndAlso Me.lvLocalDrawings.SelectedItems.Count > 0 Then
-            PreviewDrawing(Trim(cboLocalDrives.Text) & "\" & Me.lvLocalDrawings.SelectedItems(0).Text)
             Cursor.Current = Cursors.Default
         End If
     End Sub
@@ -513,6 +512,7 @@ Public Class frmFileOpen
         Dim frm As New frmUserButtons
 
         frm.ShowDialog()
+        frm.Dispose()
 
 
         ' Only the labels need reloading after customizing, since paths are read on each click.
