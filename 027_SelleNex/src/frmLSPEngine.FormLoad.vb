@@ -66,8 +66,9 @@ Partial Public Class frmLSPEngine
                     ' consheet.dat is read from the static queue folder, the same folder cleared
                     ' below.
                     ConsheetReader = New StreamReader(Data.dvSystemDefaults.Item(0).Item("DefaultStaticQueue").ToString + "\consheet.dat")
-                    lngContinuousJobId = CLng(ConsheetReader.ReadLine)
-                    ConsheetReader.Close()
+                    Using ConsheetReader
+                        lngContinuousJobId = CLng(ConsheetReader.ReadLine)
+                    End Using
                 Catch ex As Exception
 
                 End Try
@@ -107,6 +108,7 @@ Partial Public Class frmLSPEngine
                     MessageBoxButtons.OK, _
                     MessageBoxIcon.Information)
                     Me.Close()
+                    Exit Sub
                 End Try
 
                 '' Should we start a new batch folder? Yes
@@ -168,6 +170,7 @@ Partial Public Class frmLSPEngine
                 Dim labelwriter As New StreamWriter(CStr( _
                 Data.dvSystemDefaults.Item(0).Item( _
                 "GCodeFileDir") & "\" & sBatchFolderName & "\Labels\Labels.txt"), False)
+                labelwriter.Close()
 
 
                 ' Each row of GenStrings holds a job GUID in its "String" column. Filtering
@@ -226,6 +229,7 @@ Partial Public Class frmLSPEngine
                         MessageBoxButtons.OK, _
                         MessageBoxIcon.Information)
                     Me.Close()
+                    Exit Sub
                 End Try
                 '' Should we Delete existing directory stuff? Yes, if needed.
                 '' Should we start a new batch folder? No
