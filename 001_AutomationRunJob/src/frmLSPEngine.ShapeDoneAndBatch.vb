@@ -58,9 +58,9 @@ Partial Public Class frmLSPEngine
             ' Any failure here keeps bBeamShape False and the part is recorded with status 1.
             ' That covers a missing .dat file, an empty first line or text that is not a boolean.
             Try
-                Dim shapeDoneDataStream As New StreamReader(shapeDoneDataFile)
-                bBeamShape = Convert.ToBoolean(shapeDoneDataStream.ReadLine().ToString())
-                shapeDoneDataStream.Close()
+                Using shapeDoneDataStream As New StreamReader(shapeDoneDataFile)
+                    bBeamShape = Convert.ToBoolean(shapeDoneDataStream.ReadLine().ToString())
+                End Using
             Catch ex As Exception
             End Try
             '*** Update ShapeDone information

@@ -45,9 +45,9 @@ Partial Public Class frmLSPEngine
                     ' The flag file sits beside the shape-done file with a .dat extension; if it
                     ' is missing or its first line does not parse as a Boolean, lbFound stays
                     ' False.
-                    Dim objItemToCheck As New IO.StreamReader(IO.Path.GetDirectoryName(psShapeDoneFile) & "\" & IO.Path.GetFileNameWithoutExtension(psShapeDoneFile) & ".dat")
-                    lbFound = Convert.ToBoolean(objItemToCheck.ReadLine.ToString)
-                    objItemToCheck.Close()
+                    Using objItemToCheck As New IO.StreamReader(IO.Path.GetDirectoryName(psShapeDoneFile) & "\" & IO.Path.GetFileNameWithoutExtension(psShapeDoneFile) & ".dat")
+                        lbFound = Convert.ToBoolean(objItemToCheck.ReadLine.ToString)
+                    End Using
                 Catch ex As Exception
                 End Try
                 ' A true flag records status 2, otherwise status 1.
