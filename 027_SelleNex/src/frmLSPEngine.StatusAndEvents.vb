@@ -113,15 +113,19 @@ Partial Public Class frmLSPEngine
         ' The batch label file is opened for append and created if it is missing. Copying with
         ' WriteLine ends each merged line with a newline, including the job file's last line.
         swBatch = New StreamWriter(psBatchLabelFile, True)
-        srJob = New StreamReader(psLabelFile)
-
-        ' ------- Do merge -------
-        While Not srJob.EndOfStream
-            swBatch.WriteLine(srJob.ReadLine())
-        End While
-
-        srJob.Close()
-        swBatch.Close()
+        Try
+            srJob = New StreamReader(psLabelFile)
+            Try
+                ' ------- Do merge -------
+                While Not srJob.EndOfStream
+                    swBatch.WriteLine(srJob.ReadLine())
+                End While
+            Finally
+                srJob.Close()
+            End Try
+        Finally
+            swBatch.Close()
+        End Try
 
     End Sub
 
@@ -318,8 +322,14 @@ Partial Public Class frmLSPEngine
 
             ' The dwg is copied onto ShapeDoneFileName itself, while the VEC and wmf copies take
             ' its name without the extension.
+            Dim bDwgCopyFailed As Boolean = False
             If My.Computer.FileSystem.FileExists(shapeDoneFile.NestedName & ".dwg") Then
+                Err.Clear()
                 My.Computer.FileSystem.CopyFile(shapeDoneFile.NestedName & ".dwg", shapeDoneFile.ShapeDoneFileName, True)
+                If Err.Number <> 0 Then
+                    bDwgCopyFailed = True
+                    UpdateStatusBox("Could not copy " & shapeDoneFile.NestedName & ".dwg: " & Err.Description)
+                End If
             End If
 
             'Copy vec file for ShapeDone file
@@ -328,7 +338,7 @@ Partial Public Class frmLSPEngine
             End If
 
             'Add 8 byte message to Blockwash
-            If My.Computer.FileSystem.FileExists(shapeDoneFile.ShapeDoneFileName) Then
+            If Not bDwgCopyFailed AndAlso My.Computer.FileSystem.FileExists(shapeDoneFile.ShapeDoneFileName) Then
                 BlockWash.Add(shapeDoneFile.ShapeDoneFileName)
             End If
 
@@ -748,7 +758,8 @@ Partial Public Class frmLSPEngine
 
             End If
         Catch ex As Exception
-
+            AddItemToLstEntries(ex.Message, Color.Red)
+            sLogEntry += ex.Message & vbNewLine
         End Try
 
     End Sub
