@@ -45,9 +45,10 @@ Public Class frmLimitsCheckResults
     Private Sub PrintReport()
         Dim row As DataRow
         Dim i As Integer
+        Dim CrXRpt As rptCheckLimits = Nothing
 
         Try
-            Dim CrXRpt As New rptCheckLimits
+            CrXRpt = New rptCheckLimits
             With modStartUp.Data.dvLimitCheckerResults
                 ' Walk backwards because each Delete removes the row from the view, so counting
                 ' forwards would skip rows.
@@ -77,7 +78,11 @@ Public Class frmLimitsCheckResults
 
             Dim dsTemp As New DataSet
             dsTemp.Tables.Add(modStartUp.Data.dvLimitCheckerResults.Table.Copy)
-            dsTemp.WriteXml("c:\JalreMex\Automation\LimitsChecker.xml")
+            Try
+                ' The XML copy is optional; the report still prints if the folder is missing.
+                dsTemp.WriteXml("c:\JalreMex\Automation\LimitsChecker.xml")
+            Catch ex As Exception
+            End Try
 
             dsTemp = Nothing
 
@@ -111,6 +116,11 @@ Public Class frmLimitsCheckResults
             modStartUp.Data.ds.Tables("LimitCheckerResults").AcceptChanges()
         Catch ex As Exception
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, GetCurrentMethod.Name, "", "")
+        Finally
+            If CrXRpt IsNot Nothing Then
+                CrXRpt.Close()
+                CrXRpt.Dispose()
+            End If
         End Try
     End Sub
 
