@@ -28,8 +28,8 @@ Partial Public Class frmMainExpert
                 ' Only a selected row whose fifth subitem reads "Job" allows adding; any other row
                 ' gets the same message as having no selection.
                 If .SubItems(4).Text = "Job" Then
-                    If Data.dvJobRecords(0)("DefaultMaterial") = "" Or _
-                        IsDBNull(Data.dvJobRecords(0)("DefaultMaterial")) Then
+                    If IsDBNull(Data.dvJobRecords(0)("DefaultMaterial")) OrElse _
+                        Data.dvJobRecords(0)("DefaultMaterial") = "" Then
                         ' LanguageId 2 shows the Chinese text; any other value shows English.
                         Select Case Data.Defaults.LanguageId
                             Case 1

@@ -345,10 +345,14 @@ Partial Public Class frmMainExpert
             Dim j As Integer = Data.dvTagVars.Count - 1
             Dim sFormula As String
             Dim sFirstChar As String
-            ' The list always starts with the current part row's dimensions, so dgParts must have
-            ' a current row here. When the part has no tag rows, none of this runs and the result
-            ' is empty.
-            Dim sFieldsString As String = "XDim=" + dgParts.CurrentRow.Cells("XDim").Value.ToString.Trim + ",YDim=" + dgParts.CurrentRow.Cells("YDim").Value.ToString.Trim + ",ZDim=" + dgParts.CurrentRow.Cells("ZDim").Value.ToString.Trim
+            ' The list always starts with the dimensions of the grid row of the part psGUID names
+            ' (the current row when no row holds it). When the part has no tag rows, none of this
+            ' runs and the result is empty.
+            Dim rowPart As DataGridViewRow = dgParts.CurrentRow
+            For Each rowGrid As DataGridViewRow In dgParts.Rows
+                If rowGrid.Cells("PartGUID").Value IsNot Nothing AndAlso rowGrid.Cells("PartGUID").Value.ToString = psGUID Then rowPart = rowGrid
+            Next
+            Dim sFieldsString As String = "XDim=" + rowPart.Cells("XDim").Value.ToString.Trim + ",YDim=" + rowPart.Cells("YDim").Value.ToString.Trim + ",ZDim=" + rowPart.Cells("ZDim").Value.ToString.Trim
 
             While j >= 0
 

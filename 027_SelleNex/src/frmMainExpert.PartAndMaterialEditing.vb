@@ -24,6 +24,9 @@ Partial Public Class frmMainExpert
 
                         Next
                     Catch e1 As Exception
+                        .RowFilter = "JobGUID = '" & Me.strJobGUID & "'"
+                        ErrorWrapper(e1.Message, e1.GetBaseException.ToString, e1.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name, "", "")
+                        Exit Sub
                     End Try
 
                     Me.lngPreviousMaterialId = Data.ReturnMaterialId(Me.cboMaterials.Text)
@@ -56,7 +59,7 @@ Partial Public Class frmMainExpert
         Cursor.Current = Cursors.WaitCursor
 
         NewKnowledgeDrawing()
-        Cursor.Current = Cursors.WaitCursor
+        Cursor.Current = Cursors.Default
 
     End Sub
 
@@ -170,7 +173,7 @@ Partial Public Class frmMainExpert
                 ' the select-a-job message.
                 If .SubItems(4).Text = "Job" Then
                     ' Parts cannot be added until the job has a default material.
-                    If Data.dvJobRecords(0).Item("DefaultMaterial") = "" Or IsDBNull(Data.dvJobRecords(0).Item("DefaultMaterial")) Then
+                    If IsDBNull(Data.dvJobRecords(0).Item("DefaultMaterial")) OrElse Data.dvJobRecords(0).Item("DefaultMaterial") = "" Then
                         Select Case Data.Defaults.LanguageId
                             Case 1
                                 MessageBox.Show("A material for the job must be selected prior to adding parts.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -325,7 +328,7 @@ Partial Public Class frmMainExpert
             End If
 
 
-            strPartGEO = Me.dgParts.Item("FullPartName", Me.dgParts.CurrentRow.Index).Value
+            strPartGEO = Me.dgParts.Item("FullPartName", intPartRowSelected).Value
 
             If UCase(strPartType) = "SCN" Then
                 'Make the scene catch the commands not the vba
@@ -336,7 +339,7 @@ Partial Public Class frmMainExpert
 
                 My.Application.objAcad.AcadSendCommand(strLisp)
 
-                strTagVariables = GetTaggedVars(strPartGEO, CType(Me.dgParts.CurrentRow.Cells("PartGUID").Value, String))
+                strTagVariables = GetTaggedVars(strPartGEO, CType(Me.dgParts.Rows(intPartRowSelected).Cells("PartGUID").Value, String))
 
                 TaggedVars = strTagVariables.Split(",")
 
@@ -473,7 +476,7 @@ Partial Public Class frmMainExpert
             Else
                 ' Parts that are not SCN are opened in a separate AutoCAD process. The file name
                 ' is quoted so paths with spaces arrive as one argument.
-                System.Diagnostics.Process.Start(AutoCADPath(), Chr(34) & Me.dgParts.Item("FullPartName", Me.dgParts.CurrentRow.Index).Value & Chr(34) & " /nologo")
+                System.Diagnostics.Process.Start(AutoCADPath(), Chr(34) & Me.dgParts.Item("FullPartName", intPartRowSelected).Value & Chr(34) & " /nologo")
             End If
 
         Catch ex As Exception
