@@ -122,10 +122,9 @@ Partial Public Class frmMainExpert
                 intNewDynVarCntr += 1
 
                 ' After AddDynVar resets the counter to 0, the first name validation takes it to 1
-                ' and is not saved, and the second takes it to 2 and is saved. Later validations
-                ' take it to 3, 4 and so on and are not saved, except when the grid holds exactly
-                ' one row.
-                If intNewDynVarCntr = 2 Or dgDynamicVars.RowCount = 1 Then
+                ' and is not saved, unless the grid holds exactly one row. The second and every
+                ' later validation are saved.
+                If intNewDynVarCntr >= 2 Or dgDynamicVars.RowCount = 1 Then
 
                     bNewDynVar = False
                     intNewDynVarCntr = 2
@@ -295,9 +294,8 @@ Partial Public Class frmMainExpert
             'Checks to see if the formula is numeric
             If IsNumeric(e.FormattedValue) = True Then
 
-                ' CInt rounds before the test, so "-0.4" becomes 0 and is accepted while "-0.6"
-                ' becomes -1 and is rejected. Non-numeric formulas skip this check entirely.
-                If CInt(e.FormattedValue) < 0 Then 'Raises the error if a value less than zero is entered by the user.
+                ' The value is compared without rounding. Non-numeric formulas skip this check entirely.
+                If CDbl(e.FormattedValue) < 0 Then 'Raises the error if a value less than zero is entered by the user.
 
                     Select Case Data.Defaults.LanguageId
                         Case 1 'English (US)
