@@ -237,7 +237,7 @@ Partial Public Class frmMainExpert
 					End If
 
 					If CBool(.Item(i01).Item("InheritSecPost")) = True Then
-						If .Item(i01).Item("PostSec") <> Trim(cboPrimaryPosts.Text) Then .Item(i01).Item("PostSec") = Trim(cboPrimaryPosts.Text)
+						If .Item(i01).Item("PostSec") <> Trim(cboSecondaryPosts.Text) Then .Item(i01).Item("PostSec") = Trim(cboSecondaryPosts.Text)
 					End If
 				Next
 			End With

@@ -124,6 +124,21 @@ Public Class PartsGridTests
     End Sub
 
     <Fact>
+    Public Sub ChangingThePrimaryPostLeavesInheritingPartsOnTheSecondaryPost()
+        MakeKnowledgeAndPosts()
+        Dim job As String = AddJob("A" & mTag, "S1.dwg", "S2.dwg")
+        Exec("UPDATE PartRecord SET InheritPrimPost = 1, PostPrim = '', PostSec = '' WHERE JobGUID = @g", job)
+        Dim texts = RunMain(Sub(main)
+                                SelectItem(main, "A" & mTag)
+                                CType(Member(main, "chkUsePrimaryPost"), CheckBox).Checked = False
+                                CType(Member(main, "cboSecondaryPosts"), ComboBox).SelectedItem = "P2" & mTag & ".$PP"
+                                CType(Member(main, "cboPrimaryPosts"), ComboBox).SelectedItem = "P1" & mTag & ".$PP"
+                            End Sub)
+        Assert.Empty(texts)
+        Assert.Equal(Enumerable.Repeat("P1" & mTag & ".$PP P2" & mTag & ".$PP", 2), Query("SELECT PostPrim, PostSec FROM PartRecord WHERE JobGUID = @g ORDER BY PartNum", job))
+    End Sub
+
+    <Fact>
     Public Sub AJobThatUsesThePrimaryDoesNotTakeThePreviousJobsPrimaryAsItsSecondary()
         MakeKnowledgeAndPosts()
         ' A has both boxes unticked and its own secondary; B (the job defaults) both ticked and nothing chosen.
