@@ -4,9 +4,9 @@ Partial Public Class frmMainExpert
     Inherits System.Windows.Forms.Form
 
     Private Sub Paste()
-        ' sNewJobName, sNewJobGUID and bNewFolder are declared once for the whole loop. An item
-        ' that does not assign them keeps the previous item's values, and the name, GUID and
-        ' reload fallbacks below see those values.
+        ' sNewJobName, sNewJobGUID and bNewFolder are declared once for the whole loop. They are
+        ' cleared at the start of each item, so the name, GUID and reload fallbacks below see
+        ' only that item's values.
         Dim sNewJobName As String
         Dim sNewJobGUID As String
         Dim i, z As Integer
@@ -23,6 +23,9 @@ Partial Public Class frmMainExpert
                 ' Each item has its own Try, so an error is reported for that item and the loop
                 ' goes on with the next one.
                 Try
+                    bNewFolder = False
+                    sNewJobName = Nothing
+                    sNewJobGUID = Nothing
                     .RowFilter = "JobGUID = '" & lvItems(iCnt).SubItems(3).Text & "'"
                     If .Count > 0 Then
                         If bCut Then
@@ -110,6 +113,7 @@ Partial Public Class frmMainExpert
                                             Case Else
                                                 MessageBox.Show("CopyOf_" & .Item(0)("JobName") & " exceeds 50 characters which is the maximum length of a job name.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         End Select
+                                        Exit Try
                                     Else
                                         sNewJobName = "CopyOf_" & .Item(0)("JobName")
                                     End If

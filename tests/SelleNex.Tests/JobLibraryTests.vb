@@ -48,6 +48,21 @@ Public Class JobLibraryTests
     End Sub
 
     <Fact>
+    Public Sub CopyingAJobWhoseCopyNameIsTooLongIntoItsOwnFolderMakesNoCopy()
+        Dim top As String = AddFolder("Long" & mTag, "")
+        Dim name As String = ("L" & mTag).PadRight(44, "x"c)
+        AddJob(name, top, 1, "PL1.dwg")
+        Dim texts = RunMain(Sub(main)
+                                Choose(main, "Long" & mTag, "cmnu_Open")
+                                Choose(main, name, "cmnu_Copy")
+                                Choose(main, name, "cmnu_Paste")
+                            End Sub)
+        mJobs.AddRange(Query("SELECT JobGUID FROM JobRecord WHERE FolderGUID = @g AND JobGUID <> @h", top, mJobs(0)))
+        Assert.Equal({"CopyOf_" & name & " exceeds 50 characters which is the maximum length of a job name."}, texts)
+        Assert.Equal({name}, Query("SELECT JobName FROM JobRecord WHERE FolderGUID = @g", top))
+    End Sub
+
+    <Fact>
     Public Sub DeletingAFolderDeletesItsSubfoldersAndJobs()
         Dim top As String = AddFolder("Del" & mTag, "")
         Dim inner As String = AddFolder("Sub" & mTag, top)
