@@ -699,7 +699,7 @@ Partial Public Class frmMainExpert
                     modStartUp.Data.dvJobRecords(0)("AssemblyLabelsInheritSetting") = 1 'Bottom Up Default
                     ' The option checked here and the value written just above are set
                     ' independently; change both together if the default ever moves.
-                    optTopDownLabels.Checked = True
+                    optBottomUp.Checked = True
             End Select
 
             'UPGRADE_WARNING: Couldn't resolve default property of object Utilities.CheckNull(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'

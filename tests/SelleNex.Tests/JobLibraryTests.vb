@@ -31,6 +31,25 @@ Public Class JobLibraryTests
     End Sub
 
     <Fact>
+    Public Sub AJobWithAnUnknownAssemblyLabelsSettingShowsAndKeepsBottomUp()
+        Dim top As String = AddFolder("Asm" & mTag, "")
+        AddJob("A" & mTag, top, 1)
+        Dim job As String = AddJob("B" & mTag, top, 1)
+        Exec("UPDATE JobRecord SET AssemblyLabelsInheritSetting = 2 WHERE JobGUID = @g", job)
+        Dim shown As String = ""
+        Dim texts = RunMain(Sub(main)
+                                Choose(main, "Asm" & mTag, "cmnu_Open")
+                                SelectItem(main, "A" & mTag)
+                                SelectItem(main, "B" & mTag)
+                                shown = CType(Member(main, "optTopDownLabels"), RadioButton).Checked & " " & CType(Member(main, "optBottomUp"), RadioButton).Checked
+                                SelectItem(main, "..")
+                            End Sub)
+        Assert.Empty(texts)
+        Assert.Equal("False True", shown)
+        Assert.Equal({"1"}, Query("SELECT AssemblyLabelsInheritSetting FROM JobRecord WHERE JobGUID = @g", job))
+    End Sub
+
+    <Fact>
     Public Sub CutAndPasteMovesAJobIntoAFolder()
         Dim top As String = AddFolder("Cut" & mTag, "")
         Dim target As String = AddFolder("Into" & mTag, top)
