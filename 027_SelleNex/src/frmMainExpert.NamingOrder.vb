@@ -146,12 +146,12 @@ Partial Public Class frmMainExpert
                 For intCount = 0 To .Count - 1
                     ' The sample uses fixed example values and the label text boxes, while each
                     ' part row is named from its own name, number, material code, dimensions,
-                    ' quantity and LabelInfo1 to LabelInfo4. A DBNull in those columns raises an
-                    ' error and stops the loop partway.
+                    ' quantity and LabelInfo1 to LabelInfo4. A DBNull in those columns is taken
+                    ' as an empty value.
                     .Item(intCount)("PassedPartName") = Utilities.GenPartName( _
-                                                                       Utilities.StripExt(Utilities.GetPartNameFromPath(.Item(intCount)("PartName"))), _
-                                                                       .Item(intCount)("PartNum"), _
-                                                                       Data.ReturnMaterialCode(.Item(intCount)("PartMaterial")), _
+                                                                       Utilities.StripExt(Utilities.GetPartNameFromPath(.Item(intCount)("PartName").ToString)), _
+                                                                       .Item(intCount)("PartNum").ToString, _
+                                                                       Data.ReturnMaterialCode(.Item(intCount)("PartMaterial").ToString), _
                                                                        .Item(intCount)("XDim").ToString, _
                                                                        .Item(intCount)("YDim").ToString, _
                                                                        .Item(intCount)("ZDim").ToString, _
@@ -184,10 +184,11 @@ Partial Public Class frmMainExpert
         ' Leaves before the handler so a normal run does not fall into it.
         Exit Sub
 
-' Any run-time error ends GenName here with no message, and part rows already updated in the loop
+' Any run-time error ends GenName here and shows the error text, and part rows already updated in the loop
 ' keep their new names.
 ErrHandler:
         Dim errnum As Integer = Err.Number
+        MessageBox.Show(Err.Description)
     End Sub
 
     ''' <summary>

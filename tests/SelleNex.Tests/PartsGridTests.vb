@@ -139,6 +139,15 @@ Public Class PartsGridTests
     End Sub
 
     <Fact>
+    Public Sub OpeningAJobNamesEveryPartEvenOneWithoutAMaterial()
+        Dim job As String = AddJob("A" & mTag, "N1.dwg", "N2.dwg")
+        Exec("UPDATE PartRecord SET PartMaterial = NULL WHERE JobGUID = @g AND PartNum = 1", job)
+        Dim texts = RunMain(Sub(main) SelectItem(main, "A" & mTag))
+        Assert.Empty(texts)
+        Assert.Equal({"N1", "N2"}, Query("SELECT PassedPartName FROM PartRecord WHERE JobGUID = @g ORDER BY PartNum", job))
+    End Sub
+
+    <Fact>
     Public Sub AJobThatUsesThePrimaryDoesNotTakeThePreviousJobsPrimaryAsItsSecondary()
         MakeKnowledgeAndPosts()
         ' A has both boxes unticked and its own secondary; B (the job defaults) both ticked and nothing chosen.
