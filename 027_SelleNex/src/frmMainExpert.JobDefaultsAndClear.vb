@@ -11,38 +11,46 @@ Partial Public Class frmMainExpert
 
     ''' <summary>
     ''' Each S5 output option stores a numeric code in CNCNameSpace5 (2 material, 4 label 1, 5 label
-    ''' 2, 6 none) and then calls GenCNCName. There is no row-count check here, so row 0 of
-    ''' dvJobRecords must already exist.
+    ''' 2, 6 none) and then calls GenCNCName. The write runs only when the option is checked and
+    ''' row 0 of dvJobRecords exists.
     ''' </summary>
     Private Sub optS5Label1Out_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optS5Label1Out.CheckedChanged
 
-        Data.dvJobRecords.Item(0)("CNCNameSpace5") = 4
+        If optS5Label1Out.Checked AndAlso Data.dvJobRecords.Count > 0 Then
+            Data.dvJobRecords.Item(0)("CNCNameSpace5") = 4
 
-        Call GenCNCName()
+            Call GenCNCName()
+        End If
 
     End Sub
 
     Private Sub optS5Label2Out_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optS5Label2Out.CheckedChanged
 
-        Data.dvJobRecords.Item(0)("CNCNameSpace5") = 5
+        If optS5Label2Out.Checked AndAlso Data.dvJobRecords.Count > 0 Then
+            Data.dvJobRecords.Item(0)("CNCNameSpace5") = 5
 
-        Call GenCNCName()
+            Call GenCNCName()
+        End If
 
     End Sub
 
     Private Sub optS5MaterialOut_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optS5MaterialOut.CheckedChanged
 
-        Data.dvJobRecords.Item(0)("CNCNameSpace5") = 2
+        If optS5MaterialOut.Checked AndAlso Data.dvJobRecords.Count > 0 Then
+            Data.dvJobRecords.Item(0)("CNCNameSpace5") = 2
 
-        Call GenCNCName()
+            Call GenCNCName()
+        End If
 
     End Sub
 
     Private Sub optS5NoneOut_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optS5NoneOut.CheckedChanged
 
-        Data.dvJobRecords.Item(0)("CNCNameSpace5") = 6
+        If optS5NoneOut.Checked AndAlso Data.dvJobRecords.Count > 0 Then
+            Data.dvJobRecords.Item(0)("CNCNameSpace5") = 6
 
-        Call GenCNCName()
+            Call GenCNCName()
+        End If
 
     End Sub
 
@@ -389,6 +397,7 @@ Partial Public Class frmMainExpert
         optSheetOrginLL.Checked = False
         optAdvNestOff.Checked = False
         optAdvNestCommon.Checked = False
+        optAdvNestBridge.Checked = False
         ' Setting Checked in code does not raise Click, so the optAdvNest Click handlers do not
         ' run during clearing. The bridge controls are therefore disabled explicitly here.
         Call DisableBridgeControls()
