@@ -85,9 +85,9 @@ Partial Public Class frmMainExpert
         x.WriteLine(tmpstr)
         ' Example: ptF(3) = (1.5, 0.25) writes a Left of 1.5in and a Top of 0.25in, measured from
         ' the corner of the list. Every label therefore repeats the same layout.
-        tmpstr = "                         <Left>" & ptF(3).X & "in</Left>"
+        tmpstr = "                         <Left>" & ptF(3).X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Left>"
         x.WriteLine(tmpstr)
-        tmpstr = "                         <Top>" & ptF(3).Y & "in</Top>"
+        tmpstr = "                         <Top>" & ptF(3).Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Top>"
         x.WriteLine(tmpstr)
         tmpstr = "                         <rd:DefaultName>LabelField3</rd:DefaultName>"
         x.WriteLine(tmpstr)
@@ -121,9 +121,9 @@ Partial Public Class frmMainExpert
         x.WriteLine(tmpstr)
         tmpstr = "                     <Textbox Name='LabelField2'>"
         x.WriteLine(tmpstr)
-        tmpstr = "                         <Left>" & ptF(2).X & "in</Left>"
+        tmpstr = "                         <Left>" & ptF(2).X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Left>"
         x.WriteLine(tmpstr)
-        tmpstr = "                         <Top>" & ptF(2).Y & "in</Top>"
+        tmpstr = "                         <Top>" & ptF(2).Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Top>"
         x.WriteLine(tmpstr)
         tmpstr = "                         <rd:DefaultName>LabelField2</rd:DefaultName>"
         x.WriteLine(tmpstr)
@@ -153,9 +153,9 @@ Partial Public Class frmMainExpert
         x.WriteLine(tmpstr)
         tmpstr = "                     <Textbox Name='LabelField1'>"
         x.WriteLine(tmpstr)
-        tmpstr = "                         <Left>" & ptF(1).X & "in</Left>"
+        tmpstr = "                         <Left>" & ptF(1).X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Left>"
         x.WriteLine(tmpstr)
-        tmpstr = "                         <Top>" & ptF(1).Y & "in</Top>"
+        tmpstr = "                         <Top>" & ptF(1).Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Top>"
         x.WriteLine(tmpstr)
         tmpstr = "                         <rd:DefaultName>LabelField1</rd:DefaultName>"
         x.WriteLine(tmpstr)
@@ -169,7 +169,7 @@ Partial Public Class frmMainExpert
         x.WriteLine(tmpstr)
         ' Only LabelField1 copies its font and color from lblNestId. LabelField2 and LabelField3
         ' keep the report defaults.
-        tmpstr = "                             <FontFamily>" & Me.lblNestId.Font.FontFamily.ToString & "</FontFamily>"
+        tmpstr = "                             <FontFamily>" & Me.lblNestId.Font.FontFamily.Name & "</FontFamily>"
         x.WriteLine(tmpstr)
         If Me.lblNestId.Font.Bold = True Then
             ' 700 is the bold weight in a report definition. When the label is not bold, no weight
@@ -177,17 +177,17 @@ Partial Public Class frmMainExpert
             tmpstr = "                             <FontWeight>700</FontWeight>"
             x.WriteLine(tmpstr)
         End If
-        tmpstr = "                             <FontSize>" & Me.lblNestId.Font.Size & "pt</FontSize>"
+        tmpstr = "                             <FontSize>" & Me.lblNestId.Font.Size.ToString(System.Globalization.CultureInfo.InvariantCulture) & "pt</FontSize>"
         x.WriteLine(tmpstr)
-        ' Enum names have no spaces, so the split leaves the whole color name in strColor(0). A
-        ' color that is not a named known color becomes 0, and "0" is what gets written.
+        ' Enum names have no spaces, so the split leaves the whole color name in strColor(0). Any
+        ' color other than ControlText is written as its #RRGGBB value.
         Dim strColor As String() = Me.lblNestId.ForeColor.ToKnownColor.ToString().Split(" "c)
         ' ControlText is a Windows system color name, not one the report accepts, so the usual
         ' default text color is written as Black.
         If strColor(0) = "ControlText" Then
             tmpstr = "                             <Color>Black</Color>"
         Else
-            tmpstr = "                             <Color>" & strColor(0) & "</Color>"
+            tmpstr = "                             <Color>#" & Me.lblNestId.ForeColor.R.ToString("X2") & Me.lblNestId.ForeColor.G.ToString("X2") & Me.lblNestId.ForeColor.B.ToString("X2") & "</Color>"
         End If
         x.WriteLine(tmpstr)
         tmpstr = "                             <PaddingRight>2pt</PaddingRight>"
@@ -212,9 +212,9 @@ Partial Public Class frmMainExpert
         x.WriteLine(tmpstr)
         ' ptF(0) sets the size of one label. The same width is written again as the report width
         ' near the end.
-        tmpstr = "                 <Width>" & ptF(0).X & "in</Width>"
+        tmpstr = "                 <Width>" & ptF(0).X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Width>"
         x.WriteLine(tmpstr)
-        tmpstr = "                 <Height>" & ptF(0).Y & "in</Height>"
+        tmpstr = "                 <Height>" & ptF(0).Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Height>"
         x.WriteLine(tmpstr)
         tmpstr = "             </List>"
         x.WriteLine(tmpstr)
@@ -517,7 +517,7 @@ Partial Public Class frmMainExpert
         ' This matches the list width, so the body is exactly one label wide. With N columns, N of
         ' these sit across the page inside the 1in side margins. Example: 3 columns of 2.5in
         ' labels need 7.5in of width before the margins.
-        tmpstr = "<Width>" & ptF(0).X & "in</Width>"
+        tmpstr = "<Width>" & ptF(0).X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Width>"
         x.WriteLine(tmpstr)
         tmpstr = "  <InteractiveHeight>11in</InteractiveHeight>"
         x.WriteLine(tmpstr)
