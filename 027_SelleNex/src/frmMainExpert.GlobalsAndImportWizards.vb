@@ -307,7 +307,7 @@ Partial Public Class frmMainExpert
                     sFirstChar = .Item(i)("DynVarName").ToString.Substring(0, 1)
                     If IsNumeric(sFirstChar) Or sFirstChar = "." Then
                     Else
-                        If i = 0 Then
+                        If sVarList = "" Then
                             sVarList &= .Item(i)("DynVarName").ToString.Trim & "=" & .Item(i)("VarValue").ToString.Trim
                         Else
                             sVarList &= "," & .Item(i)("DynVarName").ToString.Trim & "=" & .Item(i)("VarValue").ToString.Trim
