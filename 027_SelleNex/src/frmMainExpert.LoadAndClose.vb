@@ -290,7 +290,7 @@ Partial Public Class frmMainExpert
 
             If My.Application.CommandLineArgs Is Nothing = False AndAlso My.Application.CommandLineArgs.Count > 0 Then
 
-                If My.Application.CommandLineArgs(0) = "bounce" Then
+                If My.Application.CommandLineArgs(0) = "bounce" AndAlso My.Application.CommandLineArgs.Count > 1 Then
                     ' The second argument is in seconds, e.g. "bounce 5" gives a 5000 ms interval.
                     Timer1.Interval = CInt(My.Application.CommandLineArgs(1)) * 1000
                     Timer1.Start()
@@ -341,7 +341,7 @@ Partial Public Class frmMainExpert
         If My.Application.SentLoc.DetermineLockLocation = NetLockSys.DefineApp.ConcurrentAll Then
             My.Application.NetworkLock.ReleaseLock()
         End If
-        ' Any failure here silently skips the remaining saves, the toolbar order and CloseConn.
+        ' Any failure here is reported and skips the remaining saves, the toolbar order and CloseConn.
         Try
             Data.SaveFolderStructure()
             SaveJobAndRelatedInfo(False) 'false if closing the form
@@ -377,7 +377,7 @@ Partial Public Class frmMainExpert
 
 
         Catch ex As Exception
-
+            ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
         Cursor.Current = Cursors.Default
     End Sub
