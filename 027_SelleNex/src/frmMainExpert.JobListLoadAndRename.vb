@@ -206,7 +206,7 @@ Partial Public Class frmMainExpert
                         Call Data.SaveJobRecords()
                         Data.dvJobRecords.RowFilter = "JobGUID = '" & objSelectedItem.SubItems.Item(3).Text & "'"
 
-                        If intSearchSpace > 0 Then
+                        If intSearchSpace >= 0 Then
                             Select Case Data.Defaults.LanguageId
                                 Case 1
                                     MessageBox.Show("Spaces are not allowed in job and folder names.  The spaces have been removed.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
