@@ -145,7 +145,7 @@ Partial Public Class frmMainExpert
                     End If
 
                     'Add a part to the list and part record
-                    Data.dvMaterials.RowFilter = "MatDesc = '" & Data.dvJobRecords(0)("DefaultMaterial") & "'"
+                    Data.dvMaterials.RowFilter = "MatDesc = '" & Replace(Data.dvJobRecords(0)("DefaultMaterial") & "", "'", "''") & "'"
                     ' The job's default material is used when it matches a material. Otherwise the
                     ' filter is cleared and the first material in the full list is taken. Both
                     ' branches clear the filter before going on, so later readers of dvMaterials

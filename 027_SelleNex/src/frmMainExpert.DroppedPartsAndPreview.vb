@@ -47,7 +47,7 @@ Partial Public Class frmMainExpert
 
         ' Try the job's default material first. If it is missing, fall back to the first material
         ' of any kind.
-        Data.dvMaterials.RowFilter = "MatDesc = '" & Data.dvJobRecords(0).Item("DefaultMaterial") & "'"
+        Data.dvMaterials.RowFilter = "MatDesc = '" & Replace(Data.dvJobRecords(0).Item("DefaultMaterial") & "", "'", "''") & "'"
 
         If Data.dvMaterials.Count > 0 Then
             strPartMat = Data.dvMaterials(0).Item("MatDesc")
@@ -178,7 +178,7 @@ Partial Public Class frmMainExpert
             ElseIf dgParts.RowCount > 1 Then
                 ' With several rows, the preview is redrawn only for a non-blank drawing path on a
                 ' row other than the last one handled.
-                If Not IsDBNull(Me.dgParts.CurrentRow.Cells("FullPartName").Value) And Trim(Me.dgParts.CurrentRow.Cells("FullPartName").Value) <> "" And intLastRowIndex <> Me.dgParts.CurrentRow.Index Then
+                If Not IsDBNull(Me.dgParts.CurrentRow.Cells("FullPartName").Value) AndAlso Trim(Me.dgParts.CurrentRow.Cells("FullPartName").Value) <> "" AndAlso intLastRowIndex <> Me.dgParts.CurrentRow.Index Then
                     PreviewDrawing(Trim(Me.dgParts.CurrentRow.Cells("FullPartName").Value), dgParts.CurrentRow.Cells("PartGUID").Value)
                 End If
             Else
