@@ -4,6 +4,7 @@ Public Class frmMainMessage
     Public Sub ShowMe(ByVal Message As String)
         ' Cleared so only the given message shows.
         lblFewMinutes.Text = ""
+        btnSelectCorrectPost.Visible = False
         lblMessage.Text = Message
         Me.ShowDialog()
 
@@ -17,6 +18,7 @@ Public Class frmMainMessage
         lblFewMinutes.Text = ""
         lblMessage.Text = Message
         btnSelectCorrectPost.Visible = ShowButton
+        bCorrectPost = False
         Me.ShowDialog()
         Return bCorrectPost
 
