@@ -615,7 +615,8 @@ Public Class frmMaterials
                         ' Grid row rowsCount is taken to be view row rowsCount, which holds only
                         ' with the sort from LoadDgMaterials and an empty filter. The bound check
                         ' skips view rows the grid does not have.
-                        If rowsCount < dgMaterials.RowCount Then
+                        ' A row that has already matched twice keeps its yellow.
+                        If rowsCount < dgMaterials.RowCount AndAlso currentRow < 2 Then
                             dgMaterials.Rows(rowsCount).DefaultCellStyle.BackColor = Color.White
                         End If
 
@@ -659,6 +660,7 @@ Public Class frmMaterials
 
         With Data.dvMaterials
 
+            If IsDBNull(dgMaterials.Item("MaterialId", e.RowIndex).Value) Then Exit Sub
             .RowFilter = "MaterialId = " & dgMaterials.Item("MaterialId", e.RowIndex).Value
             If .Count > 0 Then
                 ' BeginEdit and EndEdit commit the single column change as one edit of the row.
@@ -743,7 +745,7 @@ Public Class frmMaterials
 
             If IsNumeric(e.FormattedValue) Then
 
-                If CInt(e.FormattedValue) < 0 Then
+                If CDbl(e.FormattedValue) < 0 Then
 
                     Select Case Data.Defaults.LanguageId
                         Case English
@@ -764,7 +766,7 @@ Public Class frmMaterials
 
             If IsNumeric(e.FormattedValue) Then
 
-                If CInt(e.FormattedValue) < 0 Then
+                If CDbl(e.FormattedValue) < 0 Then
                     Select Case Data.Defaults.LanguageId
                         Case English
                             MessageBox.Show("Y-Dimension can not be less than 0.", "Router-SELTEVIA Automation", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -782,7 +784,7 @@ Public Class frmMaterials
 
             If IsNumeric(e.FormattedValue) Then
 
-                If CInt(e.FormattedValue) < 0 Then
+                If CDbl(e.FormattedValue) < 0 Then
                     Select Case Data.Defaults.LanguageId
                         Case English
                             MessageBox.Show("Thickness can not be less than 0.", "Router-SELTEVIA Automation", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -800,7 +802,7 @@ Public Class frmMaterials
         ElseIf dgMaterials.Columns(e.ColumnIndex).Name = "MinDropOff" Then
 
             If IsNumeric(e.FormattedValue) Then
-                If CInt(e.FormattedValue) < 0 Then
+                If CDbl(e.FormattedValue) < 0 Then
                     Select Case Data.Defaults.LanguageId
                         Case English
                             MessageBox.Show("Min Drop Off can not be less than 0.", "Router-SELTEVIA Automation", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -817,7 +819,7 @@ Public Class frmMaterials
         ElseIf dgMaterials.Columns(e.ColumnIndex).Name = "BridgeWidth" Then
 
             If IsNumeric(e.FormattedValue) Then
-                If CInt(e.FormattedValue) < 0 Then
+                If CDbl(e.FormattedValue) < 0 Then
                     Select Case Data.Defaults.LanguageId
                         Case English
                             MessageBox.Show("Bridge Width can not be less than 0.", "Router-SELTEVIA Automation", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -831,10 +833,10 @@ Public Class frmMaterials
                 End If
             End If
 
-        ElseIf dgMaterials.Columns(e.ColumnIndex).Name = "EdgeAllowance" Then
+        ElseIf dgMaterials.Columns(e.ColumnIndex).Name.EndsWith("EdgeAllowance") Then
 
             If IsNumeric(e.FormattedValue) Then
-                If CInt(e.FormattedValue) < 0 Then
+                If CDbl(e.FormattedValue) < 0 Then
                     Select Case Data.Defaults.LanguageId
                         Case English
                             MessageBox.Show("Edge Allowance can not be less than 0.", "Router-SELTEVIA Automation", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1223,19 +1225,19 @@ Public Class frmMaterials
         Select Case Data.Defaults.LanguageId
             Case English
                 If MessageBox.Show("Are you sure you want to delete the selected material(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-                    If dgMaterials.SelectedRows.Count = 0 Then dgMaterials.CurrentRow.Selected = True
+                    If dgMaterials.SelectedRows.Count = 0 AndAlso dgMaterials.CurrentRow IsNot Nothing Then dgMaterials.CurrentRow.Selected = True
                     DeleteMaterials(False)
                 End If
 
             Case Chinese
                 If MessageBox.Show("你肯定你想删除被选择的材料吗？", MSGBOX_CAPTION, MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-                    If dgMaterials.SelectedRows.Count = 0 Then dgMaterials.CurrentRow.Selected = True
+                    If dgMaterials.SelectedRows.Count = 0 AndAlso dgMaterials.CurrentRow IsNot Nothing Then dgMaterials.CurrentRow.Selected = True
                     DeleteMaterials(False)
                 End If
 
             Case Else
                 If MessageBox.Show("Are you sure you want to delete the selected material(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-                    If dgMaterials.SelectedRows.Count = 0 Then dgMaterials.CurrentRow.Selected = True
+                    If dgMaterials.SelectedRows.Count = 0 AndAlso dgMaterials.CurrentRow IsNot Nothing Then dgMaterials.CurrentRow.Selected = True
                     DeleteMaterials(False)
                 End If
 
@@ -1251,19 +1253,19 @@ Public Class frmMaterials
         Select Case Data.Defaults.LanguageId
             Case English
                 If MessageBox.Show("Are you sure you want to delete the selected material(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-                    If dgMaterials.SelectedRows.Count = 0 Then dgMaterials.CurrentRow.Selected = True
+                    If dgMaterials.SelectedRows.Count = 0 AndAlso dgMaterials.CurrentRow IsNot Nothing Then dgMaterials.CurrentRow.Selected = True
                     DeleteMaterials(False)
                 End If
 
             Case Chinese
                 If MessageBox.Show("你肯定你想删除被选择的材料吗？", MSGBOX_CAPTION, MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-                    If dgMaterials.SelectedRows.Count = 0 Then dgMaterials.CurrentRow.Selected = True
+                    If dgMaterials.SelectedRows.Count = 0 AndAlso dgMaterials.CurrentRow IsNot Nothing Then dgMaterials.CurrentRow.Selected = True
                     DeleteMaterials(False)
                 End If
 
             Case Else
                 If MessageBox.Show("Are you sure you want to delete the selected material(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-                    If dgMaterials.SelectedRows.Count = 0 Then dgMaterials.CurrentRow.Selected = True
+                    If dgMaterials.SelectedRows.Count = 0 AndAlso dgMaterials.CurrentRow IsNot Nothing Then dgMaterials.CurrentRow.Selected = True
                     DeleteMaterials(False)
                 End If
         End Select
@@ -1966,6 +1968,7 @@ Public Class frmMaterials
                 strExtractLocation = System.IO.Path.GetDirectoryName(.FileName)
                 zipFile.Extract(0, strExtractLocation, False)
                 zipFile.Extract(1, strExtractLocation, False)
+                zipFile.Close()
 
                 ' The files are found by the name of the .mtl chosen here, as the export names
                 ' them after the .mtl it creates. Importing oak.mtl opens oak.xml and oak.xsc in
@@ -1987,6 +1990,9 @@ Public Class frmMaterials
                 Using dataReader As System.Xml.XmlReader = System.Xml.XmlReader.Create(strXMLFileName, xmlSettings)
                     dt.ReadXml(dataReader)
                 End Using
+
+                My.Computer.FileSystem.DeleteFile(strXMLFileName)
+                My.Computer.FileSystem.DeleteFile(strXSCFileName)
 
                 For Each row In dt.Rows
 
@@ -2020,7 +2026,7 @@ Public Class frmMaterials
 
         frmImportSpreadsheet = New frmMaterialsImport
 
-        frmMaterialsImport.Show()
+        frmImportSpreadsheet.Show()
 
     End Sub
 End Class

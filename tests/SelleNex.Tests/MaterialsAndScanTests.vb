@@ -132,4 +132,32 @@ Public Class MaterialsAndScanTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ANegativeFractionIsRefusedInTheMaterialsGrid()
+        Dim tag As String = Guid.NewGuid.ToString("N").Substring(0, 6)
+        Scalar("INSERT INTO Materials (MatDesc, MatCode, XDim, Deleted, CutScrap, UseScrap, InventoryScrap) VALUES (@d, @c, '96', 0, 0, 0, 0)", "@d", "Grid " & tag, "@c", "G" & tag)
+        Dim kept As Object = Nothing
+        Try
+            Dim texts = InMainWindow(
+                Sub(mdi, main)
+                    CType(Member(mdi, "tsbMaterials"), ToolStripItem).PerformClick()
+                    Dim mat As Form = mdi.MdiChildren.First(Function(f) f.GetType().Name = "frmMaterials")
+                    Dim dg As DataGridView = CType(Member(mat, "dgMaterials"), DataGridView)
+                    Dim row As DataGridViewRow = dg.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("MatDesc").Value) = "Grid " & tag)
+                    ' The user types -0.4 as the X dimension and moves on to the next cell.
+                    dg.CurrentCell = row.Cells("XDim")
+                    dg.BeginEdit(True)
+                    dg.EditingControl.Text = "-0.4"
+                    dg.CurrentCell = row.Cells("YDim")
+                    kept = row.Cells("XDim").Value
+                    dg.CancelEdit()
+                    mat.Close()
+                End Sub)
+            Assert.Contains("X-Dimension can not be less than 0.", texts)
+            Assert.Equal(96.0, CDbl(kept))
+        Finally
+            Scalar("DELETE FROM Materials WHERE MatCode = @c", "@c", "G" & tag)
+        End Try
+    End Sub
+
 End Class
