@@ -34,7 +34,7 @@ Partial Public Class frmMaterialsProperties
 				Exit Sub
 			End If
 
-			If txtMatDesc.Text.IndexOf("\") > 0 Then
+			If txtMatDesc.Text.IndexOf("\") >= 0 Then
 				'For some reason, backslashes were showing up in the validation function.  Doing this doesn't allow them to.
 				txtMatDesc.Text = txtMatDesc.Text.Replace("\", "/")
 			End If
@@ -343,6 +343,7 @@ Partial Public Class frmMaterialsProperties
 
                         'all the scrap records for the material have been written to the sql table already
                         'this should never get hit, because of edit material workflow code changes. Probably
+                        Data.dvMaterials.RowFilter = "MaterialId = " & mlngMaterialId
                         Data.dvMaterials(0)("MatDesc") = txtMatDesc.Text
                         Data.dvMaterials(0)("MatCode") = txtMatCode.Text
 
