@@ -283,10 +283,10 @@ Partial Public Class frmMaterialsProperties
     Private Sub dgScraps_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles dgScraps.CellValidating
         With dgScraps
             If .Columns.Item(e.ColumnIndex).Name = "XDim" Then
-                ' CInt rounds, so fractions are judged by their rounded value. For example, -0.4
-                ' becomes 0 and passes as a dimension.
+                ' CDbl keeps fractions, so fractions are judged by their exact value. For example,
+                ' -0.4 stays below 0 and does not pass as a dimension.
                 If IsNumeric(e.FormattedValue) = True Then
-                    If CInt(e.FormattedValue) < 0 Then
+                    If CDbl(e.FormattedValue) < 0 Then
                         Select Case Data.Defaults.LanguageId
                             Case LanguageCode.English
                                 MessageBox.Show("X-Dimension can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
@@ -310,7 +310,7 @@ Partial Public Class frmMaterialsProperties
                 End If
             ElseIf .Columns.Item(e.ColumnIndex).Name = "YDim" Then
                 If IsNumeric(e.FormattedValue) = True Then
-                    If CInt(e.FormattedValue) < 0 Then
+                    If CDbl(e.FormattedValue) < 0 Then
                         Select Case Data.Defaults.LanguageId
                             Case LanguageCode.English
                                 MessageBox.Show("Y-Dimension can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
@@ -475,9 +475,9 @@ Partial Public Class frmMaterialsProperties
                         ' no longer refers to it.
                         intScrapId = .Item("ScrapId", .SelectedRows(i).Index).Value
                         If bFromKeyDown = False Then .Rows.RemoveAt(.SelectedRows(i).Index)
-                        ' This filters by ScrapId alone. Temporary negative ids are unique only
-                        ' among the ids in the view when they were assigned.
-                        Data.dvScraps.RowFilter = "ScrapId = " & intScrapId
+                        ' This filters by ScrapId and MaterialId. Temporary negative ids are unique
+                        ' only among the ids in the view when they were assigned.
+                        Data.dvScraps.RowFilter = "ScrapId = " & intScrapId & " AND MaterialId = " & mlngMaterialId
                         If Data.dvScraps.Count > 0 Then
                             Data.dvScraps.Item(0).Delete()
                         End If
