@@ -273,7 +273,7 @@ Partial Public Class frmMaterialsProperties
             If Strings.Left(cntrl.Controls(i).Name, 3) = "lbl" Or Strings.Left(cntrl.Controls(i).Name, 3) = "btn" Or _
                 Strings.Left(cntrl.Controls(i).Name, 3) = "mnu" Or Strings.Left(cntrl.Controls(i).Name, 4) = "cmnu" Or _
                 Strings.Left(cntrl.Controls(i).Name, 3) = "opt" Or Strings.Left(cntrl.Controls(i).Name, 3) = "chk" Or _
-                Strings.Left(cntrl.Controls(i).Name, 2) = "gb" Or Strings.Left(cntrl.Name, 2) = "tp" Or _
+                Strings.Left(cntrl.Controls(i).Name, 2) = "gb" Or Strings.Left(cntrl.Controls(i).Name, 2) = "tp" Or _
                 Strings.Left(cntrl.Controls(i).Name, 3) = "tsb" Then
                 cntrl.Controls(i).Text = GetText(cntrl.Controls(i).Name, cntrl.Controls(i).Text, Data.Defaults.LanguageId)
             End If
@@ -387,7 +387,7 @@ Partial Public Class frmMaterialsProperties
                         dgScraps.Rows(dgScraps.Rows.Count - 1).Cells("Priority").Value = CInt(dvScrap.Item(i).Item("Priority"))
 
                         If mode = RecordMode.Copy Then
-                            dgScraps.Rows(dgScraps.Rows.Count - 1).Cells("ScrapId").Value = i - 1
+                            dgScraps.Rows(dgScraps.Rows.Count - 1).Cells("ScrapId").Value = -(i + 1)
                         Else
                             dgScraps.Rows(dgScraps.Rows.Count - 1).Cells("ScrapId").Value = CInt(dvScrap.Item(i).Item("ScrapId"))
                         End If
@@ -399,7 +399,7 @@ Partial Public Class frmMaterialsProperties
                         dgvAlternateStock.Rows(dgvAlternateStock.Rows.Count - 1).Cells("Priority").Value = CInt(dvScrap.Item(i).Item("Priority"))
                         dgvAlternateStock.Rows(dgvAlternateStock.Rows.Count - 1).Cells("Cost").Value = dvScrap.Item(i).Item("Cost")
                         If mode = RecordMode.Copy Then
-                            dgvAlternateStock.Rows(dgvAlternateStock.Rows.Count - 1).Cells("ScrapId").Value = i - 1
+                            dgvAlternateStock.Rows(dgvAlternateStock.Rows.Count - 1).Cells("ScrapId").Value = -(i + 1)
                         Else
                             dgvAlternateStock.Rows(dgvAlternateStock.Rows.Count - 1).Cells("ScrapId").Value = CInt(dvScrap.Item(i).Item("ScrapId"))
                         End If
@@ -499,7 +499,7 @@ Partial Public Class frmMaterialsProperties
                         dgvAlternateStock.Rows.RemoveAt(dgvAlternateStock.SelectedRows(idx).Index)
                     End If
 
-                    Data.dvScraps.RowFilter = "ScrapId = " & lngScrapId
+                    Data.dvScraps.RowFilter = "ScrapId = " & lngScrapId & " AND MaterialId = " & mlngMaterialId
                     If Data.dvScraps.Count > 0 Then
                         Data.dvScraps.Item(0).Delete()
                     End If
