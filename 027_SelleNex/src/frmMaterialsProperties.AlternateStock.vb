@@ -97,7 +97,7 @@ Partial Public Class frmMaterialsProperties
             If .Columns(e.ColumnIndex).Name = "XDim" Then
                 If IsNumeric(e.FormattedValue) Then
                     ' Zero is allowed for the dimensions. Only negative values are rejected.
-                    If CInt(e.FormattedValue) < 0 Then
+                    If CDbl(e.FormattedValue) < 0 Then
                         ' LanguageId 2 shows the Chinese text. Any other value, including 1, shows
                         ' the English text.
                         Select Case Data.Defaults.LanguageId
@@ -123,7 +123,7 @@ Partial Public Class frmMaterialsProperties
                 End If
             ElseIf .Columns(e.ColumnIndex).Name = "YDim" Then
                 If IsNumeric(e.FormattedValue) Then
-                    If CInt(e.FormattedValue) < 0 Then
+                    If CDbl(e.FormattedValue) < 0 Then
                         Select Case Data.Defaults.LanguageId
                             Case LanguageCode.English
                                 System.Windows.Forms.MessageBox.Show("Y-Dimension can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
