@@ -246,7 +246,7 @@ Partial Public Class frmPartProperties
                 End If
 
                 If arFields(12).same Then
-                    chkRotatePart.Checked = arFields(12).value
+                    chkRotatePart.Checked = IIf(arFields(12).value.ToString = "", False, arFields(12).value)
                 Else
                     chkRotatePart.CheckState = CheckState.Indeterminate
                 End If
@@ -254,7 +254,7 @@ Partial Public Class frmPartProperties
                 If arFields(13).same Then
                     ' An angle of -1 is not shown as text. It turns on both mirror and rotate, and
                     ' txtRotateAngle keeps whatever it held before.
-                    If arFields(13).value = -1 Then
+                    If arFields(13).value.ToString <> "" AndAlso arFields(13).value = -1 Then
                         chkMirror.Checked = True
                         chkRotatePart.Checked = True
                     Else
