@@ -104,8 +104,8 @@ Partial Public Class frmPartProperties
                 txtRotateAngle.Text = Utilities.CheckNull(dv(0)("RotateAngle"), rcMiscFunctions.clsUtility.nVarType.nvString)
                 ' A rotate angle of -1 turns on both mirror and rotate. The Mirror column is
                 ' applied later in this method and replaces the mirror state set here. Text that
-                ' is not numeric makes this comparison throw, and loading stops at the Catch.
-                If txtRotateAngle.Text = -1 Then
+                ' is not numeric is skipped by this comparison.
+                If IsNumeric(txtRotateAngle.Text) AndAlso txtRotateAngle.Text = -1 Then
                     chkMirror.Checked = True
                     chkRotatePart.Checked = True
                 End If

@@ -72,4 +72,38 @@ Public Class PartPropertiesTests
             Exec("DELETE FROM Materials WHERE MatCode = @g", matCode)
         End Try
     End Sub
+
+    ' A part saved without rotate settings (RotatePart and RotateAngle NULL) still opens with all its fields.
+    <Theory>
+    <InlineData(1)>
+    <InlineData(2)>
+    Public Sub PartsWithoutRotateSettingsOpenWithTheirLabels(ByVal nParts As Integer)
+        Dim jobGUID As String = Guid.NewGuid.ToString
+        Exec("INSERT INTO JobRecord (JobGUID, FolderGUID, JobName, DateCreated, DateUpdated, DefaultQty, PrimaryDrawing, SecondaryDrawing, DOITFile, PrimaryPost, SecondaryPost, UsePrimaryKnowDrawing, UsePrimaryPost) VALUES (@g, '', 'Shelves', GETDATE(), GETDATE(), 1, 'Front.dwg', 'Back.dwg', 'Cab.doit', 'Mill3.pst', 'Mill5.pst', 0, 0)", jobGUID)
+        For n As Integer = 1 To nParts
+            Exec("INSERT INTO PartRecord (PartGUID, JobGUID, PartName, MaterialID, XDim, YDim, ZDim, Qty, Description, IgnorePanel, Backside, ManualOrgin, ShapeDone, PartType, DOITFilePrimary, DOITFileSEcondary, KnowDrawPrim, KnowDrawSec, PostPrim, PostSec, RotatePart, RotateAngle, PartNum, StartPointLong, InheritLabelData, InheritPrimDOIT, InheritPrimKnow, InheritPrimPost, InheritSecDOIT, InheritSecKnow, InheritSecPost, NestPartRotation, FillerQty, Mirror, MirrorType, LabelInfo1, LabelInfo5) " &
+                 "VALUES (@g, @h, 'C:\Work\Shelf.dwg', 0, '', '', '', '1', '', 0, '0', '', 0, 'DWG', 'Cab.doit', 'Cab.doit', 'Front.dwg', 'Back.dwg', 'Mill3.pst', 'Mill3.pst', " & If(nParts > 1, "NULL", "0") & ", NULL, @i, 0, 0, 1, 1, 1, 1, 1, 1, 'Same as Material', 0, 0, '0', 'Top', 'Oak')", Guid.NewGuid.ToString, jobGUID, CStr(n))
+        Next
+        Dim loaded As String = ""
+        Try
+            Dim texts = RunMain(Sub(m)
+                                    Dim main As SelleNex.frmMainExpert = CType(m, SelleNex.frmMainExpert)
+                                    main.ShowMe(jobGUID, False)
+                                    main.LoadDgParts()
+                                    For Each r As DataGridViewRow In CType(Member(main, "dgParts"), DataGridView).Rows
+                                        r.Selected = True
+                                    Next
+                                    AnswerDialog("frmPartProperties", Sub(f)
+                                                                          loaded = f.Controls.Find("txtGenLabel1", True)(0).Text & "|" & f.Controls.Find("txtGenLabel5", True)(0).Text
+                                                                          CType(f.Controls.Find("btnCancel", True)(0), Button).PerformClick()
+                                                                      End Sub)
+                                    CType(Member(main, "tsbEditPart"), ToolStripButton).PerformClick()
+                                End Sub)
+            ' (Leaving the blank angle box may still ask for a number; no load error is shown.)
+            Assert.DoesNotContain(texts, Function(t) t.Contains("Exception"))
+            Assert.Equal("Top|Oak", loaded)
+        Finally
+            DeleteJobs({jobGUID})
+        End Try
+    End Sub
 End Class
