@@ -201,11 +201,11 @@ Partial Public Class frmPartProperties
                     ' and map to codes 1, 2 and 3. So nest is 1 here instead of 0, and the
                     ' backside option is 3 instead of 1. optBoth and optIrregularStock are
                     ' disabled in this mode.
-                    If chkManualOriginPart.Checked = True Then
+                    If CStr(Data.dvPartRecords(0)("ManualOrgin") & "") = "MANUAL ORIGIN" Then
                         If optNestPart.Checked Then Data.dvPartRecords(0)("BackSide") = "1"
                         If optCodeAsSinglePart.Checked Then Data.dvPartRecords(0)("BackSide") = "2"
                         If optHasBacksideMacro.Checked Then Data.dvPartRecords(0)("BackSide") = "3"
-                    ElseIf chkManualOriginPart.Checked = False Then
+                    Else
                         If optNestPart.Checked Then Data.dvPartRecords(0)("BackSide") = "0"
                         If optCodeAsSinglePart.Checked Then Data.dvPartRecords(0)("BackSide") = "2"
                         If optHasBacksideMacro.Checked Then Data.dvPartRecords(0)("BackSide") = "1"
@@ -356,6 +356,7 @@ Partial Public Class frmPartProperties
         ' lngVal −1 and text 4; the up arrow gives Value 4 and text 6. Resetting Value re-raises
         ' this event with text equal to Value, so lngVal is 0 and it settles. Setting the text
         ' also runs txtQty_TextChanged, which clamps below −1.
+        If Not IsNumeric(txtQty.Text) Then Exit Sub
         If vsbQty.Value >= -2 Then
             Dim lngVal As Integer = CDbl(txtQty.Text) - vsbQty.Value
             txtQty.Text = CDbl(txtQty.Text) + lngVal
@@ -370,6 +371,7 @@ Partial Public Class frmPartProperties
     Private Sub vsbFillerQty_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles vsbFillerQty.ValueChanged
         ' Same inversion for filler quantity. Any Value below −1 resets both the text and the
         ' scrollbar to 0.
+        If Not IsNumeric(txtFillerQty.Text) Then Exit Sub
         If vsbFillerQty.Value >= -1 Then
             Dim lngVal As Integer = CDbl(txtFillerQty.Text) - vsbFillerQty.Value
             txtFillerQty.Text = CDbl(txtFillerQty.Text) + lngVal
