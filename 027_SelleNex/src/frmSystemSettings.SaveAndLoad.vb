@@ -227,6 +227,16 @@ Partial Public Class frmSystemSettings
         Data.SaveOutsideLayer()
         Data.SaveLabelCaptions()
 
+        ' Tag holds the selected folder's GUID, matching the node keys built in
+        ' LoadFolderStructure.
+        SaveSetting("SelleNex", "ImportWizard", "AssemblyFolder", txtFolder.Text)
+        ' With no folder chosen Tag is Nothing, which SaveSetting refuses.
+        SaveSetting("SelleNex", "ImportWizard", "FolderGUID", If(txtFolder.Tag, ""))
+        ' Load finds the folder again through My.Settings.
+        My.Settings.AssemblyImportfolder = txtFolder.Text
+        My.Settings.AssemblyImportfolderGUID = If(txtFolder.Tag, "")
+        My.Settings.Save()
+
         ' Comparing against the version still in Data.Defaults detects a change. The prompt uses
         ' the LanguageId set above, so it appears in the newly chosen language.
         If iCurAcadVersion <> Data.Defaults.AcadVersion Then
@@ -272,21 +282,11 @@ Partial Public Class frmSystemSettings
 
             End Try
 
-            ' End stops the process at once. The import-folder settings below are not saved and
-            ' the cursor is not reset on this path.
+            ' End stops the process at once, so the import-folder settings are saved above,
+            ' before this branch. The cursor is not reset on this path.
             Data.CloseConn()
             End
         End If
-
-        ' Tag holds the selected folder's GUID, matching the node keys built in
-        ' LoadFolderStructure.
-        SaveSetting("SelleNex", "ImportWizard", "AssemblyFolder", txtFolder.Text)
-        ' With no folder chosen Tag is Nothing, which SaveSetting refuses.
-        SaveSetting("SelleNex", "ImportWizard", "FolderGUID", If(txtFolder.Tag, ""))
-        ' Load finds the folder again through My.Settings.
-        My.Settings.AssemblyImportfolder = txtFolder.Text
-        My.Settings.AssemblyImportfolderGUID = If(txtFolder.Tag, "")
-        My.Settings.Save()
 
         Cursor.Current = Cursors.Default
 
@@ -426,7 +426,11 @@ Partial Public Class frmSystemSettings
                     End If
 
                     'Check if subordinate node exist
-                    arrNodes = TreeView1.Nodes.Find(strSubordinateTo, True)
+                    If strSubordinateTo <> "" Then
+                        arrNodes = TreeView1.Nodes.Find(strSubordinateTo, True)
+                    Else
+                        arrNodes = New TreeNode() {}
+                    End If
                     If arrNodes.Length <> 0 Then    'Exists
                         oNextNode2 = arrNodes(0).Nodes.Add(strFolderGUID, strFolderName)
                         oNextNode2.Tag = strFolderGUID
