@@ -121,6 +121,8 @@ Module modStartUp
             MsgBox("StartProcess failed with the following error: " & sProcName & " failed with: " & ex.Message.ToString & vbCrLf & vbCrLf & _
                     "Parameters passed are " & sProcName & " and " & sArgList)
             StartProcess = False
+        Finally
+            p.Dispose()
         End Try
     End Function
 
@@ -446,8 +448,8 @@ Module modStartUp
     End Sub
 
     ''' <summary>
-    ''' Matches other processes by process name, skipping its own Id, and returns the first one
-    ''' found. Nothing means no other copy is running.
+    ''' Matches other processes by process name and executable path, skipping its own Id, and
+    ''' returns the first one found. Nothing means no other copy is running.
     ''' </summary>
     Public Function checkInstance() As Process
         Dim currentProc As Process = Process.GetCurrentProcess()
@@ -455,9 +457,14 @@ Module modStartUp
         For Each p As Process In procs
             If (p.Id <> currentProc.Id) Then
                 'Verify
-                If (System.Reflection.Assembly.GetExecutingAssembly().Location = currentProc.MainModule.FileName) Then
-                    Return p
-                End If
+                ' A process whose module cannot be read (another user's, or one that has just
+                ' ended) is not taken for this copy.
+                Try
+                    If (System.Reflection.Assembly.GetExecutingAssembly().Location = p.MainModule.FileName) Then
+                        Return p
+                    End If
+                Catch ex As Exception
+                End Try
             End If
         Next p
         Return Nothing
@@ -602,7 +609,10 @@ Module modStartUp
                 'Scan Last Date Archived and compare with Current Date
                 'If the Last Day Archived is Less Than Today's Date
                 'Zip Database and Show Cloud Hook Screen for Conclusion
-                Dim dDate As Date = GetSetting("Mac2Code", "AutoArchive", "CurrentArchiveDate", "")
+                ' No date stored yet, or the empty one that Force Database Compression stores,
+                ' counts as never archived.
+                Dim sDate As String = GetSetting("Mac2Code", "AutoArchive", "CurrentArchiveDate", "")
+                Dim dDate As Date = If(sDate = "", Date.MinValue, CDate(sDate))
                 ' The stored short-date text and today's short-date text are both converted to
                 ' Date under the current culture. Archiving goes ahead only when the stored day is
                 ' earlier than today.
@@ -690,9 +700,11 @@ Module modStartUp
         Dim astrAcadSubKeys() As String
         Select Case Data.Defaults.AcadVersion
             Case 5
-                ' The version key must exist and be openable for writing. OpenSubKey returns
-                ' Nothing for a missing key, and the call that follows then throws.
-                astrAcadSubKeys = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R17.0", True).GetSubKeyNames()
+                ' The version key is opened read-only. A missing key gives no subkeys, so the
+                ' message below reports it.
+                Using oAcadKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R17.0", False)
+                    astrAcadSubKeys = If(oAcadKey Is Nothing, New String() {}, oAcadKey.GetSubKeyNames())
+                End Using
                 Dim i As Integer
                 For i = 0 To astrAcadSubKeys.Length - 1
                     If Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.0\" & astrAcadSubKeys(i), "AcadLocation", Nothing) IsNot Nothing Then
@@ -709,7 +721,9 @@ Module modStartUp
                     MsgBox("AutoCAD 2007 was selected as the active version of AutoCAD, but an appropriate Registry entry in HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.0 was not found.")
                 End If
             Case 6
-                astrAcadSubKeys = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R17.1", True).GetSubKeyNames()
+                Using oAcadKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R17.1", False)
+                    astrAcadSubKeys = If(oAcadKey Is Nothing, New String() {}, oAcadKey.GetSubKeyNames())
+                End Using
                 Dim i As Integer
                 For i = 0 To astrAcadSubKeys.Length - 1
                     If Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.1\" & astrAcadSubKeys(i), "AcadLocation", Nothing) IsNot Nothing Then
@@ -726,7 +740,9 @@ Module modStartUp
                     MsgBox("AutoCAD 2008 was selected as the active version of AutoCAD, but an appropriate Registry entry in HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.1 was not found.")
                 End If
             Case 7
-                astrAcadSubKeys = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R17.2", True).GetSubKeyNames()
+                Using oAcadKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R17.2", False)
+                    astrAcadSubKeys = If(oAcadKey Is Nothing, New String() {}, oAcadKey.GetSubKeyNames())
+                End Using
                 Dim i As Integer
                 For i = 0 To astrAcadSubKeys.Length - 1
                     If Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.2\" & astrAcadSubKeys(i), "AcadLocation", Nothing) IsNot Nothing Then
@@ -743,7 +759,9 @@ Module modStartUp
                     MsgBox("AutoCAD 2009 was selected as the active version of AutoCAD, but an appropriate Registry entry in HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.2 was not found.")
                 End If
             Case 8
-                astrAcadSubKeys = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R18.0", True).GetSubKeyNames()
+                Using oAcadKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R18.0", False)
+                    astrAcadSubKeys = If(oAcadKey Is Nothing, New String() {}, oAcadKey.GetSubKeyNames())
+                End Using
                 Dim i As Integer
                 For i = 0 To astrAcadSubKeys.Length - 1
                     If Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R18.0\" & astrAcadSubKeys(i), "AcadLocation", Nothing) IsNot Nothing Then
@@ -760,7 +778,9 @@ Module modStartUp
                     MsgBox("AutoCAD 2010 was selected as the active version of AutoCAD, but an appropriate Registry entry in HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R18.0 was not found.")
                 End If
             Case 9
-                astrAcadSubKeys = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R18.1", True).GetSubKeyNames()
+                Using oAcadKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R18.1", False)
+                    astrAcadSubKeys = If(oAcadKey Is Nothing, New String() {}, oAcadKey.GetSubKeyNames())
+                End Using
                 Dim i As Integer
                 For i = 0 To astrAcadSubKeys.Length - 1
                     If Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R18.1\" & astrAcadSubKeys(i), "AcadLocation", Nothing) IsNot Nothing Then
@@ -777,7 +797,9 @@ Module modStartUp
                     MsgBox("AutoCAD 2011 was selected as the active version of AutoCAD, but an appropriate Registry entry in HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R18.1 was not found.")
                 End If
             Case 10
-                astrAcadSubKeys = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R18.2", True).GetSubKeyNames()
+                Using oAcadKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R18.2", False)
+                    astrAcadSubKeys = If(oAcadKey Is Nothing, New String() {}, oAcadKey.GetSubKeyNames())
+                End Using
                 Dim i As Integer
                 For i = 0 To astrAcadSubKeys.Length - 1
                     If Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R18.2\" & astrAcadSubKeys(i), "AcadLocation", Nothing) IsNot Nothing Then
