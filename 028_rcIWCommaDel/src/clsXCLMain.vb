@@ -168,8 +168,8 @@ Imports rcNewDataLayer.clsInterface
     End Property
 
     ''' <summary>
-    ''' Opens the new import wizard. psAutomated True calls ShowMe(True); otherwise the wizard runs
-    ''' interactively. If any step throws, a message box is shown and the function returns Nothing
+    ''' Opens the new import wizard. psAutomated True calls ShowMe(True) on FileName; otherwise the
+    ''' wizard runs interactively. If any step throws, a message box is shown and the function returns Nothing
     ''' instead of ds, so callers must test for Nothing.
     ''' </summary>
     Public Function XCLMainNew(ByVal psAutomated As Boolean, Optional ByRef psTemplateData As rc_wcf_RemoteCommAPI.clsGlobalStructures.TemplatePartdata = Nothing, Optional ByVal IsTemplate As Boolean = False) As System.Data.DataSet
@@ -183,7 +183,7 @@ Imports rcNewDataLayer.clsInterface
         objNewImpWiz.Data = Data
         Try
             If psAutomated Then
-                objNewImpWiz.ShowMe(True)
+                objNewImpWiz.ShowMe(True, "", Me.FileName)
             Else
                 objNewImpWiz.ShowMe()
             End If
@@ -195,6 +195,7 @@ Imports rcNewDataLayer.clsInterface
             XCLMainNew = ds
 
         Catch ex As Exception
+            If Not objNewImpWiz Is Nothing Then objNewImpWiz.Dispose()
             MsgBox("Error in XCLMain: " & ex.Message)
         End Try
 
@@ -225,6 +226,7 @@ Imports rcNewDataLayer.clsInterface
             XCLMainNew = ds
 
         Catch ex As Exception
+            If Not objNewImpWiz Is Nothing Then objNewImpWiz.Dispose()
             MsgBox("Error in XCLMain: " & ex.Message)
         End Try
 
@@ -305,6 +307,7 @@ Imports rcNewDataLayer.clsInterface
             XCLMain = ds
 
         Catch ex As Exception
+            If Not objclsXclm Is Nothing Then objclsXclm.Dispose()
             MsgBox("Error in XCLMain: " & ex.Message)
         End Try
 
