@@ -77,6 +77,7 @@ Partial Friend Class frmMain
     Private Sub LoadVarArray()
         Dim sArray As String = ""
         sArray = Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "ImportWizardQTYVARS", "")
+        If sArray Is Nothing Then sArray = ""
         sVarArray = sArray.Split(",")
     End Sub
 

@@ -77,6 +77,7 @@ Public Class frmMain
     Private Sub LoadVarArray()
         Dim sVar As String = ""
         sVar = Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "ImportWizardQTYVARS", "")
+        If sVar Is Nothing Then sVar = ""
         sVarArray = sVar.Split(",")
     End Sub
 

@@ -123,9 +123,10 @@ Partial Public Class x_frmNewImpWiz
     ''' </summary>
     Private Sub LoadVarArray()
         Dim VarData As String = ""
-        ' The "" default applies only when the key exists and the value is missing. A value stored
-        ' as a non-string type is converted to text by CStr.
+        ' The "" default applies only when the key exists and the value is missing; a missing key
+        ' is treated as an empty value. A value stored as a non-string type is converted to text by CStr.
         VarData = CStr(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "ImportWizardQTYVARS", ""))
+        If VarData Is Nothing Then VarData = ""
         ' Entries are not trimmed, and empty strings are kept. For example, "Qty, Count" gives
         ' {"Qty", " Count"}, and an empty value gives a one-element array holding "".
         sVarArray = VarData.Split(","c)
