@@ -1018,6 +1018,7 @@ Public Class frmMain
             End Select
         Next
         Dim dtVarTable As New DataTable("VarItems")
+        Dim sVarErrors As String = ""
         With dtVarTable
             .Clear()
             .Columns.Add("VarName", Type.GetType("System.String"))
@@ -1311,13 +1312,17 @@ Public Class frmMain
                 Next
             End If
 
-            ' This copy runs for every grid row, including rows skipped for a blank part name. An
-            ' error stops the copy for this row without any message.
+            ' This copy runs for every grid row, including rows skipped for a blank part name. A variable
+            ' that fails is reported after the import; the part's other variables are still copied.
             Try
                 For x As Integer = 0 To dtVarTable.Rows.Count - 1
-                    Dim sItemVarName As String = dtVarTable.Rows(x).Item("VarName")
-                    Dim sItemVarValue As String = dtVarTable.Rows(x).Item("VarValue")
-                    AddVarItem(sItemVarName, sItemVarValue, dtVarTable.Rows(x).Item("PartGUID"))
+                    Try
+                        Dim sItemVarName As String = dtVarTable.Rows(x).Item("VarName")
+                        Dim sItemVarValue As String = dtVarTable.Rows(x).Item("VarValue")
+                        AddVarItem(sItemVarName, sItemVarValue, dtVarTable.Rows(x).Item("PartGUID"))
+                    Catch ex As Exception
+                        sVarErrors &= vbNewLine & sPartName & ": " & dtVarTable.Rows(x).Item("VarName").ToString & " - " & ex.Message
+                    End Try
                 Next
             Catch ex As Exception
 
@@ -1346,6 +1351,9 @@ Public Class frmMain
         End While
         If sMissingFiles <> "" Then
             MsgBox("The following parts in the imported data file do not exist:" & vbNewLine & sMissingFiles & vbNewLine & vbNewLine & "Therefore, they have been excluded from the job.", MsgBoxStyle.Information, "Router-SELTEVIA Automation")
+        End If
+        If sVarErrors <> "" Then
+            MsgBox("The following part variables could not be imported:" & vbNewLine & sVarErrors, MsgBoxStyle.Exclamation, "Router-SELTEVIA Automation")
         End If
         Windows.Forms.Cursor.Current = Cursors.Default
         ' Closing the form ends the wizard; callers read the results from ds.

@@ -225,6 +225,7 @@ Partial Public Class x_frmNewImpWiz
     Dim sNestingStart1 As String
     Dim sSheetOrigin As Integer
     Dim sNCCodeExt1 As String
+    Dim sVarErrors As String = ""
 
     While iBegRow <= pNumRows
       'Part Name
@@ -538,9 +539,13 @@ NextRow:
         Dim pI As Int32 = 0
         With dtTable
           While pI <= .Rows.Count - 1
-            ' Any failure while adding variables is swallowed, so one bad variable drops the
-            ' remaining variables of that part without stopping the import.
-            AddVarItem(CStr(.Rows(pI).Item("VarName")), CStr(.Rows(pI).Item("VarValue")), .Rows(pI).Item("PartGUID"), "")
+            ' A failure while adding one variable is recorded and reported after the import, and
+            ' the remaining variables of that part are still added.
+            Try
+              AddVarItem(CStr(.Rows(pI).Item("VarName")), CStr(.Rows(pI).Item("VarValue")), .Rows(pI).Item("PartGUID"), "")
+            Catch ex As Exception
+              sVarErrors &= vbCrLf & sPartName & ": " & .Rows(pI).Item("VarName").ToString & " - " & ex.Message
+            End Try
             pI += 1
           End While
           ' Rows are cleared so a skipped row that jumps straight here does not add the previous
@@ -583,6 +588,10 @@ NextRow:
 
     If sMissingFile <> "" Then
       MsgBox("The following parts in the imported data file do not exist:" & vbCrLf & sMissingFile & vbCrLf & vbCrLf & "Therefore, they have been excluded from the job.", MsgBoxStyle.Information, "Router-SELTEVIA Automation")
+    End If
+
+    If sVarErrors <> "" Then
+      MsgBox("The following part variables could not be imported:" & vbCrLf & sVarErrors, MsgBoxStyle.Exclamation, "Router-SELTEVIA Automation")
     End If
 
     Cursor.Current = System.Windows.Forms.Cursors.Default
