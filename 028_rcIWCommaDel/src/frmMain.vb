@@ -1718,6 +1718,8 @@ Public Class frmMain
         Catch ex As Exception
             MsgBox("StartProcess failed with the following error: " & sProcName & " failed with: " & ex.Message.ToString & vbNewLine & vbNewLine & "Parameters passed are " & sProcName & " and " & sArgList)
             StartProcess = False
+        Finally
+            p.Dispose()
         End Try
     End Function
 

@@ -35,7 +35,7 @@ Partial Public Class x_frmNewImpWiz
 
             Select Case sExt
                 Case ".xlsx"
-                    Dim stream As IO.FileStream = IO.File.Open(psFileName, IO.FileMode.Open, IO.FileAccess.Read)
+                    Using stream As IO.FileStream = IO.File.Open(psFileName, IO.FileMode.Open, IO.FileAccess.Read)
                     Dim lstSheets As New List(Of bsMisc.SheetList)
                     nxR = Excel.ExcelReaderFactory.CreateOpenXmlReader(stream)
                     Dim nCountOf As Integer = nxR.AsDataSet.Tables.Count
@@ -66,13 +66,14 @@ Partial Public Class x_frmNewImpWiz
                     End If
 
                     dsImport = nxR.AsDataSet.Tables.Item(sSelectedSheet)
+                    End Using
                     ' Every successful load path appends an extra "N/A" column, so gdData always
                     ' has one more column than the file.
                     dsImport.Columns.Add("N/A")
                     Me.gdData.DataSource = dsImport
                 Case ".xls"
                     Try
-                        Dim stream As IO.FileStream = IO.File.Open(psFileName, IO.FileMode.Open, IO.FileAccess.Read)
+                        Using stream As IO.FileStream = IO.File.Open(psFileName, IO.FileMode.Open, IO.FileAccess.Read)
                         Dim lstSheets As New List(Of bsMisc.SheetList)
 
                         nxR = Excel.ExcelReaderFactory.CreateBinaryReader(stream)
@@ -102,6 +103,7 @@ Partial Public Class x_frmNewImpWiz
 
                         dsImport = nxR.AsDataSet.Tables.Item(sSelectedSheet)
                         dsImport.Columns.Add("N/A")
+                        End Using
                     Catch ex As Exception
                         ' Any failure of the binary reader falls back to DTG.Excel, which reads
                         ' only the first worksheet, so the sheet choice is not offered on this
@@ -646,6 +648,8 @@ Partial Public Class x_frmNewImpWiz
             MsgBox("StartProcess failed with the following error: " & sProcName & " failed with: " & ex.Message.ToString & vbCrLf & vbCrLf & "Parameters passed are " & sProcName & " and " & sArgList)
             ' False means the process could not be started. The child's exit code is not examined.
             StartProcess = False
+        Finally
+            oProc.Dispose()
         End Try
 
     End Function 'StartProcess

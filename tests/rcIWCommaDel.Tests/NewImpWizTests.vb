@@ -66,6 +66,33 @@ Public Class NewImpWizTests
         Assert.Equal({"C:\Parts\C.dxf", "OAK", "3", "ORDER9", "False"}, {r("PartName"), r("PartMaterial"), r("Qty"), r("JobName"), r("MaterialFormat").ToString})
     End Sub
 
+    <Fact>
+    Public Sub AWorkbookReadIsLetGoSoItCanBeSavedAgain()
+        Dim d = NewFolder("newwiz")
+        WriteXls(d & "\ORDER8.xls", "Qty", "Part")
+        WriteXlsx(d & "\ORDER8.xlsx", {"Qty", "Part"})
+        For Each book In {d & "\ORDER8.xls", d & "\ORDER8.xlsx"}
+            Dim wiz = NewWizard(New alraLio.clsData())
+            Run("(none)", Sub(f)
+                          End Sub, Function() CallOn(wiz, "ImportFile", book))
+            Assert.Empty(Messages)
+            Assert.Equal(3, Field(Of Object)(wiz, "gdData").DisplayLayout.Bands(0).Columns.Count)
+            ' the user saves the workbook again in Excel
+            File.Open(book, FileMode.Open, FileAccess.ReadWrite).Dispose()
+        Next
+    End Sub
+
+    ' An Excel 2.1 worksheet (a bare BIFF2 stream: BOF, one LABEL record per cell of row 1, EOF).
+    Private Shared Sub WriteXls(file As String, ParamArray cells() As String)
+        Dim b As New List(Of Byte) From {9, 0, 4, 0, 2, 0, &H10, 0}
+        For i = 0 To cells.Length - 1
+            b.AddRange({4, 0, CByte(8 + cells(i).Length), 0, 0, 0, CByte(i), 0, 0, 0, 0, CByte(cells(i).Length)})
+            b.AddRange(Text.Encoding.ASCII.GetBytes(cells(i)))
+        Next
+        b.AddRange({&HA, 0, 0, 0})
+        IO.File.WriteAllBytes(file, b.ToArray())
+    End Sub
+
     ' A one-sheet workbook (Office Open XML) holding the rows as inline strings.
     Private Shared Sub WriteXlsx(file As String, ParamArray rows()() As String)
         Dim sheet = String.Concat(rows.Select(Function(r, i) "<row r=""" & (i + 1) & """>" & String.Concat(r.Select(Function(v, j) "<c r=""" & ChrW(65 + j) & (i + 1) & """ t=""inlineStr""><is><t>" & v & "</t></is></c>")) & "</row>"))
