@@ -34,7 +34,7 @@ Partial Public Class x_frmNewImpWiz
             While dsImport.Columns.Count <> numCommas
                 dsImport.Columns.Add()
             End While
-            For i = 0 To dsImport.Columns.Count
+            For i = 0 To dsImport.Columns.Count - 1
                 gd2.DisplayLayout.Bands(0).Columns(i).Hidden = False
             Next
 
