@@ -43,9 +43,9 @@ Module basFunctions
         '------------------------------------------------------------------
         Try
             For Each dDrive In My.Computer.FileSystem.Drives
-                ' Only the first character of each drive name, such as "C" from "C:\", is compared
-                ' with the argument. The loop keeps going after a match.
-                If dDrive.Name.Substring(0, 1) = psDriveLetter Then
+                ' The first character of each drive name, such as "C" from "C:\", is compared
+                ' with the argument, alone or followed by a colon. The loop keeps going after a match.
+                If dDrive.Name.Substring(0, 1) = psDriveLetter OrElse dDrive.Name.Substring(0, 1) & ":" = psDriveLetter Then
                     bDriveExists = True
                 End If
             Next
