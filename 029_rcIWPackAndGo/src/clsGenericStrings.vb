@@ -64,7 +64,7 @@ Public Class clsGenericStrings
     Public ReadOnly Property Count() As Integer
         Get
             Try
-                Count = mCol.Count()
+                Count = GenStrings.Rows.Count
             Catch ex As Exception
                 bsPublicVariables.objExceptHandle.ReportAndLogError(bsPublicVariables.objExceptHandle.ReportErrorToGlobalHandler(ex, "", MethodBase.GetCurrentMethod().DeclaringType.FullName, MethodBase.GetCurrentMethod().Name, False, ""))
             End Try
