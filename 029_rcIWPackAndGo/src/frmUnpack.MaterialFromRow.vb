@@ -158,8 +158,8 @@ Partial Public Class frmUnpack
     End Sub
     ''' <summary>
     ''' Supplies left, right, top and bottom edge allowances for rows from packages that may hold
-    ''' only a single EdgeAllowance column. When LEdgeAllowance exists, only the left value is
-    ''' copied by name. R, T and B keep whatever pdr already holds.
+    ''' only a single EdgeAllowance column. When LEdgeAllowance exists, L, R, T and B are copied
+    ''' by name.
     ''' </summary>
     Private Function CheckFor4EdgeAllowances(ByVal pdr As Material, ByVal pdrSource As System.Data.DataRow) As Material
         ' DataRow.Item(String) throws ArgumentException when the named column is absent, and that
@@ -167,6 +167,9 @@ Partial Public Class frmUnpack
         ' conversion of an existing LEdgeAllowance value also falls back to EdgeAllowance.
         Try
             pdr.LEdgeAllowance = pdrSource.Item("LEdgeAllowance")
+            pdr.REdgeAllowance = pdrSource.Item("REdgeAllowance")
+            pdr.TEdgeAllowance = pdrSource.Item("TEdgeAllowance")
+            pdr.BEdgeAllowance = pdrSource.Item("BEdgeAllowance")
         Catch ex As Exception
             ' The single allowance is copied to all four sides. If EdgeAllowance is also absent,
             ' this read throws and the exception leaves the function uncaught.

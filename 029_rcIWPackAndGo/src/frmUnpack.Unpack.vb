@@ -20,6 +20,9 @@ Partial Public Class frmUnpack
                                              ByVal pdrSource As DataRow) As rcNewDataLayer.Material
         Try
             pdr.LEdgeAllowance = CStr(pdrSource("LEdgeAllowance"))
+            pdr.REdgeAllowance = CStr(pdrSource("REdgeAllowance"))
+            pdr.TEdgeAllowance = CStr(pdrSource("TEdgeAllowance"))
+            pdr.BEdgeAllowance = CStr(pdrSource("BEdgeAllowance"))
         Catch ex As Exception
             pdr.LEdgeAllowance = CStr(pdrSource("EdgeAllowance"))
             pdr.REdgeAllowance = CStr(pdrSource("EdgeAllowance"))
