@@ -136,7 +136,7 @@ Partial Public Class frmUnpack
         dbData.SysDef.EnableGCodeScanning = dbData.SysDef.EnableGCodeScanning_(row.Item("EnableGCodeScanning")).Value
         dbData.SysDef.DefaultPrinter = dbData.SysDef.DefaultPrinter_(row.Item("DefaultPrinter"))
         dbData.SysDef.AutoPrintLimitCheckRpt = dbData.SysDef.AutoPrintLimitCheckRpt_(row.Item("AutoPrintLimitCheckRpt")).Value
-        dbData.SysDef.IncludeDynVars = dbData.SysDef.IncludeDynVars_(row.Item("AcadLoc")).Value
+        dbData.SysDef.IncludeDynVars = dbData.SysDef.IncludeDynVars_(row.Item("IncludeDynVars")).Value
         dbData.SysDef.EnablePartPreview = dbData.SysDef.EnablePartPreview_(row.Item("EnablePartPreview")).Value
         dbData.SysDef.MatDescCode = dbData.SysDef.MatDescCode_(row.Item("MatDescCode"))
         dbData.SysDef.WindowWidth = dbData.SysDef.WindowWidth_(row.Item("WindowWidth"))
