@@ -211,6 +211,7 @@ Partial Public Class frmUnpack
                     ' Opens the packed file as a saved recordset. Fields(1), the second field,
                     ' holds the layer name.
                     rsOutsideLayer.Open(sOLFile)
+                    Try
                     If rsOutsideLayer.RecordCount > 0 Then rsOutsideLayer.MoveFirst()
 
                     While Not rsOutsideLayer.EOF
@@ -233,7 +234,9 @@ Partial Public Class frmUnpack
                         rsOutsideLayer.MoveNext()
                     End While
 
-                    rsOutsideLayer.Close()
+                    Finally
+                        rsOutsideLayer.Close()
+                    End Try
                     ' Deleting the handled entry marks it done. MoveNext then steps past the
                     ' deleted record.
                     rsPackingList.Delete(ADODB.AffectEnum.adAffectCurrent)
@@ -356,6 +359,7 @@ Partial Public Class frmUnpack
                     sInLayerFile = Mid(CStr(rsPackingList.Fields("FileName").Value), 4)
                     sInLayerFile = ResolvePackedFilePath(sTempFolder(TempFolderIndex), sInLayerFile)
                     rsIncLayers.Open(sInLayerFile)
+                    Try
                     If rsIncLayers.RecordCount > 0 Then rsIncLayers.MoveFirst()
 
                     While Not rsIncLayers.EOF
@@ -376,7 +380,9 @@ Partial Public Class frmUnpack
                         rsIncLayers.MoveNext()
                     End While
 
-                    rsIncLayers.Close()
+                    Finally
+                        rsIncLayers.Close()
+                    End Try
                     rsPackingList.Delete(ADODB.AffectEnum.adAffectCurrent)
                     rsPackingList.MoveNext()
                 End While
@@ -491,6 +497,7 @@ Partial Public Class frmUnpack
                     sExLayerFile = Mid(CStr(rsPackingList.Fields("FileName").Value), 4)
                     sExLayerFile = ResolvePackedFilePath(sTempFolder(TempFolderIndex), sExLayerFile)
                     rsExcLayers.Open(sExLayerFile)
+                    Try
                     If rsExcLayers.RecordCount > 0 Then rsExcLayers.MoveFirst()
 
                     While Not rsExcLayers.EOF
@@ -513,7 +520,9 @@ Partial Public Class frmUnpack
                         rsExcLayers.MoveNext()
                     End While
 
-                    rsExcLayers.Close()
+                    Finally
+                        rsExcLayers.Close()
+                    End Try
                     rsPackingList.Delete(ADODB.AffectEnum.adAffectCurrent)
                     rsPackingList.MoveNext()
                 End While

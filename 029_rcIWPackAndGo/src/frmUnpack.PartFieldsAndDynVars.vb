@@ -618,6 +618,7 @@ Partial Public Class frmUnpack
                         ' are read, so the next DV packing-list row can open its own file into the
                         ' same object.
                         rsDynData.Open(sDynVars)
+                        Try
 
 
                         'column 0 is DynGUID
@@ -651,7 +652,9 @@ Partial Public Class frmUnpack
                         Loop
 
 
-                        rsDynData.Close()
+                        Finally
+                            rsDynData.Close()
+                        End Try
 
                         ' Once its variables are inserted, the current DV row is deleted, as
                         ' RemoveAt does in the XML branch. MoveNext then steps to the next row in

@@ -440,6 +440,7 @@ Partial Public Class frmUnpack
                         ' Each file is opened and closed in turn, so rsSysDef must be closed
                         ' before this call.
                         rsSysDef.Open(tempFile)
+                        Try
 
                         Dim i2 As Int16 = CShort(rsSysDef.Fields.Count - 1)
                         Do While rsSysDef.EOF <> True
@@ -450,7 +451,9 @@ Partial Public Class frmUnpack
                             rsSysDef.MoveNext()
                         Loop
 
-                        rsSysDef.Close()
+                        Finally
+                            rsSysDef.Close()
+                        End Try
 
                         ' Deleting the handled record does the same job as RemoveAt in the XML
                         ' branch, so no later pass imports it again.

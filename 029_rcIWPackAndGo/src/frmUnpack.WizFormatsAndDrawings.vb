@@ -124,6 +124,7 @@ Partial Public Class frmUnpack
                         'filepath
                         strFileName = (sTempFolder(TempFolderIndex) + "\" + strFileName)
                         rsWizFormats.Open(strFileName)
+                        Try
 
                         If rsWizFormats.RecordCount > 0 Then rsWizFormats.MoveFirst()
 
@@ -158,7 +159,9 @@ Partial Public Class frmUnpack
 
                         Loop
 
-                        rsWizFormats.Close()
+                        Finally
+                            rsWizFormats.Close()
+                        End Try
                         .Delete()
 
                         .MoveNext()
