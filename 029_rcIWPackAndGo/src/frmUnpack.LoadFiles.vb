@@ -119,7 +119,7 @@ Partial Public Class frmUnpack
                         If Not .RecordCount = Nothing Then
                             Dim strFileName As String = Path.GetFileName(.Fields(1).Value)
                             If My.Computer.FileSystem.FileExists(sTempFolder(TempFolderIndex) & Mid(.Fields(1).Value, 3)) Then
-                                My.Computer.FileSystem.CopyFile(sTempFolder(TempFolderIndex) & Mid(.Fields(1).Value, 3), dbData.SysDef.RcimLoc & "\Router-SELTEVIA\" & strFileName, True)
+                                My.Computer.FileSystem.CopyFile(sTempFolder(TempFolderIndex) & Mid(.Fields(1).Value, 3), dbData.SysDef.RcimLoc & "\" & strFileName, True)
                             End If
                             'Delete Row
                             .Delete()
@@ -190,7 +190,7 @@ Partial Public Class frmUnpack
                                 End If
                             End If
                         Catch ex As Exception
-
+                            objExceptHandle.ReportAndLogError(objExceptHandle.ReportErrorToGlobalHandler(ex, "", System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.FullName, System.Reflection.MethodBase.GetCurrentMethod().Name, False, ""))
                         End Try
                         dt.Rows.RemoveAt(r)
                     End If
@@ -267,11 +267,13 @@ Partial Public Class frmUnpack
                 'Need to do this in reverse.
                 'You can not delete a record you are currently on when iterating through a collection
                 For r As Int32 = (dt.Rows.Count - 1) To 0 Step -1
-                    strFileName = Path.GetFileName(dt.Rows(r).Item(1))
-                    If My.Computer.FileSystem.FileExists(sTempFolder(TempFolderIndex) & Mid(dt.Rows(r).Item(1), 3)) Then
-                        My.Computer.FileSystem.CopyFile(sTempFolder(TempFolderIndex) & Mid(dt.Rows(r).Item(1), 3), dbData.SysDef.RcimLoc & "\Automation\PackAndGo\InQueue\" & Path.GetFileNameWithoutExtension(strFileName) & "\" & strFileName, True)
+                    If dt.Rows(r).Item("FileType") = "DF" And objCommonSettings.CheckNull(dt.Rows(r).Item("Extract"), clsGlobalEnums.nVarType.vt_Boolean, Nothing) Then
+                        strFileName = Path.GetFileName(dt.Rows(r).Item(1))
+                        If My.Computer.FileSystem.FileExists(sTempFolder(TempFolderIndex) & Mid(dt.Rows(r).Item(1), 3)) Then
+                            My.Computer.FileSystem.CopyFile(sTempFolder(TempFolderIndex) & Mid(dt.Rows(r).Item(1), 3), dbData.SysDef.RcimLoc & "\Automation\PackAndGo\InQueue\" & Path.GetFileNameWithoutExtension(strFileName) & "\" & strFileName, True)
+                        End If
+                        dt.Rows.RemoveAt(r)
                     End If
-                    dt.Rows.RemoveAt(r)
                 Next
 
                 dt = Nothing

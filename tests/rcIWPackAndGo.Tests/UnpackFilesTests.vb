@@ -1,0 +1,36 @@
+Imports System.IO
+Imports Microsoft.Win32
+Imports Xunit
+
+Partial Public Class PackAndGoTests
+
+    <Fact>
+    Public Sub AnOldFormatPackagesProductVersionsFileGoesToTheProgramFolder()
+        Dim pv As String = "C:\Router-SELTEVIA\productVersions" & t & ".txt", temp As String = PagDir & "_~" & t
+        Directory.CreateDirectory(temp)
+        File.WriteAllText(pv, "versions " & t)
+        Dim list As New ADODB.Recordset
+        For Each f As String In {"Id", "FileName", "FileType", "Delete"}
+            list.Fields.Append(f, If(f = "Delete", ADODB.DataTypeEnum.adBoolean, ADODB.DataTypeEnum.adVarChar), 200, ADODB.FieldAttributeEnum.adFldIsNullable)
+        Next
+        list.Open()
+        list.AddNew() : list.Fields("FileName").Value = pv : list.Fields("FileType").Value = "PV" : list.Fields("Delete").Value = False : list.Update()
+        list.Save(temp & "\PackingList.drs", ADODB.PersistFormatEnum.adPersistADTG)
+        Dim zip As New rcZip.ZipFile(PagDir & "J" & t & ".pag", True, True)
+        zip.Add(pv, True)
+        zip.Add(temp & "\PackingList.drs", False)
+        zip.Close()
+        File.Delete(pv)
+        Dim saved As Object = Registry.GetValue(AppKey, "importPAGDefaultValues", Nothing)
+        Registry.SetValue(AppKey, "importPAGDefaultValues", 1 << 21)   ' the product versions file only
+        Try
+            InEmptyDatabase(Sub() StartWizard(PagDir & "J" & t & ".pag"))
+            Assert.Equal("versions " & t, File.ReadAllText(pv))
+        Finally
+            Registry.SetValue(AppKey, "importPAGDefaultValues", If(saved, 1434623))
+            File.Delete(pv)
+            File.Delete("C:\Router-SELTEVIA\Router-SELTEVIA\productVersions" & t & ".txt")
+        End Try
+    End Sub
+
+End Class
