@@ -143,9 +143,9 @@ Partial Public Class frmUnpack
                             Dim dvFolderStruc As New DataView
                             Dim folders(2) As String
                             Dim JobNameFolder As String
-                            ' The folder table is looked for beside the job file, named from the
-                            ' job file path up to its first dot.
-                            originalPath = sTempFile.Split(".")(0) + "FolderStructure.xml"
+                            ' The folder table is looked for beside the job file, named as the
+                            ' job file without its extension (the packer writes <JobName>FolderStructure.xml).
+                            originalPath = Path.ChangeExtension(sTempFile, Nothing) + "FolderStructure.xml"
                             If objCommonSettings.CleanInCommingPAGSchema Then
                                 Dim tmpFolder As New FolderStructure
                                 Dim tmpFolders As New FolderStructures_List
@@ -299,7 +299,6 @@ Partial Public Class frmUnpack
                         Dim JobRec As New JobRecord(dbData.Container_DefaultJob, True)
                         Try
                             GetJobRecordFromDataRow(JobRec, dtJobFile.Rows(0))
-                        Catch ex As Exception
                         Finally
                             sJobRecord += 1
                         End Try
@@ -441,6 +440,7 @@ Partial Public Class frmUnpack
                 End With
             End If
         Catch ex As Exception
+            If Not bXMLFormat AndAlso rsJobFile IsNot Nothing AndAlso (rsJobFile.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rsJobFile.Close()
             objExceptHandle.ReportAndLogError(objExceptHandle.ReportErrorToGlobalHandler(ex, "", MethodBase.GetCurrentMethod.DeclaringType.FullName, MethodBase.GetCurrentMethod.Name, False, ""))
         End Try
     End Sub

@@ -26,6 +26,7 @@ namespace ADODB
     public enum LockTypeEnum { adLockUnspecified = -1, adLockReadOnly = 1, adLockPessimistic = 2, adLockOptimistic = 3, adLockBatchOptimistic = 4 }
     public enum CursorOptionEnum { adHoldRecords = 0x100, adMovePrevious = 0x200, adBookmark = 0x2000, adApproxPosition = 0x4000, adUpdateBatch = 0x10000, adResync = 0x20000, adNotify = 0x40000, adFind = 0x80000, adSeek = 0x400000, adIndex = 0x800000, adAddNew = 0x1000400, adDelete = 0x1000800, adUpdate = 0x1008000 }
     public enum PersistFormatEnum { adPersistADTG = 0, adPersistXML = 1 }
+    public enum ObjectStateEnum { adStateClosed = 0, adStateOpen = 1 }
 
     public class Field
     {
@@ -115,6 +116,7 @@ namespace ADODB
         public Fields Fields { get; private set; }
         public CursorLocationEnum CursorLocation { get; set; } = CursorLocationEnum.adUseServer;
         internal bool IsOpen { get { return view != null; } }
+        public int State { get { return (int)(IsOpen ? ObjectStateEnum.adStateOpen : ObjectStateEnum.adStateClosed); } }
 
         /// <summary>Opens the appended fields as an empty recordset, or, given a file name, the recordset saved in it.</summary>
         public void Open(object Source = null, object ActiveConnection = null, CursorTypeEnum CursorType = CursorTypeEnum.adOpenUnspecified, LockTypeEnum LockType = LockTypeEnum.adLockUnspecified, int Options = -1)

@@ -293,6 +293,26 @@ Public Class PackAndGoTests
     End Sub
 
     <Fact>
+    Public Sub UnpacksAMultiJobPackageWhoseJobNameHasADot()
+        Dim src As New alraLio.clsData()
+        Dim folder As New FolderStructure With {.FolderGUID = Guid.NewGuid.ToString, .FolderName = "Shop" & t, .FolderDesc = "", .CreateDate = Now, .SubordinateTo = "", .Level = 1}
+        Assert.True(src.Entity_List_FolderStructures.Add(folder, True).ReturnStatus)
+        Dim job As JobRecord = MakeJob(src, t & ".5", folder.FolderGUID)   ' its inner package and temp folder take the dotted name
+        Dim outer As New rcZip.ZipFile(PagDir & "pag_" & t & ".pag", True, False)
+        outer.Add(Pack(src, job, PagDir & job.JobName & "_" & job.JobGUID & ".pag"), False)
+        outer.Close()
+        src.CloseConn()
+        InEmptyDatabase(Sub()
+                            StartWizard(PagDir & "pag_" & t & ".pag")
+                            Dim r As New alraLio.clsData()
+                            Dim top As FolderStructure = r.FolderStructure_Function_GetAllSubordinateTo("").Single(Function(f) f.FolderName & "" = "PAG_" & t)
+                            Dim shop As FolderStructure = r.FolderStructure_Function_GetAllSubordinateTo(top.FolderGUID).Single
+                            Assert.Equal({"J" & t & ".5"}, r.Job_Function_GetAllJobRecordsByFolderGUID(shop.FolderGUID).Select(Function(j) j.JobName).ToArray)
+                            r.CloseConn()
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub APartWhoseMaterialTextIsNotInTheDatabaseGetsThePackagesMaterialByItsOldID()
         Dim src As New alraLio.clsData()
         Dim job As JobRecord = MakeJob(src, t, "", "Renamed " & t)
