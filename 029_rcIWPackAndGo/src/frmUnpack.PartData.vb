@@ -252,12 +252,14 @@ Partial Public Class frmUnpack
                         Dim objPart = New PartRecord()
                         GetPartRecordFromDataRow(objPart, rsPartData.Fields)
 
-                        ' In this format the material lookup is applied as returned, and
+                        ' In this format the material lookup is applied only when it succeeds, and
                         ' importMaterialMap is not consulted.
                         Dim objMaterial = bsPublicVariables.dbData.Material_Function_GetEntity_Using_BothCodeAndDesc(objPart.PartMaterial)
-                        objPart.MaterialID = objMaterial.MaterialID
+                        If objMaterial.ReturnStatus Then
+                            objPart.MaterialID = objMaterial.MaterialID
 
-                        objPart.PartMaterial = objMaterial.MatDesc
+                            objPart.PartMaterial = objMaterial.MatDesc
+                        End If
 
 
                         If bsPublicVariables.objCommonSettings.CheckBooleanNull(objPart.IsAssembly) Then objPart.AssemblyGUID = sAssemblyGUID
@@ -266,9 +268,13 @@ Partial Public Class frmUnpack
 
                         If Not bsPublicVariables.objCommonSettings.CheckBooleanNull(objPart.IsAssembly) Then
                             If DoesDriveExist(Mid(objPart.PartName, 1, 1)) = False Or forceImport = True Then
-                                ' Only the drive letter is replaced here; UNC paths get no special
-                                ' handling.
-                                objPart.PartName = Mid(cboLocalDrives.Text, 1, 2) & Mid(objPart.PartName, 3)
+                                ' The drive letter is replaced; a UNC path keeps one backslash
+                                ' after the drive.
+                                If Mid(objPart.PartName, 1, 2) = "\\" Then
+                                    objPart.PartName = Mid(cboLocalDrives.Text, 1, 2) & Mid(objPart.PartName, 2)
+                                Else
+                                    objPart.PartName = Mid(cboLocalDrives.Text, 1, 2) & Mid(objPart.PartName, 3)
+                                End If
                             End If
                         End If
 
@@ -300,6 +306,7 @@ Partial Public Class frmUnpack
         Catch Ex As Exception
             ' Any error stops the remaining files. Parts already inserted stay in the database.
             bsPublicVariables.objExceptHandle.ReportAndLogError(bsPublicVariables.objExceptHandle.ReportErrorToGlobalHandler(Ex, , System.Reflection.MethodBase.GetCurrentMethod.DeclaringType.FullName, System.Reflection.MethodBase.GetCurrentMethod.Name))
+            If rsPartData IsNot Nothing AndAlso rsPartData.State <> CInt(ObjectStateEnum.adStateClosed) Then rsPartData.Close()
         End Try
 
     End Sub

@@ -215,6 +215,16 @@ Public Class PackAndGoTests
                         End Sub)
     End Sub
 
+    ''' <summary>An empty packing list of an old-format (recordset) package.</summary>
+    Private Shared Function NewPackingList() As ADODB.Recordset
+        Dim list As New ADODB.Recordset
+        For Each f As String In {"Id", "FileName", "FileType", "Delete"}
+            list.Fields.Append(f, If(f = "Delete", ADODB.DataTypeEnum.adBoolean, ADODB.DataTypeEnum.adVarChar), 200, ADODB.FieldAttributeEnum.adFldIsNullable)
+        Next
+        list.Open()
+        Return list
+    End Function
+
     <Fact>
     Public Sub UnpacksAnOldFormatRecordsetPackage()
         Dim src As New alraLio.clsData()
@@ -223,11 +233,7 @@ Public Class PackAndGoTests
         src.SaveChanges("test")
         Dim temp As String = "C:\Router-SELTEVIA\Automation\_~" & NewTag(), g As String = job.JobGUID
         Directory.CreateDirectory(temp)
-        Dim list As New ADODB.Recordset
-        For Each f As String In {"Id", "FileName", "FileType", "Delete"}
-            list.Fields.Append(f, If(f = "Delete", ADODB.DataTypeEnum.adBoolean, ADODB.DataTypeEnum.adVarChar), 200, ADODB.FieldAttributeEnum.adFldIsNullable)
-        Next
-        list.Open()
+        Dim list As ADODB.Recordset = NewPackingList()
         Dim parts As DataRow() = src.ds.Tables("PartRecords").Select("JobGUID = '" & g & "'")
         PackRecordset(src.ds.Tables("JobRecords").Select("JobGUID = '" & g & "'"), 86, temp & "\J.drs", "JF", list)
         PackRecordset(parts, 61, temp & "\Jparts.drs", "PR", list)
@@ -258,6 +264,37 @@ Public Class PackAndGoTests
                                 Dim p0 As PartRecord = r.PartRecord_Function_GetAllPartsByJobGUID_InCartKeyOrder(sJobGUID, "PartNum")(0)
                                 Assert.Equal({"EDGE" & t}, r.TagVar_Functions_GetTaggedVarsByPart(p0.PartGUID).Select(Function(v) v.VarName).ToArray)
                                 Assert.Contains(r.Entity_List_WizFormats, Function(w) w.FormatName & "|" & w.FormatSpec = "WF" & t & "|S" & t)
+                                r.CloseConn()
+                            End Sub)
+        Finally
+            Registry.SetValue(AppKey, "importPAGDefaultValues", If(saved, 1434623))
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnOldFormatPackageBringsPartsWhoseMaterialIsNotInTheDatabaseAndKeepsAUncPartPath()
+        Dim src As New alraLio.clsData()
+        Dim job As JobRecord = MakeJob(src, t)
+        Dim temp As String = "C:\Router-SELTEVIA\Automation\_~" & NewTag(), g As String = job.JobGUID
+        Directory.CreateDirectory(temp)
+        Dim list As ADODB.Recordset = NewPackingList()
+        Dim parts As DataRow() = src.ds.Tables("PartRecords").Select("JobGUID = '" & g & "'")
+        parts(1)("PartName") = "\\srv\share\J" & t & "_2.dxf"
+        PackRecordset(src.ds.Tables("JobRecords").Select("JobGUID = '" & g & "'"), 86, temp & "\J.drs", "JF", list)
+        PackRecordset(parts, 61, temp & "\Jparts.drs", "PR", list)
+        src.CloseConn()
+        list.Save(temp & "\PackingList.drs", ADODB.PersistFormatEnum.adPersistADTG)
+        Dim zip As New rcZip.ZipFile(PagDir & "J" & t & ".pag", True, True)
+        zip.Add(temp & "\J.drs", True) : zip.Add(temp & "\Jparts.drs", True) : zip.Add(temp & "\PackingList.drs", False)
+        zip.Close()
+        Directory.Delete(temp, True)
+        Dim saved As Object = Registry.GetValue(AppKey, "importPAGDefaultValues", Nothing)
+        Try
+            InEmptyDatabase(Sub()   ' the target has no oak
+                                Dim sJobGUID As String = StartWizard(PagDir & "J" & t & ".pag")
+                                Dim r As New alraLio.clsData()
+                                Assert.Equal({"C:\parts\J" & t & "_1.dxf|Oak " & t, "C:\srv\share\J" & t & "_2.dxf|Oak " & t},
+                                             r.PartRecord_Function_GetAllPartsByJobGUID_InCartKeyOrder(sJobGUID, "PartNum").Select(Function(p) p.PartName & "|" & p.PartMaterial).ToArray)
                                 r.CloseConn()
                             End Sub)
         Finally
