@@ -191,6 +191,10 @@ Partial Public Class frmUnpack
                 bsPublicVariables.objExceptHandle.ReportErrorToGlobalHandler(ex, "", _
                                                     System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.FullName, _
                                                     System.Reflection.MethodBase.GetCurrentMethod().Name, False, ""))
+        Finally
+            If rsTaggedFile IsNot Nothing AndAlso (rsTaggedFile.State And ObjectStateEnum.adStateOpen) = ObjectStateEnum.adStateOpen Then
+                rsTaggedFile.Close()
+            End If
         End Try
 
     End Sub
