@@ -56,8 +56,11 @@ Partial Public Class frmUnpack
         If bMultiPAG Then
             sTempFolder(0) = "_~" & Replace(CStr(Today), "/", "") & Replace(Replace(CStr(TimeOfDay), ":", ""), " ", "") & "\" & Path.GetFileNameWithoutExtension(psFileName)
             zipFile = New rcZip.ZipFile(psFileName, False, True)
-            zipFile.ExtractAll(sTempFolder(0))
-            zipFile.Close()
+            Try
+                zipFile.ExtractAll(sTempFolder(0))
+            Finally
+                zipFile.Close()
+            End Try
             For i As Integer = 1 To sInner.Length
                 TempFolderIndex = i
                 PackingListIndex = i - 1

@@ -36,8 +36,11 @@ Partial Public Class frmUnpack
             'Import packinglist from drd file
             zipFile = New rcZip.ZipFile(psFileName, False, True)
 
-            zipFile.ExtractAll(sTempFolder(TempFolderIndex))
-            zipFile.Close()
+            Try
+                zipFile.ExtractAll(sTempFolder(TempFolderIndex))
+            Finally
+                zipFile.Close()
+            End Try
 
             For intDrives = 0 To My.Computer.FileSystem.Drives.Count - 1
                 cboLocalDrives.Items.Add(My.Computer.FileSystem.Drives.Item(intDrives).Name)
