@@ -237,7 +237,7 @@ Friend Class frmMain
             .FileName = ""
             dlgResult = .ShowDialog()
             If dlgResult = System.Windows.Forms.DialogResult.OK Then
-                Call SaveSetting("Mac2Code", "Paths", "PatSysImpDir", OpenFileDialog1.FileName)
+                Call SaveSetting("Mac2Code", "Paths", "PatSysImpDir", System.IO.Path.GetDirectoryName(OpenFileDialog1.FileName))
                 strFileName = .FileName
                 ImportPatSysJob(strFileName)
             End If
