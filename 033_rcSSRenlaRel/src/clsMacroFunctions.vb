@@ -68,6 +68,8 @@ Public Class clsMacroFunctions
             GetSCNVersion = aDataOnLine(11)
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message, "JalreMex Automation", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            If ReadFromFileLine IsNot Nothing Then ReadFromFileLine.Close()
         End Try
 
     End Function
