@@ -152,6 +152,7 @@ Imports rcMiscFunctions
             frmMain.ApplyFormat(SavedFormat)
             frmMain.ProcessImportedData()
         End If
+        frmMain.Dispose()
         Return DataCollection
     End Function
 

@@ -35,6 +35,7 @@ Public Class clsMain
         ' Data is passed on as the host set it, which is Nothing if it was never set.
         MyForm.Data = Data
         MyForm.ShowDialog()
+        MyForm.Dispose()
         Custom1Main = DataCollection
 
     End Function
