@@ -318,10 +318,10 @@ Public Class frmConfigLabels
     ''' exist, and then closes. The stored value is the digit string itself, such as "315".
     ''' </summary>
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        Registry.SetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "RenlaRel1LabelOne", sLabel1)
-        Registry.SetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "RenlaRel1LabelTwo", sLabel2)
-        Registry.SetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "RenlaRel1LabelThree", sLabel3)
-        Registry.SetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "RenlaRel1LabelFour", sLabel4)
+        Registry.SetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "RenlaRel1LabelOne", If(sLabel1, ""))
+        Registry.SetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "RenlaRel1LabelTwo", If(sLabel2, ""))
+        Registry.SetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "RenlaRel1LabelThree", If(sLabel3, ""))
+        Registry.SetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "RenlaRel1LabelFour", If(sLabel4, ""))
         Close()
     End Sub
 

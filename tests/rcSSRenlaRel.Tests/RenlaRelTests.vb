@@ -52,4 +52,15 @@ Public Class RenlaRelTests
         Assert.Equal(1, vars.Count)
         Assert.Equal({"W", "48", "X*2"}, {vars(0).VarName, vars(0).VarValue, vars(0).VarFormula})
     End Sub
+
+    <Fact>
+    Public Sub LabelFieldWhoseOnlyBoxIsUntickedAgainIsSavedEmpty()
+        Dim f As New rcSSRenlaRel.frmConfigLabels With {.sLabel1 = "", .sLabel2 = "", .sLabel3 = "", .sLabel4 = ""}
+        Field(Of CheckBox)(f, "chkQty1").Checked = True
+        Field(Of CheckBox)(f, "chkQty1").Checked = False
+        Field(Of CheckBox)(f, "chkMatCode2").Checked = True
+        CallOn(f, "btnSave_Click", f, EventArgs.Empty)
+        Assert.Equal({"", "4", "", ""}, {"One", "Two", "Three", "Four"}.Select(Function(n) DirectCast(Registry.GetValue(AppKey, "RenlaRel1Label" & n, Nothing), String)).ToArray())
+        f.Dispose()
+    End Sub
 End Class
