@@ -83,8 +83,7 @@ Public Class clsData
         For intcontrol As Integer = 0 To cntrl.Controls.Count - 1
             If cntrl.Controls(intcontrol).Controls.Count > 0 Then
                 GetAllControls(cntrl.Controls(intcontrol))
-            End If
-            If Left$(cntrl.Controls(intcontrol).Name, 3) = "lbl" Or Left$(cntrl.Controls(intcontrol).Name, 3) = "btn" _
+            ElseIf Left$(cntrl.Controls(intcontrol).Name, 3) = "lbl" Or Left$(cntrl.Controls(intcontrol).Name, 3) = "btn" _
             Or Left$(cntrl.Controls(intcontrol).Name, 3) = "mnu" Or Left$(cntrl.Controls(intcontrol).Name, 4) = "cmnu" _
             Or Left$(cntrl.Controls(intcontrol).Name, 3) = "opt" Or Left$(cntrl.Controls(intcontrol).Name, 3) = "chk" _
             Or Left$(cntrl.Controls(intcontrol).Name, 2) = "gb" Or Left$(cntrl.Controls(intcontrol).Name, 2) = "tp" _

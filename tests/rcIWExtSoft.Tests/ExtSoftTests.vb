@@ -32,4 +32,18 @@ Public Class ExtSoftTests
         Assert.Equal(0, dc.ImpDataItems.Count)
         Assert.Contains(Messages, Function(m) m.Contains("No DXF files in the current directory!"))
     End Sub
+
+    <Fact>
+    Public Sub CaptionExportListsEachControlOnce()
+        Directory.CreateDirectory("C:\AutomationDocs\Multilingual")
+        Registry.SetValue("HKEY_CURRENT_USER\Software\NC Fenmebex\NC Polaris", "NCPLocation", "C:\Router-SELTEVIA")
+        Run("frmMain", Sub(f)
+                           Dim t = Field(Of fennoTra.clsData)(f, "Translator")
+                           t.OpenFile("frmIWExtreme")
+                           t.GetAllControls(f)
+                           t.CloseFile()
+                       End Sub, Function() New rcIWExtSoft.clsExSWMain().ExSWmain())
+        Dim names = File.ReadAllLines("C:\AutomationDocs\Multilingual\frmIWExtreme.txt").Select(Function(l) l.Split(ControlChars.Tab)(0))
+        Assert.Equal({"btnImportExtSwDXFs", "gbOptions", "lblSetAsDefault", "lblFolder"}, names)
+    End Sub
 End Class
