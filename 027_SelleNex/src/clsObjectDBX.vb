@@ -205,7 +205,7 @@ Public Class clsObjectDBX
             If nErr = -2147467259 Then
                 ' Every LanguageId branch shows the same English text.
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageCode.English
                         Dim sNewLine As String = Chr(13) & Chr(10)
 
                         sMsg = "Unable to open " & FilePath & ".  This is usually caused by one of the following reasons:"
@@ -218,7 +218,7 @@ Public Class clsObjectDBX
                         sMsg = sMsg & "Moving on to the next Knowledge Drawing."
 
                         MessageBox.Show(sMsg, MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Case 2
+                    Case LanguageCode.Chinese
                         Dim sNewLine As String = Chr(13) & Chr(10)
 
                         sMsg = "Unable to open " & FilePath & ".  This is usually caused by one of the following reasons:"

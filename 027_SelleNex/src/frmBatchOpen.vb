@@ -48,9 +48,9 @@ Public Class frmBatchOpen
         Else
             ' Every language branch shows the same English text.
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageCode.English
                     MessageBox.Show("A Batched Job must be selected.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Case 2
+                Case LanguageCode.Chinese
                     MessageBox.Show("A Batched Job must be selected.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case Else
                     MessageBox.Show("A Batched Job must be selected.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -74,9 +74,9 @@ Public Class frmBatchOpen
             Me.Close()
         Else
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageCode.English
                     MessageBox.Show("A Batched Job must be selected.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Case 2
+                Case LanguageCode.Chinese
                     MessageBox.Show("A Batched Job must be selected.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case Else
                     MessageBox.Show("A Batched Job must be selected.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)

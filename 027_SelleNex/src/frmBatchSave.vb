@@ -58,9 +58,9 @@ Public Class frmBatchSave
                     Else
                         ' LanguageId 2 shows Chinese; any other value shows English.
                         Select Case Data.Defaults.LanguageId
-                            Case 1
+                            Case LanguageCode.English
                                 MessageBox.Show("Special characters such as ?, ., &, and * are not allowed in the batched job name.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Case 2
+                            Case LanguageCode.Chinese
                                 MessageBox.Show("字例如？， &，以及 * 不在被配料的工作名字中被允许。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Case Else
                                 MessageBox.Show("Special characters such as ?, ., &, and * are not allowed in the batched job name.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -68,9 +68,9 @@ Public Class frmBatchSave
                     End If
                 Else
                     Select Case Data.Defaults.LanguageId
-                        Case 1
+                        Case LanguageCode.English
                             MessageBox.Show("Enter a batched job name prior to saving.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Case 2
+                        Case LanguageCode.Chinese
                             MessageBox.Show("在储蓄之前进入一个工作名字。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Case Else
                             MessageBox.Show("Enter a batched job name prior to saving.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -81,9 +81,9 @@ Public Class frmBatchSave
             Else
                 .RowFilter = ""
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageCode.English
                         MessageBox.Show("The name already exists.  Enter another name.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Case 2
+                    Case LanguageCode.Chinese
                         MessageBox.Show("名字已经存在。进入另一个名字。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Case Else
                         MessageBox.Show("The name already exists.  Enter another name.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)

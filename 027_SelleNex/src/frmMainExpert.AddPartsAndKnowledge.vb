@@ -32,11 +32,11 @@ Partial Public Class frmMainExpert
                         Data.dvJobRecords(0)("DefaultMaterial") = "" Then
                         ' LanguageId 2 shows the Chinese text; any other value shows English.
                         Select Case Data.Defaults.LanguageId
-                            Case 1
+                            Case LanguageIDs.ENG
                                 MessageBox.Show("A material for the job must be selected prior" & " " & _
                                       "to adding parts.", MSGBOX_CAPTION, _
                                         MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Case 2
+                            Case LanguageIDs.CHS
                                 MessageBox.Show("用于工作的一种材料必须在加部分之前被选择。", MSGBOX_CAPTION, _
                                         MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Case Else
@@ -51,10 +51,10 @@ Partial Public Class frmMainExpert
                     End If
                 Else
                     Select Case Data.Defaults.LanguageId
-                        Case 1
+                        Case LanguageIDs.ENG
                             MessageBox.Show("Select a job prior to adding a part.", MSGBOX_CAPTION, _
                                     MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Case 2
+                        Case LanguageIDs.CHS
                             MessageBox.Show("在加部分之前选择一份工作。", MSGBOX_CAPTION, _
                                     MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Case Else
@@ -66,10 +66,10 @@ Partial Public Class frmMainExpert
             End With
         Else
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageIDs.ENG
                     MessageBox.Show("Select a job prior to adding a part.", MSGBOX_CAPTION, _
                             MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Case 2
+                Case LanguageIDs.CHS
                     MessageBox.Show("在加部分之前选择一份工作。", MSGBOX_CAPTION, _
                             MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case Else

@@ -38,11 +38,11 @@ Partial Public Class frmMainExpert
                     Else
                         cboPrimaryPosts.Text = ""
                         Select Case Data.Defaults.LanguageId
-                            Case 1
+                            Case LanguageIDs.ENG
                                 MessageBox.Show(
                                     "Specified Post Processor Does Not Exist.  Setting Primary Post Processor to the default Post Processor.",
                                     MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                            Case 2
+                            Case LanguageIDs.CHS
                                 MessageBox.Show(
                                     "Specified Post Processor Does Not Exist.  Setting Primary Post Processor to the default Post Processor.",
                                     MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -63,11 +63,11 @@ Partial Public Class frmMainExpert
                         Else
                             cboSecondaryPosts.Text = .Item("SecondaryPost")
                             Select Case Data.Defaults.LanguageId
-                                Case 1
+                                Case LanguageIDs.ENG
                                     MessageBox.Show(
                                         "Specified Post Processor Does Not Exist.  Setting Secondary Post Processor to blank.",
                                         MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                                Case 2
+                                Case LanguageIDs.CHS
                                     MessageBox.Show(
                                         "Specified Post Processor Does Not Exist.  Setting Secondary Post Processor to blank.",
                                         MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -105,11 +105,11 @@ Partial Public Class frmMainExpert
                     Else
                         cboPrimaryPosts.Text = ""
                         Select Case Data.Defaults.LanguageId
-                            Case 1
+                            Case LanguageIDs.ENG
                                 MessageBox.Show(
                                     "Specified Post Processor Does Not Exist.  Setting Primary Post Processor to blank.",
                                     MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                            Case 2
+                            Case LanguageIDs.CHS
                                 MessageBox.Show(
                                     "Specified Post Processor Does Not Exist.  Setting Primary Post Processor to blank.",
                                     MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -130,11 +130,11 @@ Partial Public Class frmMainExpert
                         Else
                             cboSecondaryPosts.Text = .Item("SecondaryPost")
                             Select Case Data.Defaults.LanguageId
-                                Case 1
+                                Case LanguageIDs.ENG
                                     MessageBox.Show(
                                         "Specified Post Processor Does Not Exist.  Setting Secondary Post Processor to the default Post Processor.",
                                         MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                                Case 2
+                                Case LanguageIDs.CHS
                                     MessageBox.Show(
                                         "Specified Post Processor Does Not Exist.  Setting Secondary Post Processor to the default Post Processor.",
                                         MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -157,10 +157,10 @@ Partial Public Class frmMainExpert
                     Else
                         cboDOITFiles.Text = ""
                         Select Case Data.Defaults.LanguageId
-                            Case 1
+                            Case LanguageIDs.ENG
                                 MessageBox.Show("Specified DOIT File does not exist.", MSGBOX_CAPTION,
                                                 MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                            Case 2
+                            Case LanguageIDs.CHS
                                 MessageBox.Show("Specified DOIT File does not exist.", MSGBOX_CAPTION,
                                                 MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             Case Else
@@ -231,12 +231,12 @@ Partial Public Class frmMainExpert
         ' language is active.
         With cboMeasurements.Items
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageIDs.ENG
                     .Add("Decimal Imperial")
                     .Add("Metric")
                     .Add("Architectural Imperial")
                     .Add("Engineering Imperial")
-                Case 2
+                Case LanguageIDs.CHS
                     .Add("十进制标准")
                     .Add("公制")
                     .Add("建筑学标准")
@@ -252,11 +252,11 @@ Partial Public Class frmMainExpert
         With cboNestSummaryLocations.Items
             .Clear()
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageIDs.ENG
                     .Add("Right")
                     .Add("Top-Left")
                     .Add("Top-Right")
-                Case 2
+                Case LanguageIDs.CHS
                     .Add("Right")
                     .Add("Top-Left")
                     .Add("Top-Right")
@@ -434,8 +434,8 @@ Partial Public Class frmMainExpert
             dgTaggedVars.Rows.Clear()
 
             Select Case Data.Defaults.LanguageId
-                Case 1
-                Case 2
+                Case LanguageIDs.ENG
+                Case LanguageIDs.CHS
             End Select
         End If
     End Sub

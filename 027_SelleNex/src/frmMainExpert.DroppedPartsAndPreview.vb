@@ -21,9 +21,9 @@ Partial Public Class frmMainExpert
             Case "DWG", "DXF", "SCN"
             Case Else
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageIDs.ENG
                         MessageBox.Show(fileName + " has not been added to the job." + ControlChars.CrLf + ControlChars.CrLf + "The file type must be DWG, DXF, or SCN.", modStartUp.MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    Case 2
+                    Case LanguageIDs.CHS
                         MessageBox.Show(fileName + " 没有被加到工作上过。" + ControlChars.CrLf + ControlChars.CrLf + "文件类型必须是 DWG， DXF，或者 SCN。", modStartUp.MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Case Else
                         MessageBox.Show(fileName + " has not been added to the job." + ControlChars.CrLf + ControlChars.CrLf + "The file type must be DWG, DXF, or SCN.", modStartUp.MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -123,7 +123,7 @@ Partial Public Class frmMainExpert
         If e.KeyValue = Keys.Delete Then
             If dgParts.SelectedRows.Count > 0 Then
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageIDs.ENG
                         If MessageBox.Show("Are you sure you want to delete the selected part(s)?", modStartUp.MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                             DeleteParts(True)
                         Else
@@ -131,7 +131,7 @@ Partial Public Class frmMainExpert
                             ' Delete itself.
                             e.SuppressKeyPress = True
                         End If
-                    Case 2
+                    Case LanguageIDs.CHS
                         If MessageBox.Show("你肯定你想删除被选择的部分吗？", modStartUp.MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                             DeleteParts(True)
                         Else
@@ -169,8 +169,8 @@ Partial Public Class frmMainExpert
                     PreviewDrawing(Trim(dgParts.CurrentRow.Cells("FullPartName").Value), dgParts.CurrentRow.Cells("PartGUID").Value)
                 Else
                     Select Case Data.Defaults.LanguageId
-                        Case 1
-                        Case 2
+                        Case LanguageIDs.ENG
+                        Case LanguageIDs.CHS
                         Case Else
                     End Select
                 End If
@@ -183,8 +183,8 @@ Partial Public Class frmMainExpert
                 End If
             Else
                 Select Case Data.Defaults.LanguageId
-                    Case 1
-                    Case 2
+                    Case LanguageIDs.ENG
+                    Case LanguageIDs.CHS
                     Case Else
                 End Select
             End If

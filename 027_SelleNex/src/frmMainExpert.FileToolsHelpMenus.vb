@@ -162,9 +162,9 @@ Partial Public Class frmMainExpert
                 Cursor.Current = Cursors.Default
             Else
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageIDs.ENG
                         MessageBox.Show("A job must be selected prior to clicking Run Job.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Case 2
+                    Case LanguageIDs.CHS
                         MessageBox.Show("一份工作必须被选择在单击之前 Run Job.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Case Else
                         MessageBox.Show("A job must be selected prior to clicking Run Job.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -184,9 +184,9 @@ Partial Public Class frmMainExpert
         ' The BatchJobs folder name is fixed because Run Job finds batch jobs by that folder path.
         If lvJobs.Items.Item(e.Item).Text = "BatchJobs" Then
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageIDs.ENG
                     MessageBox.Show("Unable to rename Router-SELTEVIA Automation Suite folders.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Case 2
+                Case LanguageIDs.CHS
                     MessageBox.Show("不能重新命名 BatchJobs 文件夹。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case Else
                     MessageBox.Show("Unable to rename Router-SELTEVIA Automation Suite folders.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -244,10 +244,10 @@ Partial Public Class frmMainExpert
 
             If My.Application.objAcad.DoesScrapKnowledgeExist(strKnowledge) = False Then
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageIDs.ENG
                         idResult = MessageBox.Show("Scrap Management is turned-on but the Scrap Knowledge is missing from the Knowledge File." _
                             & vbNewLine & vbNewLine & "The scrap will not be inventoried.  Do you want to want to run the job?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                    Case 2
+                    Case LanguageIDs.CHS
                         idResult = MessageBox.Show("Scrap Management is turned-on but the Scrap Knowledge is missing from the Knowledge File." _
                             & vbNewLine & vbNewLine & "The scrap will not be inventoried.  Do you want to want to run the job?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                     Case Else
@@ -371,9 +371,9 @@ Partial Public Class frmMainExpert
 
         If strMsg <> "" Then
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageIDs.ENG
                     MessageBox.Show("Data Output Folder does not exist for:" & vbNewLine & vbNewLine & strMsg, MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Case 2
+                Case LanguageIDs.CHS
                     MessageBox.Show("Data Output Folder does not exist for:" & vbNewLine & vbNewLine & strMsg, MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case Else
                     MessageBox.Show("Data Output Folder does not exist for:" & vbNewLine & vbNewLine & strMsg, MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -420,9 +420,9 @@ Partial Public Class frmMainExpert
         status.Dispose()
 
         Select Case Data.Defaults.LanguageId
-            Case 1
+            Case LanguageIDs.ENG
                 MessageBox.Show("AutoNest Parts and Task Folders have been cleared.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Case 2
+            Case LanguageIDs.CHS
                 MessageBox.Show("AutoNest Parts and Task Folders have been cleared.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Case Else
                 MessageBox.Show("AutoNest Parts and Task Folders have been cleared.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -438,9 +438,9 @@ Partial Public Class frmMainExpert
             My.Computer.FileSystem.CopyFile("C:\Router-SELTEVIA\Automation\bin\startup.dwg", "C:\Router-SELTEVIA\Automation\startup.dwg", True)
 
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageIDs.ENG
                     MessageBox.Show("Startup.dwg restored.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Case 2
+                Case LanguageIDs.CHS
                     MessageBox.Show("Startup.dwg restored.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case Else
                     MessageBox.Show("Startup.dwg restored.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -448,9 +448,9 @@ Partial Public Class frmMainExpert
 
         Catch ex As Exception
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageIDs.ENG
                     MessageBox.Show("Restore of Startup.dwg failed.  Please contact Technical Support for further assistance.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                Case 2
+                Case LanguageIDs.CHS
                     MessageBox.Show("Restore of Startup.dwg failed.  Please contact Technical Support for further assistance.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Case Else
                     MessageBox.Show("Restore of Startup.dwg failed.  Please contact Technical Support for further assistance.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -548,9 +548,9 @@ Partial Public Class frmMainExpert
         Else
 
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageIDs.ENG
                     MessageBox.Show("Select a DOIT File to edit.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Case 2
+                Case LanguageIDs.CHS
                     MessageBox.Show("Select a DOIT File to edit.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case Else
                     MessageBox.Show("Select a DOIT File to edit.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -583,9 +583,9 @@ Partial Public Class frmMainExpert
 
         If strMsg <> "" Then
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageIDs.ENG
                     MessageBox.Show("Data Output Folder does not exist for:" & vbNewLine & vbNewLine & strMsg, MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Case 2
+                Case LanguageIDs.CHS
                     MessageBox.Show("Data Output Folder does not exist for:" & vbNewLine & vbNewLine & strMsg, MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case Else
                     MessageBox.Show("Data Output Folder does not exist for:" & vbNewLine & vbNewLine & strMsg, MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)

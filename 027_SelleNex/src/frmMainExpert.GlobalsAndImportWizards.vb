@@ -219,11 +219,11 @@ Partial Public Class frmMainExpert
                 If UCase(sScn) = "SCN" Then
 
                     Select Case Data.Defaults.LanguageId
-                        Case 1
+                        Case LanguageIDs.ENG
                             MessageBox.Show("Macros are not valid in this context. Only Macro's contained in a job can be edited", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             ' Exit Sub inside Try still runs Finally, so both forms are disposed.
                             Exit Sub
-                        Case 2
+                        Case LanguageIDs.CHS
                             MessageBox.Show("Macros are not valid in this context. Only Macro's contained in a job can be edited", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit Sub
                         Case Else

@@ -184,9 +184,9 @@ Partial Public Class frmMainExpert
                     ' LanguageId 2 shows the Chinese text; 1 and any other value fall back to
                     ' English.
                     Select Case Data.Defaults.LanguageId
-                        Case 1
+                        Case LanguageIDs.ENG
                             MessageBox.Show("Select a job prior to setting Job Defaults.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Case 2
+                        Case LanguageIDs.CHS
                             MessageBox.Show("在落下之前选择一份工作 Job Defaults.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Case Else
                             MessageBox.Show("Select a job prior to setting Job Defaults.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -196,9 +196,9 @@ Partial Public Class frmMainExpert
         Else
             ' The same language rule applies: 2 gives Chinese, anything else gives English.
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageIDs.ENG
                     MessageBox.Show("Select a job prior to adding a part.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Case 2
+                Case LanguageIDs.CHS
                     MessageBox.Show("在加部分之前选择一份工作。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case Else
                     MessageBox.Show("Select a job prior to adding a part.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -147,9 +147,9 @@ Partial Public Class frmMainExpert
                     Data.dvFolderStructures.RowFilter = "FolderName = '" & e.Label.Replace("'", "''") & "' AND SubordinateTo = '" & arrayFolderLevels(mintArrayIndex) & "'"
                     If Data.dvFolderStructures.Count > 0 Then
                         Select Case Data.Defaults.LanguageId
-                            Case 1
+                            Case LanguageIDs.ENG
                                 MessageBox.Show("A folder with that name already exists.  Please enter another name.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Case 2
+                            Case LanguageIDs.CHS
                                 MessageBox.Show("带那个名字的一个文件夹已经存在。请进入另一个名字。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Case Else
                                 MessageBox.Show("A folder with that name already exists.  Please enter another name.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -188,9 +188,9 @@ Partial Public Class frmMainExpert
 
                     If Data.dvJobRecords.Count > 0 Then
                         Select Case Data.Defaults.LanguageId
-                            Case 1
+                            Case LanguageIDs.ENG
                                 MessageBox.Show("A job with that name already exists.  Please enter another name.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Case 2
+                            Case LanguageIDs.CHS
                                 MessageBox.Show("带那个名字的一份工作已经存在。请进入另一个名字。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Case Else
                                 MessageBox.Show("A job with that name already exists.  Please enter another name.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -208,9 +208,9 @@ Partial Public Class frmMainExpert
 
                         If intSearchSpace >= 0 Then
                             Select Case Data.Defaults.LanguageId
-                                Case 1
+                                Case LanguageIDs.ENG
                                     MessageBox.Show("Spaces are not allowed in job and folder names.  The spaces have been removed.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                Case 2
+                                Case LanguageIDs.CHS
                                     MessageBox.Show("空间不在工作和文件夹名字中被允许。空间被脱下了。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Case Else
                                     MessageBox.Show("Spaces are not allowed in job and folder names.  The spaces have been removed.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -83,9 +83,9 @@ Partial Public Class frmMainExpert
                 ' Every language branch shows the same English text, so a new language only
                 ' changes what the user reads if its case gets its own string.
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageIDs.ENG
                         MessageBox.Show("ShapeDone Part is not possible when Code This Single Part is selected.", MSGBOX_CAPTION, MessageBoxButtons.OK)
-                    Case 2
+                    Case LanguageIDs.CHS
                         MessageBox.Show("ShapeDone Part is not possible when Code This Single Part is selected.", MSGBOX_CAPTION, MessageBoxButtons.OK)
                     Case Else
                         MessageBox.Show("ShapeDone Part is not possible when Code This Single Part is selected.", MSGBOX_CAPTION, MessageBoxButtons.OK)

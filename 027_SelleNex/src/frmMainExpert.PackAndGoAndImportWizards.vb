@@ -489,9 +489,9 @@ Partial Public Class frmMainExpert
             Next
             If Skip = True Then
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageIDs.ENG
                         MessageBox.Show("Folders can not be added as a Batched Job.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Case 2
+                    Case LanguageIDs.CHS
                         MessageBox.Show("文件夹不能够被加如 Batched Job.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Case Else
                         MessageBox.Show("Folders can not be added as a Batched Job.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)

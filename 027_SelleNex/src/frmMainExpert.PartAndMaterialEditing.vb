@@ -70,9 +70,9 @@ Partial Public Class frmMainExpert
             Dim rsp As DialogResult
             ' LanguageId 1 is English and 2 is Chinese. Any other value falls back to English.
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageIDs.ENG
                     rsp = MessageBox.Show("Are you sure you want to delete the selected part(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                Case 2
+                Case LanguageIDs.CHS
                     rsp = MessageBox.Show("你肯定你想删除被选择的部分吗？", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 Case Else
                     rsp = MessageBox.Show("Are you sure you want to delete the selected part(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
@@ -175,9 +175,9 @@ Partial Public Class frmMainExpert
                     ' Parts cannot be added until the job has a default material.
                     If IsDBNull(Data.dvJobRecords(0).Item("DefaultMaterial")) OrElse Data.dvJobRecords(0).Item("DefaultMaterial") = "" Then
                         Select Case Data.Defaults.LanguageId
-                            Case 1
+                            Case LanguageIDs.ENG
                                 MessageBox.Show("A material for the job must be selected prior to adding parts.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Case 2
+                            Case LanguageIDs.CHS
                                 MessageBox.Show("用于工作的一种材料必须在加部分之前被选择。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Case Else
                                 MessageBox.Show("A material for the job must be selected prior to adding parts.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -190,9 +190,9 @@ Partial Public Class frmMainExpert
                     Cursor.Current = Cursors.Default
                 Else
                     Select Case Data.Defaults.LanguageId
-                        Case 1
+                        Case LanguageIDs.ENG
                             MessageBox.Show("Select a job prior to adding a part.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Case 2
+                        Case LanguageIDs.CHS
                             MessageBox.Show("在加部分之前选择一份工作。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Case Else
                             MessageBox.Show("Select a job prior to adding a part.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -218,9 +218,9 @@ Partial Public Class frmMainExpert
 
             Dim rsp As DialogResult
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageIDs.ENG
                     rsp = MessageBox.Show("Are you sure you want to delete the selected part(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                Case 2
+                Case LanguageIDs.CHS
                     rsp = MessageBox.Show("你肯定你想删除被选择的部分吗？", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 Case Else
                     rsp = MessageBox.Show("Are you sure you want to delete the selected part(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
@@ -288,9 +288,9 @@ Partial Public Class frmMainExpert
                 Cursor.Current = Cursors.Default
                 Select Case Data.Defaults.LanguageId
 
-                    Case 1
+                    Case LanguageIDs.ENG
                         MessageBox.Show("Please select a part to edit.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Case 2
+                    Case LanguageIDs.CHS
                         MessageBox.Show("请选择部分编辑。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Case Else
                         MessageBox.Show("Please select a part to edit.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -303,9 +303,9 @@ Partial Public Class frmMainExpert
                 Cursor.Current = Cursors.Default
                 Select Case Data.Defaults.LanguageId
 
-                    Case 1
+                    Case LanguageIDs.ENG
                         MessageBox.Show("Only one part can be edited at a time." & ControlChars.CrLf & ControlChars.CrLf & "Please select only one part.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Case 2
+                    Case LanguageIDs.CHS
                         MessageBox.Show("仅仅一部分能够一次被编辑。" & ControlChars.CrLf & ControlChars.CrLf & "Please select only one part.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Case Else
                         MessageBox.Show("Only one part can be edited at a time." & ControlChars.CrLf & ControlChars.CrLf & "Please select only one part.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -497,9 +497,9 @@ Partial Public Class frmMainExpert
                 fJobTree.Dispose()
             Else
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageIDs.ENG
                         MessageBox.Show("Select a job prior to adding an assembly.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Case 2
+                    Case LanguageIDs.CHS
                         MessageBox.Show("在加一次集会之前选择一份工作。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Case Else
                         MessageBox.Show("Select a job prior to adding an assembly.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -507,9 +507,9 @@ Partial Public Class frmMainExpert
             End If
         Else
             Select Case Data.Defaults.LanguageId
-                Case 1
+                Case LanguageIDs.ENG
                     MessageBox.Show("Select a job prior to adding an assembly.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Case 2
+                Case LanguageIDs.CHS
                     MessageBox.Show("在加一次集会之前选择一份工作。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case Else
                     MessageBox.Show("Select a job prior to adding an assembly.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)

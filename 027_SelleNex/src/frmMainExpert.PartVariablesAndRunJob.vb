@@ -159,9 +159,9 @@ Partial Public Class frmMainExpert
 
                 ' Every branch shows the same English text.
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageIDs.ENG
                         MessageBox.Show("Variable names and values must not be the same as AutoCAD or Router-SELTEVIA Reserved Words.  Please enter a name or value that is not a reserved word.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Case 2
+                    Case LanguageIDs.CHS
                         MessageBox.Show("Variable names and values must not be the same as AutoCAD or Router-SELTEVIA Reserved Words.  Please enter a name or value that is not a reserved word.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Case Else
                         MessageBox.Show("Variable names and values must not be the same as AutoCAD or Router-SELTEVIA Reserved Words.  Please enter a name or value that is not a reserved word.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -180,9 +180,9 @@ Partial Public Class frmMainExpert
 
                 Dim Msg As DialogResult
                 Select Case Data.Defaults.LanguageId
-                    Case 1 'English (US)
+                    Case LanguageIDs.ENG 'English (US)
                         Msg = MessageBox.Show("Are you sure you want to delete the selected dynamic variable(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                    Case 2 'Chinese (Simplified)
+                    Case LanguageIDs.CHS 'Chinese (Simplified)
                         Msg = MessageBox.Show("你肯定你想删除被选择的有活力的变量吗？", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                     Case Else
                         Msg = MessageBox.Show("Are you sure you want to delete the selected dynamic variable(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
@@ -298,9 +298,9 @@ Partial Public Class frmMainExpert
                 If CDbl(e.FormattedValue) < 0 Then 'Raises the error if a value less than zero is entered by the user.
 
                     Select Case Data.Defaults.LanguageId
-                        Case 1 'English (US)
+                        Case LanguageIDs.ENG 'English (US)
                             MessageBox.Show("Value can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Case 2 'Chinese (Simplified)
+                        Case LanguageIDs.CHS 'Chinese (Simplified)
                             MessageBox.Show("价值能够不是少于 0。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Case Else
                             MessageBox.Show("Value can not be less than 0.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -421,9 +421,9 @@ Partial Public Class frmMainExpert
 
             Dim Msg As DialogResult
             Select Case Data.Defaults.LanguageId
-                Case 1 'English (US)
+                Case LanguageIDs.ENG 'English (US)
                     Msg = MessageBox.Show("Are you sure you want to delete the selected dynamic variable(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                Case 2 'Chinese (Simplified)
+                Case LanguageIDs.CHS 'Chinese (Simplified)
                     Msg = MessageBox.Show("你肯定你想删除被选择的有活力的变量吗？", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 Case Else
                     Msg = MessageBox.Show("Are you sure you want to delete the selected dynamic variable(s)?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
@@ -509,9 +509,9 @@ Partial Public Class frmMainExpert
                     Else
 
                         Select Case Data.Defaults.LanguageId
-                            Case 1 'English (US)
+                            Case LanguageIDs.ENG 'English (US)
                                 MessageBox.Show("A job must be selected prior to clicking Run Job.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Case 2 'Chinese (Simplified)
+                            Case LanguageIDs.CHS 'Chinese (Simplified)
                                 MessageBox.Show("一份工作必须被选择在单击之前 Run Job.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Case Else
                                 MessageBox.Show("A job must be selected prior to clicking Run Job.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -525,11 +525,11 @@ Partial Public Class frmMainExpert
                     ' the job view holds several records.
                     Select Case Data.Defaults.LanguageId
 
-                        Case 1 'English (US)
+                        Case LanguageIDs.ENG 'English (US)
                             MessageBox.Show("Only one job can be selected when running a job.", MSGBOX_CAPTION,
                                             MessageBoxButtons.OK, MessageBoxIcon.Information)
 
-                        Case 2
+                        Case LanguageIDs.CHS
                             MessageBox.Show("一份工作必须被选择在单击之前 Run Job.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                         Case Else
@@ -543,9 +543,9 @@ Partial Public Class frmMainExpert
 
                     ' Reached with nothing selected and at most one job record in the view.
                     Select Case Data.Defaults.LanguageId
-                        Case 1 'English (US)
+                        Case LanguageIDs.ENG 'English (US)
                             MessageBox.Show("A job must be selected prior to clicking Run Job.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Case 2 'Chinese (Simplified)
+                        Case LanguageIDs.CHS 'Chinese (Simplified)
                             MessageBox.Show("一份工作必须被选择在单击之前 Run Job.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Case Else
                             MessageBox.Show("A job must be selected prior to clicking Run Job.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -106,9 +106,9 @@ Partial Public Class frmMainExpert
                                 If .Item(0)("FolderGUID") = drNew("FolderGUID") Then
                                     If ("CopyOf_" & .Item(0)("JobName")).ToString.Length > 50 Then
                                         Select Case data.Defaults.LanguageId
-                                            Case 1
+                                            Case LanguageIDs.ENG
                                                 MessageBox.Show("CopyOf_" & .Item(0)("JobName") & " exceeds 50 characters which is the maximum length of a job name.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                            Case 2
+                                            Case LanguageIDs.CHS
                                                 MessageBox.Show("CopyOf_" & .Item(0)("JobName") & " 超过 50 字那是一个工作名字的最大长度。", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                             Case Else
                                                 MessageBox.Show("CopyOf_" & .Item(0)("JobName") & " exceeds 50 characters which is the maximum length of a job name.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)

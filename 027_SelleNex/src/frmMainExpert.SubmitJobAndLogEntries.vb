@@ -82,9 +82,9 @@ Partial Public Class frmMainExpert
             ' here.
             If CBool(Data.dvJobRecords(0)("RepeatedLayout") = 1 And Data.dvSystemDefaults(0)("ScrapManagement") = True) Then
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageIDs.ENG
                         MessageBox.Show("This job has 'One NC Code File Per Sheet' checked.  This is incompatible with Scrap Management which is currently enabled.  Disabling 'One NC Code File Per Sheet'", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Case 2
+                    Case LanguageIDs.CHS
                         MessageBox.Show("This job has 'One NC Code File Per Sheet' checked.  This is incompatible with Scrap Management which is currently enabled.  Disabling 'One NC Code File Per Sheet'", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Case Else
                         MessageBox.Show("This job has 'One NC Code File Per Sheet' checked.  This is incompatible with Scrap Management which is currently enabled.  Disabling 'One NC Code File Per Sheet'", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -95,9 +95,9 @@ Partial Public Class frmMainExpert
             ' The same reset applies when the job is set not to inventory scrap.
             If CBool(Data.dvJobRecords(0)("RepeatedLayout") = 1 And Data.dvJobRecords(0)("DontInventoryScrap") = 1) Then
                 Select Case Data.Defaults.LanguageId
-                    Case 1
+                    Case LanguageIDs.ENG
                         MessageBox.Show("This job has 'One NC Code File Per Sheet' checked.  This is incompatible with Scrap Management which is currently enabled.  Disabling 'One NC Code File Per Sheet'", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Case 2
+                    Case LanguageIDs.CHS
                         MessageBox.Show("This job has 'One NC Code File Per Sheet' checked.  This is incompatible with Scrap Management which is currently enabled.  Disabling 'One NC Code File Per Sheet'", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Case Else
                         MessageBox.Show("This job has 'One NC Code File Per Sheet' checked.  This is incompatible with Scrap Management which is currently enabled.  Disabling 'One NC Code File Per Sheet'", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
