@@ -39,7 +39,6 @@ Partial Public Class frmMainExpert
 
 #Region "Globals"
 
-    Dim bWasAJobItem As Boolean = False
     Dim bDynAdded As Boolean = False
     Dim bJobChange As Boolean = False
     ''' <summary>
@@ -49,8 +48,6 @@ Partial Public Class frmMainExpert
     Dim dvBatchJobRecords As New DataView
     Dim dtBatchJobRecords As New DataTable
     Dim oneTime As Boolean = True
-
-    Private c As String
 
 #End Region
 

@@ -273,7 +273,6 @@ Partial Public Class frmMainExpert
 
 #Region "Variables"
     Dim bTmpPreview As Boolean
-    Dim bTmpTaggedVariables As Boolean
     ''' <summary>
     ''' This starts at 0, which is also the index of the first row. A read before any row has been
     ''' recorded therefore points at row 0, not at no row. DataGridView cell events report -1 for
@@ -309,8 +308,6 @@ Partial Public Class frmMainExpert
     ''' member before then throws NullReferenceException.
     ''' </summary>
     Dim Macro As clsMacroFunctions
-
-    Dim bPreviewLarge As Boolean
 
     'Flags for the dgparts grid
     Dim bDeletingPart As Boolean
