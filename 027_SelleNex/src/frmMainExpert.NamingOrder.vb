@@ -187,7 +187,6 @@ Partial Public Class frmMainExpert
 ' Any run-time error ends GenName here and shows the error text, and part rows already updated in the loop
 ' keep their new names.
 ErrHandler:
-        Dim errnum As Integer = Err.Number
         MessageBox.Show(Err.Description)
     End Sub
 
@@ -308,7 +307,6 @@ ErrHandler:
 ' The return value was never assigned before this point, so a failure returns Nothing and Len of
 ' that is 0.
 errhandler:
-        Dim errnum As Integer = Err.Number
         Exit Function
     End Function
 
@@ -622,7 +620,6 @@ errhandler:
 
 ' Unlike GenName, a failure here is reported to the user with the error text.
 ErrHand:
-        Dim errnum As Integer = Err.Number
         MessageBox.Show(Err.Description)
 
     End Sub
@@ -688,7 +685,6 @@ ErrHand:
 
 ' After the message the return value is still Nothing, so a caller checking the length sees 0.
 ErrHand:
-        Dim errnum As Integer = Err.Number
         MessageBox.Show(Err.Description)
     End Function
 
