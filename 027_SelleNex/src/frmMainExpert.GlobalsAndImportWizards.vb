@@ -329,7 +329,6 @@ Partial Public Class frmMainExpert
         Dim sSaveFilter As String
 
         Macro = New clsMacroFunctions
-        Dim i As Integer = 0
         sSaveFilter = Data.dvTagVars.RowFilter
 
         Data.dvTagVars.RowFilter = "PartGuid = '" & psGUID & "'"

@@ -35,7 +35,6 @@ Partial Public Class frmMainExpert
     Private Sub LoadlvJobsData(ByVal strFolderGUID As String, ByVal bSave As Boolean)
 
         Dim objItem As System.Windows.Forms.ListViewItem
-        Dim intColumnNum As Integer
         Dim i As Integer
 
         Call WriteLog(System.Reflection.MethodBase.GetCurrentMethod.DeclaringType.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -134,7 +133,6 @@ Partial Public Class frmMainExpert
         If lvJobs.SelectedItems.Count > 0 Then
             Dim objSelectedItem As System.Windows.Forms.ListViewItem
             Dim strText As String
-            Dim strArray As String()
             Dim intSearchSpace As Integer
 
             objSelectedItem = lvJobs.SelectedItems.Item(0)

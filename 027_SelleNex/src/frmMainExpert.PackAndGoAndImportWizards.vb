@@ -174,7 +174,6 @@ Partial Public Class frmMainExpert
         Refresh()
 
         Dim xcl As New rcIWXCL.clsXCLMain
-        Dim dc As New rcIWDataCollection.clsDataCollection
         Dim ds As New DataSet
 
         WriteLog(Reflection.MethodInfo.GetCurrentMethod.DeclaringType.ToString, _
@@ -353,7 +352,6 @@ Partial Public Class frmMainExpert
     Private Sub mnuIW_PackAndGo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuIW_PackAndGo.Click
         Cursor.Current = Cursors.WaitCursor
         Dim pang As New rcIWPackAndGo.clsPackAndGo
-        Dim dc As New rcIWDataCollection.clsDataCollection
 
         Try
             Cursor.Current = Cursors.WaitCursor
