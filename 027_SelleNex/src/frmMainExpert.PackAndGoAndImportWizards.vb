@@ -22,7 +22,7 @@ Partial Public Class frmMainExpert
 
             fg.InitClass(Data)
             Data.dvFolderStructures.RowFilter = ""
-            Dim skip As Boolean
+            Dim bPacked As Boolean
             Dim FolderIndex As String()
             ReDim FolderIndex(Data.dvFolderStructures.Count)
 
@@ -88,11 +88,11 @@ Partial Public Class frmMainExpert
                 Data.dvDynVars.RowFilter = "JobGUID = '" & JobGUIDs.GetValue(i) & "'"
                 ' When Pack returns False, the run stops at this job. Later jobs are not packed,
                 ' the per-job files are not removed and no completion message is shown.
-                skip = pack.Pack(JobGUIDs.GetValue(i), JobGUIDs.Length - 2)
+                bPacked = pack.Pack(JobGUIDs.GetValue(i), JobGUIDs.Length - 2)
                 ProgressBar1.Visible = True
                 ProgressBar1.Value = i + 1
 
-                If skip Then
+                If bPacked Then
                     If JobGUIDs.Length - 2 > 0 Then
                         iPAG.Add(Data.dvSystemDefaults(0).Item("ZALNENIXPath") & "\PackAndGo\" & _
                         Data.dvJobRecords(0).Item("JobName") & "_" & Data.dvJobRecords(0).Item("JobGUID") & ".pag", False)
