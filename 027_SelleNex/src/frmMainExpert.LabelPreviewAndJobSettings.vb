@@ -262,12 +262,12 @@ Partial Public Class frmMainExpert
     ''' Offers to switch the job's post to the one the knowledge drawing was made with.
     ''' </summary>
     Private Sub btnPrimaryPostMessage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrimaryPostMessage.Click
-        Dim str As String = My.Application.objAcad.GetPost(Data.dvSystemDefaults(0)("KnwDwgDir") & "\" & cboPrimaryKnows.Text)
-        frmMainMessage.btnSelectCorrectPost.Text = "Select " & str
+        Dim strKnowledgePost As String = My.Application.objAcad.GetPost(Data.dvSystemDefaults(0)("KnwDwgDir") & "\" & cboPrimaryKnows.Text)
+        frmMainMessage.btnSelectCorrectPost.Text = "Select " & strKnowledgePost
         ' Mid(..., 4) drops the "?" and the two spaces that GetPost puts before the warning text.
         ' Keep the two in step.
         If frmMainMessage.ShowMe(Mid(btnPrimaryPostMessage.Text, 4), True) Then
-            cboPrimaryPosts.Text = str
+            cboPrimaryPosts.Text = strKnowledgePost
         End If
     End Sub
 
@@ -284,14 +284,14 @@ Partial Public Class frmMainExpert
                 If My.Computer.FileSystem.FileExists(Data.dvSystemDefaults(0)("KnwDwgDir") & "\" & cboPrimaryKnows.Text) Then
                     ' This call is reached only when the drawing file exists. If the file is
                     ' missing, the button keeps its previous visibility.
-                    Dim str As String = My.Application.objAcad.GetPost(Data.dvSystemDefaults(0)("KnwDwgDir") & "\" & cboPrimaryKnows.Text)
+                    Dim strKnowledgePost As String = My.Application.objAcad.GetPost(Data.dvSystemDefaults(0)("KnwDwgDir") & "\" & cboPrimaryKnows.Text)
                     ' Post names are compared ignoring case.
-                    If cboPrimaryPosts.Text.ToUpper <> str.ToUpper Then
+                    If cboPrimaryPosts.Text.ToUpper <> strKnowledgePost.ToUpper Then
                         btnPrimaryPostMessage.Text = "?  The post used to create the knowledge is not" & vbNewLine & _
                                                      "the same as the post selected for this job." & vbNewLine & vbNewLine & _
                                                      "Depending on your post, this may or" & vbNewLine & _
                                                      "may not cause parts to be cut incorrectly." & vbNewLine & vbNewLine & _
-                                                     "Knowledge Post: " & str & vbNewLine & _
+                                                     "Knowledge Post: " & strKnowledgePost & vbNewLine & _
                                                      "Job Post: " & cboPrimaryPosts.Text
                         btnPrimaryPostMessage.Visible = True
 
