@@ -243,9 +243,9 @@ Partial Public Class frmMainExpert
             ' means none was saved yet. The toolbar is cleared and rebuilt only from names matched
             ' below, so a button left out of this chain disappears once an order exists. Unknown
             ' names are skipped.
-            Dim sTemp As String = GetSetting("Mac2Code", "Buttons", "Order", "1")
-            If sTemp <> "1" Then
-                Dim arrLinks As String() = sTemp.Split(",")
+            Dim sButtonOrder As String = GetSetting("Mac2Code", "Buttons", "Order", "1")
+            If sButtonOrder <> "1" Then
+                Dim arrLinks As String() = sButtonOrder.Split(",")
                 Dim itemCol As ToolStripItemCollection = tsMain.Items
                 itemCol.Clear()
                 For i As Integer = 0 To arrLinks.Length - 1
@@ -359,19 +359,19 @@ Partial Public Class frmMainExpert
             dr = Nothing
             Data.SaveSystemDefaults()
 
-            Dim s As String
+            Dim sButtonOrder As String
             ' Joins item names without a trailing comma, e.g. "tsbNewFolder,tsbNewJob,tsbRunJob",
             ' the format the load code splits on.
             For i As Integer = 0 To tsMain.Items.Count - 1
                 If i = tsMain.Items.Count - 1 Then
-                    s += tsMain.Items(i).Name
+                    sButtonOrder += tsMain.Items(i).Name
                 Else
-                    s += tsMain.Items(i).Name + ","
+                    sButtonOrder += tsMain.Items(i).Name + ","
                 End If
 
             Next
 
-            SaveSetting("Mac2Code", "Buttons", "Order", s)
+            SaveSetting("Mac2Code", "Buttons", "Order", sButtonOrder)
 
             Data.CloseConn()
 
