@@ -349,8 +349,8 @@ Partial Public Class frmMainExpert
 				If dgLogEntries.SelectedRows.Count = 0 Then dgLogEntries.CurrentRow.Selected = True
 				' The loop runs backwards because removing a grid row shrinks SelectedRows.
 				For i As Integer = dgLogEntries.SelectedRows.Count - 1 To 0 Step -1
-					Dim s As String
-					s = dgLogEntries.Item("LogGUID", dgLogEntries.SelectedRows(i).Index).Value
+					Dim sLogGUID As String
+					sLogGUID = dgLogEntries.Item("LogGUID", dgLogEntries.SelectedRows(i).Index).Value
 					' From the Delete key the grid removes its own rows, so only the menu path
 					' removes them here.
 					If Not (bFromKeyDown) Then
@@ -358,7 +358,7 @@ Partial Public Class frmMainExpert
 					End If
 					' The view is filtered to one LogGUID to find its data row, then reset to the
 					' job afterwards.
-					Data.dvLogEntries.RowFilter = "LogGUID = '" & s & "'"
+					Data.dvLogEntries.RowFilter = "LogGUID = '" & sLogGUID & "'"
 					If Data.dvLogEntries.Count > 0 Then
 						Data.dvLogEntries(0).Delete()
 					End If
