@@ -374,7 +374,6 @@ Partial Public Class frmMainExpert
         'NOTES:
         '----------------------------------------------------------------
         Dim r As Integer
-        Dim strTaggedGUID As String
 
         ' A new clsMacroFunctions is made for each call, so no entries read for an earlier file
         ' remain.
@@ -416,8 +415,7 @@ Partial Public Class frmMainExpert
                     If Utilities.AllTrim(.SCNs(r + 1).Field5, True) = "TAGGED" Then
                         ' Each tagged entry gets its own GUID, so repeated names make separate
                         ' records.
-                        strTaggedGUID = Utilities.ReturnGUID()
-                        Data.AddTaggedVar(strTaggedGUID, pstrPartGUID, .SCNs(r + 1).Field2, _
+                        Data.AddTaggedVar(Utilities.ReturnGUID(), pstrPartGUID, .SCNs(r + 1).Field2, _
                                     .SCNs(r + 1).Field4, .SCNs(r + 1).Field3)
                     End If
 
@@ -448,7 +446,6 @@ Partial Public Class frmMainExpert
         '     to read_a_macro_from_file
         '----------------------------------------------------------------
         Dim r As Integer
-        Dim strDynamicGUID As String
 
         Macro = Nothing
         Macro = New clsMacroFunctions
@@ -465,8 +462,7 @@ Partial Public Class frmMainExpert
                 While r < .SCNs.Count
                     'Dynamic Variables
                     If Utilities.AllTrim(.SCNs(r + 1).Field5, True) = "DYNAMIC" Then
-                        strDynamicGUID = Utilities.ReturnGUID()
-                        AddDynVar(strDynamicGUID, pstrJobGUID, _
+                        AddDynVar(Utilities.ReturnGUID(), pstrJobGUID, _
                            .SCNs(r + 1).Field2, _
                                 .SCNs(r + 1).Field4, .SCNs(r + 1).Field3)
                     End If

@@ -76,9 +76,8 @@ Partial Public Class frmMainExpert
                         ElseIf bCopy Then
                             If iCnt = lvItems.Length - 1 Then bCopy = False
                             If lvItems(iCnt).SubItems(4).Text = "Folder" Then
-                                Dim sNewFolderGUID As String = Utilities.ReturnGUID()
                                 drNew = data.ds.Tables("FolderStructures").NewRow
-                                drNew("FolderGUID") = sNewFolderGUID
+                                drNew("FolderGUID") = Utilities.ReturnGUID()
                             Else
                                 If tslJob.Text = "\Job Library\BatchJobs" Then
                                     AddToBatchJob(lvItems(iCnt).Text, lvItems(iCnt).SubItems(3).Text)
