@@ -93,7 +93,7 @@ Partial Public Class frmMainExpert
         Dim i As Integer
         Dim strPartGUID As String
         Dim bIsAssembly As Boolean
-        Dim lNewPartNum As Integer
+        Dim intNewPartNum As Integer
         Dim intNewIndex As Integer
         Dim strPartName As String
         Dim strMat As String
@@ -135,13 +135,13 @@ Partial Public Class frmMainExpert
                     strPartGUID = Utilities.ReturnGUID()
 
                     If dgParts.RowCount = 0 Then
-                        lNewPartNum = 1
+                        intNewPartNum = 1
                     Else
                         ' The new number is the last grid row's PartNum plus one, so it follows
                         ' grid order, not the highest number; e.g. last row 7 gives 8.
                         ' AddPartToDataGrid works out the same value after adding its row, from
                         ' row RowCount - 2.
-                        lNewPartNum = dgParts.Item("PartNum", dgParts.RowCount - 1).Value + 1
+                        intNewPartNum = dgParts.Item("PartNum", dgParts.RowCount - 1).Value + 1
                     End If
 
                     'Add a part to the list and part record
@@ -196,7 +196,7 @@ Partial Public Class frmMainExpert
                                     Data.dvJobRecords(0)("DOITFile"), Data.dvJobRecords(0)("PrimaryDrawing"), _
                                         Data.dvJobRecords(0)("SecondaryDrawing"), _
                                             Data.dvJobRecords(0)("PrimaryPost"), Data.dvJobRecords(0)("SecondaryPost"), _
-                                            False, 90, CStr(lNewPartNum), lNewPartNum, "", "", "", False, False, _
+                                            False, 90, CStr(intNewPartNum), intNewPartNum, "", "", "", False, False, _
                                             False, True, Data.dvJobRecords(0)("StartPointLong"), _
                                             False, "", True, True, True, True, True, True, "Same as Material", _
                                             Data.dvJobRecords(0)("DefaultFillerQty"), False, "0")
