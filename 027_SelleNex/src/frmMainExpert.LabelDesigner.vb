@@ -14,171 +14,171 @@ Partial Public Class frmMainExpert
         If My.Computer.FileSystem.FileExists("C:\automation_code\labels.rdlc") = True Then
             My.Computer.FileSystem.DeleteFile("C:\automation_code\labels.rdlc")
         End If
-        Dim x As New IO.StreamWriter("C:\automation_code\labels.rdlc")
+        Dim objFileWriter As New IO.StreamWriter("C:\automation_code\labels.rdlc")
         ' Attributes use single quotes so the VB strings need no doubled double quotes. The
         ' declared utf-8 matches the StreamWriter's default encoding.
         Dim tmpstr As String = "<?xml version='1.0' encoding='utf-8'?>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "     <Report xmlns='http://schemas.microsoft.com/sqlserver/reporting/2005/01/reportdefinition' xmlns:rd='http://schemas.microsoft.com/SQLServer/reporting/reportdesigner'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "         <DataSources>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "             <DataSource Name='DummyDataSource'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                 <ConnectionProperties>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                     <ConnectString />"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                     <DataProvider>SQL</DataProvider>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                 </ConnectionProperties>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                 <rd:DataSourceID>3d8a3657-7190-41b9-a6ff-1cf07717eed5</rd:DataSourceID>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "         </DataSource>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "         <DataSource Name='ACCESS_C__JalreMex_Automation_Database_Automation_mdb'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "             <ConnectionProperties>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                 <ConnectString>Provider=Microsoft.Jet.OLEDB.4.0;Data Source=C:\JalreMex\Automation\Database\Automation.mdb</ConnectString>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "             <DataProvider>OLEDB</DataProvider>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "         </ConnectionProperties>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "         <rd:DataSourceID>b9f09c13-1455-43c5-ac7e-14aa63522e0a</rd:DataSourceID>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "         </DataSource>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "     </DataSources>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         ' Margins are fixed at 1in on every side, here and in LeftMargin and TopMargin further
         ' down. Only the label size, field positions and column count come from the form.
         tmpstr = "     <BottomMargin>1in</BottomMargin>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "     <RightMargin>1in</RightMargin>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "     <rd:DrawGrid>true</rd:DrawGrid>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "     <InteractiveWidth>8.5in</InteractiveWidth>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "     <rd:SnapToGrid>true</rd:SnapToGrid>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "     <Body>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         ' The text box is copied in as is, so it must hold a whole number for the report to load.
         ' This sets how many labels sit side by side across the page.
         tmpstr = "         <Columns>" & txtLabelColumns.Text & "</Columns>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "         <ReportItems>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         ' The list repeats its contents once per row of its data set, which gives one label per
         ' row.
         tmpstr = "             <List Name='list1'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                 <Left>0.25in</Left>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                 <ReportItems>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                     <Textbox Name='LabelField3'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         ' Example: ptF(3) = (1.5, 0.25) writes a Left of 1.5in and a Top of 0.25in, measured from
         ' the corner of the list. Every label therefore repeats the same layout.
         tmpstr = "                         <Left>" & ptF(3).X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Left>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <Top>" & ptF(3).Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Top>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <rd:DefaultName>LabelField3</rd:DefaultName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         ' A higher ZIndex draws on top. Where fields overlap, LabelField3 (2) covers LabelField2
         ' (1), which covers LabelField1, which has no ZIndex and so uses the default.
         tmpstr = "                         <ZIndex>2</ZIndex>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <Width>1in</Width>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <Style>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                             <PaddingLeft>2pt</PaddingLeft>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                             <PaddingBottom>2pt</PaddingBottom>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                             <PaddingRight>2pt</PaddingRight>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                             <PaddingTop>2pt</PaddingTop>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         </Style>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <CanGrow>true</CanGrow>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <Height>0.25in</Height>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         ' Fields!LabelField3 must match a Field name declared under dsLabels_labels, or the
         ' expression cannot be resolved.
         tmpstr = "                         <Value>=Fields!LabelField3.Value</Value>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                     </Textbox>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                     <Textbox Name='LabelField2'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <Left>" & ptF(2).X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Left>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <Top>" & ptF(2).Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Top>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <rd:DefaultName>LabelField2</rd:DefaultName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <ZIndex>1</ZIndex>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <Width>1in</Width>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <Style>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                             <PaddingLeft>2pt</PaddingLeft>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                             <PaddingBottom>2pt</PaddingBottom>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                             <PaddingRight>2pt</PaddingRight>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                             <PaddingTop>2pt</PaddingTop>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         </Style>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <CanGrow>true</CanGrow>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <Height>0.25in</Height>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <Value>=Fields!LabelField2.Value</Value>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                     </Textbox>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                     <Textbox Name='LabelField1'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <Left>" & ptF(1).X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Left>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <Top>" & ptF(1).Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Top>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <rd:DefaultName>LabelField1</rd:DefaultName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <Width>1in</Width>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <Style>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                             <PaddingLeft>2pt</PaddingLeft>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                             <PaddingBottom>2pt</PaddingBottom>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         ' Only LabelField1 copies its font and color from lblNestId. LabelField2 and LabelField3
         ' keep the report defaults.
         tmpstr = "                             <FontFamily>" & Me.lblNestId.Font.FontFamily.Name & "</FontFamily>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         If Me.lblNestId.Font.Bold = True Then
             ' 700 is the bold weight in a report definition. When the label is not bold, no weight
             ' is written and normal weight applies.
             tmpstr = "                             <FontWeight>700</FontWeight>"
-            x.WriteLine(tmpstr)
+            objFileWriter.WriteLine(tmpstr)
         End If
         tmpstr = "                             <FontSize>" & Me.lblNestId.Font.Size.ToString(System.Globalization.CultureInfo.InvariantCulture) & "pt</FontSize>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         ' Enum names have no spaces, so the split leaves the whole color name in strColor(0). Any
         ' color other than ControlText is written as its #RRGGBB value.
         Dim strColor As String() = Me.lblNestId.ForeColor.ToKnownColor.ToString().Split(" "c)
@@ -189,347 +189,347 @@ Partial Public Class frmMainExpert
         Else
             tmpstr = "                             <Color>#" & Me.lblNestId.ForeColor.R.ToString("X2") & Me.lblNestId.ForeColor.G.ToString("X2") & Me.lblNestId.ForeColor.B.ToString("X2") & "</Color>"
         End If
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                             <PaddingRight>2pt</PaddingRight>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                             <PaddingTop>2pt</PaddingTop>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         </Style>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <CanGrow>true</CanGrow>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <Height>0.25in</Height>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                         <Value>=Fields!LabelField1.Value</Value>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                     </Textbox>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                 </ReportItems>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         ' Must equal the DataSet Name written further down (dsLabels_labels). This is the data set
         ' whose rows the list repeats over.
         tmpstr = "                 <DataSetName>dsLabels_labels</DataSetName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         ' ptF(0) sets the size of one label. The same width is written again as the report width
         ' near the end.
         tmpstr = "                 <Width>" & ptF(0).X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Width>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "                 <Height>" & ptF(0).Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Height>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "             </List>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "         </ReportItems>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         ' The body height stays fixed at 2in, whatever ptF(0).Y is.
         tmpstr = "         <Height>2in</Height>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "     </Body>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:ReportID>d003bdc4-90a5-4a47-88a4-d156cc85a940</rd:ReportID>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<LeftMargin>1in</LeftMargin>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataSets>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         ' This data set points at DummyDataSource with an empty command, and the list does not
         ' bind to it. None of the text boxes here use its fields, Field1 to Field15.
         tmpstr = "<DataSet Name='DataSet1_Labels'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:DataSetInfo>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:DataSetName>DataSet1</rd:DataSetName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TableName>Labels</rd:TableName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</rd:DataSetInfo>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Query>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:UseGenericDesigner>true</rd:UseGenericDesigner>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<CommandText />"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         ' Must match the DataSource Name 'DummyDataSource' declared at the top.
         tmpstr = "<DataSourceName>DummyDataSource</DataSourceName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Query>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Fields>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='Field1'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>Field1</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='Field2'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>Field2</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='Field3'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>Field3</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='Field4'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>Field4</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='Field5'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>Field5</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='Field6'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>Field6</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='Field7'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>Field7</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='Field8'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>Field8</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='Field9'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>Field9</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='Field10'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>Field10</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='Field11'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>Field11</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='Field12'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>Field12</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='Field13'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>Field13</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='Field14'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>Field14</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='Field15'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>Field15</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Fields>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</DataSet>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataSet Name='dsLabels_labels'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:DataSetInfo>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TableAdapterGetDataMethod>GetData</rd:TableAdapterGetDataMethod>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:DataSetName>dsLabels</rd:DataSetName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TableAdapterFillMethod>Fill</rd:TableAdapterFillMethod>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TableAdapterName>labelsTableAdapter1</rd:TableAdapterName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TableName>labels</rd:TableName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</rd:DataSetInfo>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Query>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:UseGenericDesigner>true</rd:UseGenericDesigner>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         ' The query returns LabelField1 to LabelField15, but expressions can only use the fields
         ' declared below this point.
         tmpstr = "<CommandText>SELECT LabelGUID, JobGUID, LabelField1, LabelField2, LabelField3, LabelField4, LabelField5, LabelField6, LabelField7, LabelField8, LabelField9, LabelField10, LabelField11, LabelField12, LabelField13, LabelField14, LabelField15 FROM labels</CommandText>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         ' Must match the second DataSource Name declared at the top, character for character.
         tmpstr = "<DataSourceName>ACCESS_C__JalreMex_Automation_Database_Automation_mdb</DataSourceName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Query>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Fields>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='LabelGUID'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>LabelGUID</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='JobGUID'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>JobGUID</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='LabelField1'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>LabelField1</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='LabelField2'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>LabelField2</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='LabelField3'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>LabelField3</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='LabelField4'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>LabelField4</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='LabelField5'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>LabelField5</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='LabelField6'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>LabelField6</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='LabelField7'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>LabelField7</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='LabelField8'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>LabelField8</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='LabelField9'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>LabelField9</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Field Name='LabelField10'>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<rd:TypeName>System.String</rd:TypeName>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<DataField>LabelField10</DataField>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Field>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Fields>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</DataSet>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</DataSets>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
 
         ' This matches the list width, so the body is exactly one label wide. With N columns, N of
         ' these sit across the page inside the 1in side margins. Example: 3 columns of 2.5in
         ' labels need 7.5in of width before the margins.
         tmpstr = "<Width>" & ptF(0).X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "in</Width>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "  <InteractiveHeight>11in</InteractiveHeight>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<Language>en-US</Language>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "<TopMargin>1in</TopMargin>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         tmpstr = "</Report>"
-        x.WriteLine(tmpstr)
+        objFileWriter.WriteLine(tmpstr)
         ' Close flushes the buffered text and releases the file. Until then the file on disk is
         ' incomplete and stays locked.
-        x.Close()
+        objFileWriter.Close()
     End Sub
 
     Private Sub lblNestId_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblNestId.MouseDown
