@@ -100,12 +100,12 @@ Partial Public Class frmLSPEngine
                 For Each foundFile As String In anestPartFiles
                     ' The part named 1x1 is never copied. The name test ignores case.
                     If Path.GetFileNameWithoutExtension(foundFile).ToLower <> "1x1" Then
-                        Dim tFI1 As FileInfo
-                        tFI1 = New FileInfo(foundFile)
+                        Dim fiPartFile As FileInfo
+                        fiPartFile = New FileInfo(foundFile)
                         ' Parts are selected by creation time, while tasks are selected by
                         ' last-write time. A part file that existed before the job and was only
                         ' rewritten during it is not copied.
-                        If tFI1.CreationTime >= tStartTime Then
+                        If fiPartFile.CreationTime >= tStartTime Then
                             My.Computer.FileSystem.CopyFile(foundFile, Data.dvSystemDefaults(0).Item("GCodeFileDir") & "\" & sFolderJobName & "\AnestParts\" & Path.GetFileName(foundFile))
                         End If
                     End If
