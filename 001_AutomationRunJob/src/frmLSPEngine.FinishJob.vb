@@ -124,11 +124,11 @@ Partial Public Class frmLSPEngine
 
 
             If sPscFile <> "" Then
-                Dim f As FileInfo
+                Dim fiQueueFile As FileInfo
                 Dim sFile As String
                 For Each sFile In My.Computer.FileSystem.GetFiles(Data.dvSystemDefaults(0).Item("DefaultOutQueue"))
-                    f = My.Computer.FileSystem.GetFileInfo(sFile)
-                    If UCase(f.Extension) = ".PSC" Then
+                    fiQueueFile = My.Computer.FileSystem.GetFileInfo(sFile)
+                    If UCase(fiQueueFile.Extension) = ".PSC" Then
                         My.Computer.FileSystem.DeleteFile(sFile)
                     End If
                 Next
