@@ -468,19 +468,19 @@ Partial Public Class frmLSPEngine
                 End If
 
                 Data.dvPartRecords.RowFilter = "JobGUID = '" & Data.dvJobRecords(0).Item("JobGUID") & "'"
-                Dim partCount As Integer
+                Dim nPartRow As Integer
                 ' Only .vec files for parts of this job, matched by PassedPartName, go into the
                 ' archive.
-                For partCount = 0 To Data.dvPartRecords.Count - 1
-                    If My.Computer.FileSystem.FileExists(sTempFolder & "\AnestParts\" & Data.dvPartRecords(partCount).Item("PassedPartName") & ".vec") Then
-                        oZipFile.Add(sTempFolder & "\AnestParts\" & Data.dvPartRecords(partCount).Item("PassedPartName") & ".vec", True)
+                For nPartRow = 0 To Data.dvPartRecords.Count - 1
+                    If My.Computer.FileSystem.FileExists(sTempFolder & "\AnestParts\" & Data.dvPartRecords(nPartRow).Item("PassedPartName") & ".vec") Then
+                        oZipFile.Add(sTempFolder & "\AnestParts\" & Data.dvPartRecords(nPartRow).Item("PassedPartName") & ".vec", True)
                     End If
                 Next
 
-                For partCount = 0 To Data.dvPartRecords.Count - 1
-                    If My.Computer.FileSystem.FileExists("C:\JalreMex\Automation\wmffiles\" & Data.dvPartRecords(partCount).Item("PassedPartName") & ".wmf") Then
-                        My.Computer.FileSystem.CopyFile("C:\JalreMex\Automation\wmffiles\" & Data.dvPartRecords(partCount).Item("PassedPartName") & ".wmf", sTempFolder & "\wmffiles\" & Data.dvPartRecords(partCount).Item("PassedPartName") & ".wmf")
-                        oZipFile.Add(sTempFolder & "\wmffiles\" & Data.dvPartRecords(partCount).Item("PassedPartName") & ".wmf", True)
+                For nPartRow = 0 To Data.dvPartRecords.Count - 1
+                    If My.Computer.FileSystem.FileExists("C:\JalreMex\Automation\wmffiles\" & Data.dvPartRecords(nPartRow).Item("PassedPartName") & ".wmf") Then
+                        My.Computer.FileSystem.CopyFile("C:\JalreMex\Automation\wmffiles\" & Data.dvPartRecords(nPartRow).Item("PassedPartName") & ".wmf", sTempFolder & "\wmffiles\" & Data.dvPartRecords(nPartRow).Item("PassedPartName") & ".wmf")
+                        oZipFile.Add(sTempFolder & "\wmffiles\" & Data.dvPartRecords(nPartRow).Item("PassedPartName") & ".wmf", True)
                     End If
 
                 Next
