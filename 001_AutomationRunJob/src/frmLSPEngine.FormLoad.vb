@@ -71,10 +71,8 @@ Partial Public Class frmLSPEngine
                 Catch ex As System.IO.IOException
                     ' sFile holds the path being processed when the delete failed, so the message
                     ' names that file.
-                    Dim s As String
-                    s = "An error occurred while attempting to delete " & sFile & "." & vbCrLf & vbCrLf & _
-                        "Please close Windows Explorer/My Computer or software that has this file open, then run the job again."
-                    MessageBox.Show(s, MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("An error occurred while attempting to delete " & sFile & "." & vbCrLf & vbCrLf & _
+                        "Please close Windows Explorer/My Computer or software that has this file open, then run the job again.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Me.Close()
                     Exit Sub
                 End Try
@@ -172,10 +170,8 @@ Partial Public Class frmLSPEngine
                         My.Computer.FileSystem.DeleteFile(sFile)
                     Next
                 Catch ex As System.IO.IOException
-                    Dim s As String
-                    s = "An error occurred while attempting to delete " & sFile & "." & vbCrLf & vbCrLf & _
-                        "Please close Windows Explorer/My Computer or software that has this file open, then run the job again."
-                    MessageBox.Show(s, MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("An error occurred while attempting to delete " & sFile & "." & vbCrLf & vbCrLf & _
+                        "Please close Windows Explorer/My Computer or software that has this file open, then run the job again.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Me.Close()
                     Exit Sub
                 End Try
