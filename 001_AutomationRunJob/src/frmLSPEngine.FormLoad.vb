@@ -38,8 +38,8 @@ Partial Public Class frmLSPEngine
                     ' consheet.dat is read before the queue is cleared below; that clearing keeps
                     ' this file only while ContinuousJobId is set. The empty Catch leaves
                     ' lngContinuousJobId unchanged when the file is missing or unreadable.
-                    Using r As New StreamReader(Data.dvSystemDefaults.Item(0)("DefaultStaticQueue").ToString & "\consheet.dat")
-                        lngContinuousJobId = r.ReadLine
+                    Using ConsheetReader As New StreamReader(Data.dvSystemDefaults.Item(0)("DefaultStaticQueue").ToString & "\consheet.dat")
+                        lngContinuousJobId = ConsheetReader.ReadLine
                     End Using
                 Catch ex As Exception
                 End Try
