@@ -249,7 +249,7 @@ Public Class clsReportInformation
         Dim sLastLine As String
         Dim sTemp As String
         Dim ctr As Integer
-        Dim sWidth As String
+        Dim sEnclosedRect As String
         Dim nParenPos, nIndex As Integer
 
         ' The Catch ends the read at the first line that fails and shows a message. Line items
@@ -319,12 +319,12 @@ Public Class clsReportInformation
 
                     'split on decimal points for width and height to pad right with zeros 
                     Dim arrTemp() As String = sHeightBuffer.Split("."c)
-                    ' sWidth holds the second number first: "(12.5 9.25)" gives "9.250 x 12.500".
+                    ' sEnclosedRect holds the second number first: "(12.5 9.25)" gives "9.250 x 12.500".
                     If arrTemp.Length = 1 Then
-                        sWidth = arrTemp(0) & ".000"
+                        sEnclosedRect = arrTemp(0) & ".000"
                     Else
                         arrTemp(1) = arrTemp(1).PadRight(3, "0"c)
-                        sWidth = arrTemp(0) & "." & arrTemp(1)
+                        sEnclosedRect = arrTemp(0) & "." & arrTemp(1)
                     End If
 
 
@@ -337,10 +337,10 @@ Public Class clsReportInformation
                     ' Splitting on "." assumes the current culture's decimal separator is a
                     ' period, since CDbl and ToString follow that culture.
                     If arrTemp.Length = 1 Then
-                        sWidth = sWidth & " x " & arrTemp(0) & ".000"
+                        sEnclosedRect = sEnclosedRect & " x " & arrTemp(0) & ".000"
                     Else
                         arrTemp(1) = arrTemp(1).PadRight(3, "0"c)
-                        sWidth = sWidth & " x " & arrTemp(0) & "." & arrTemp(1)
+                        sEnclosedRect = sEnclosedRect & " x " & arrTemp(0) & "." & arrTemp(1)
                     End If
 
                     'Get the length of the string buffer
@@ -432,10 +432,10 @@ Public Class clsReportInformation
                         ' as the code alone.
                         If Data.dvMaterials.Count > 0 Then
                             'Add a new line item to the Report Array object that contains all of the specific information for this report
-                            MatReport.Add(AnestMatCode & "--" & Data.dvMaterials.Item(0).Item("MatDesc"), sMatDimensions, "1", CStr(nPriority), sWidth, "")
+                            MatReport.Add(AnestMatCode & "--" & Data.dvMaterials.Item(0).Item("MatDesc"), sMatDimensions, "1", CStr(nPriority), sEnclosedRect, "")
                         Else
                             'Add a new line item to the Report Array object that contains all of the specific information for this report
-                            MatReport.Add(AnestMatCode, sMatDimensions, "1", CStr(nPriority), sWidth, "")
+                            MatReport.Add(AnestMatCode, sMatDimensions, "1", CStr(nPriority), sEnclosedRect, "")
                         End If
 
                         Data.dvMaterials.RowFilter = ""
