@@ -183,7 +183,7 @@ Public Class clsReportInformation
         Dim sMatDimensions As String
         Dim nXPos, nQtyPos, nStrcntr, nStrLen As Integer
         Dim sAllJobStrings As String
-        Dim sTemp As String
+        Dim sLine As String
         Dim ctr As Integer
 
         ' This is not inside a Try, so an open or read error reaches the caller, unlike in
@@ -193,40 +193,40 @@ Public Class clsReportInformation
         ' Read lines of text 
         Do While strmReader.EndOfStream = False
 
-            sTemp = strmReader.ReadLine
+            sLine = strmReader.ReadLine
 
             'The job name is found in the upper left corner of the sym file
-            If Mid(sTemp, 1, 5) = "JOB =" Then
-                sAllJobStrings = Utilities.AllTrim(Mid(sTemp, 7))
+            If Mid(sLine, 1, 5) = "JOB =" Then
+                sAllJobStrings = Utilities.AllTrim(Mid(sLine, 7))
             End If
 
             'The material dimensions have the sheet usage notation
-            If Mid(sTemp, 1, 11) = "Stock Sheet" Then
-                nStrLen = Len(Utilities.AllTrim(sTemp))
+            If Mid(sLine, 1, 11) = "Stock Sheet" Then
+                nStrLen = Len(Utilities.AllTrim(sLine))
                 For nStrcntr = 1 To nStrLen
-                    If Mid(sTemp, nStrcntr, 1) = "(" Then
+                    If Mid(sLine, nStrcntr, 1) = "(" Then
                         nIndex2 = nStrcntr
                         nStrcntr = nStrLen
                     End If
                 Next nStrcntr
                 For nStrcntr = 1 To nStrLen
-                    If Mid(sTemp, nStrcntr, 1) = ")" Then
+                    If Mid(sLine, nStrcntr, 1) = ")" Then
                         nIndex3 = nStrcntr
                         nStrcntr = nStrLen
                     End If
                 Next nStrcntr
                 For nStrcntr = 1 To nStrLen
-                    If Mid(sTemp, nStrcntr, 1) = "x" Then
+                    If Mid(sLine, nStrcntr, 1) = "x" Then
                         nXPos = nStrcntr
                         nStrcntr = nStrLen
                     End If
                 Next nStrcntr
 
                 ' determine if the material cuts one up
-                nQtyPos = Val(Utilities.AllTrim(Mid(sTemp, nXPos + 1)))
+                nQtyPos = Val(Utilities.AllTrim(Mid(sLine, nXPos + 1)))
 
                 ' Find the materials dimensions
-                sMatDimensions = Mid(sTemp, nIndex2 + 1, nIndex3 - nIndex2 - 1)
+                sMatDimensions = Mid(sLine, nIndex2 + 1, nIndex3 - nIndex2 - 1)
 
                 ' Check for part quantity
                 For ctr = nQtyPos To 1 Step -1
@@ -247,7 +247,7 @@ Public Class clsReportInformation
         Dim nXPos, nQtyPos, nStrcntr, nStrLen As Integer
         Dim AnestMatCode As String
         Dim sLastLine As String
-        Dim sTemp As String
+        Dim sLine As String
         Dim ctr As Integer
         Dim sEnclosedRect As String
         Dim nParenPos, nIndex As Integer
@@ -262,18 +262,18 @@ Public Class clsReportInformation
             ' Read lines of text 
             Do While strmReader.EndOfStream = False
 
-                sTemp = strmReader.ReadLine
+                sLine = strmReader.ReadLine
 
                 'The job name is found in the upper left corner of the sym file
-                If Mid(sTemp, 1, 5) = "JOB =" Then
+                If Mid(sLine, 1, 5) = "JOB =" Then
                     ' The value after "JOB = " is used as the material code. It must come before
                     ' the Stock Sheet lines it applies to, and it carries over to later ones in
                     ' the file.
-                    AnestMatCode = Utilities.AllTrim(Mid(sTemp, 7))
+                    AnestMatCode = Utilities.AllTrim(Mid(sLine, 7))
                 End If
 
                 ' The material dimensions have the sheet usage notation
-                If Mid(sTemp, 1, 11) = "Stock Sheet" Then
+                If Mid(sLine, 1, 11) = "Stock Sheet" Then
 
                     'nIndex is going to be the continuous number line index for all characters of the previous line
                     'nParenPos is going to be the character position in the previous line that the first "(" is found
@@ -344,14 +344,14 @@ Public Class clsReportInformation
                     End If
 
                     'Get the length of the string buffer
-                    nStrLen = Len(Utilities.AllTrim(sTemp))
+                    nStrLen = Len(Utilities.AllTrim(sLine))
 
                     'This will increment  one character at a time from 1 up to the string length
                     For nStrcntr = 1 To nStrLen
                         ' Setting nStrcntr to nStrLen ends the loop at the first match. With no
                         ' match the position keeps its value from the previous Stock Sheet line,
                         ' or 0.
-                        If Mid(sTemp, nStrcntr, 1) = "(" Then   'Find the position of the first opening parenthesis
+                        If Mid(sLine, nStrcntr, 1) = "(" Then   'Find the position of the first opening parenthesis
                             nIndex2 = nStrcntr
                             nStrcntr = nStrLen
                         End If
@@ -359,7 +359,7 @@ Public Class clsReportInformation
 
                     'Finding the  closing parenthesis
                     For nStrcntr = 1 To nStrLen
-                        If Mid(sTemp, nStrcntr, 1) = ")" Then 'Find the position of the first closing parenthesis
+                        If Mid(sLine, nStrcntr, 1) = ")" Then 'Find the position of the first closing parenthesis
                             nIndex3 = nStrcntr
                             nStrcntr = nStrLen
                         End If
@@ -370,17 +370,17 @@ Public Class clsReportInformation
                     ' character that is not part of a number and gives 0 when there is none; then
                     ' no line item is added.
                     For nStrcntr = 1 To nStrLen
-                        If Mid(sTemp, nStrcntr, 1) = "x" Then 'Find the position of the "x" multiplication symbol
+                        If Mid(sLine, nStrcntr, 1) = "x" Then 'Find the position of the "x" multiplication symbol
                             nXPos = nStrcntr
                             nStrcntr = nStrLen
                         End If
                     Next nStrcntr
 
                     ' determine if the material cuts one up
-                    nQtyPos = Val(Utilities.AllTrim(Mid(sTemp, nXPos + 1)))
+                    nQtyPos = Val(Utilities.AllTrim(Mid(sLine, nXPos + 1)))
 
                     ' Find the materials dimensions
-                    sMatDimensions = Mid(sTemp, nIndex2 + 1, nIndex3 - nIndex2 - 1)
+                    sMatDimensions = Mid(sLine, nIndex2 + 1, nIndex3 - nIndex2 - 1)
 
                     'Splitting material dimensions into array based on single space delimeter
                     arrTemp = sMatDimensions.Split(" "c)
@@ -444,7 +444,7 @@ Public Class clsReportInformation
                 End If
                 ' Set after the checks so that a Stock Sheet line reads the line before it, not
                 ' itself.
-                sLastLine = sTemp
+                sLastLine = sLine
             Loop
 
             strmReader.Close()
