@@ -181,7 +181,7 @@ Public Class clsReportInformation
     Private Sub ReadTiaraSYM(ByVal psFileName As String)
         Dim nIndex2, nIndex3 As Integer
         Dim sMatDimensions As String
-        Dim nXPos, nQtyPos, nStrcntr, nStrLen As Integer
+        Dim nXPos, nSheetQty, nStrcntr, nStrLen As Integer
         Dim sAllJobStrings As String
         Dim sLine As String
         Dim ctr As Integer
@@ -223,13 +223,13 @@ Public Class clsReportInformation
                 Next nStrcntr
 
                 ' determine if the material cuts one up
-                nQtyPos = Val(Utilities.AllTrim(Mid(sLine, nXPos + 1)))
+                nSheetQty = Val(Utilities.AllTrim(Mid(sLine, nXPos + 1)))
 
                 ' Find the materials dimensions
                 sMatDimensions = Mid(sLine, nIndex2 + 1, nIndex3 - nIndex2 - 1)
 
                 ' Check for part quantity
-                For ctr = nQtyPos To 1 Step -1
+                For ctr = nSheetQty To 1 Step -1
                 Next
             End If
 
@@ -244,7 +244,7 @@ Public Class clsReportInformation
     Private Sub ReadSYM(ByVal psFileName As String)
         Dim nIndex2, nIndex3 As Integer
         Dim sMatDimensions As String
-        Dim nXPos, nQtyPos, nStrcntr, nStrLen As Integer
+        Dim nXPos, nSheetQty, nStrcntr, nStrLen As Integer
         Dim AnestMatCode As String
         Dim sLastLine As String
         Dim sLine As String
@@ -377,7 +377,7 @@ Public Class clsReportInformation
                     Next nStrcntr
 
                     ' determine if the material cuts one up
-                    nQtyPos = Val(Utilities.AllTrim(Mid(sLine, nXPos + 1)))
+                    nSheetQty = Val(Utilities.AllTrim(Mid(sLine, nXPos + 1)))
 
                     ' Find the materials dimensions
                     sMatDimensions = Mid(sLine, nIndex2 + 1, nIndex3 - nIndex2 - 1)
@@ -418,9 +418,9 @@ Public Class clsReportInformation
                     ' Adds one line item per sheet used, each with quantity "1". nPriority rises
                     ' once per Stock Sheet line, so a quantity of 3 gives three rows sharing one
                     ' priority.
-                    For ctr = nQtyPos To 1 Step -1
+                    For ctr = nSheetQty To 1 Step -1
                         ' Check for the material usage 06/19/06
-                        If ctr = nQtyPos Then
+                        If ctr = nSheetQty Then
                             nPriority = nPriority + 1
                         End If
 
