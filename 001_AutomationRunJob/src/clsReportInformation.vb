@@ -47,7 +47,7 @@ Public Class clsReportInformation
         ' Initialize loop
         Dim strArray() As String
         Dim strLine As String
-        Dim sTemp As String = ""
+        Dim sMaterialDesc As String = ""
         Dim lstMaterialsRead As New System.Collections.Generic.List(Of String)
         ' Read lines of text 
         Do While strmReader.EndOfStream = False
@@ -63,10 +63,10 @@ Public Class clsReportInformation
                 ' sheet file is read once, even if the material comes back after a different one.
                 If Not lstMaterialsRead.Contains(strArray(5).Trim) Then
                     lstMaterialsRead.Add(strArray(5).Trim)
-                    sTemp = strArray(5)
+                    sMaterialDesc = strArray(5)
                     ' The "MATERIAL# " prefix is removed to match MatDesc, and single quotes are
                     ' doubled for the filter expression.
-                    Data.dvMaterials.RowFilter = "MatDesc = '" & sTemp.Replace("MATERIAL# ", "").Replace("'", "''") & "'"
+                    Data.dvMaterials.RowFilter = "MatDesc = '" & sMaterialDesc.Replace("MATERIAL# ", "").Replace("'", "''") & "'"
                     ' A description with no row in the materials view adds nothing to the report.
                     If Data.dvMaterials.Count > 0 Then
                         ' Once the material code has been identified, from the Materials table.  Take the "MatCode" field and look in the Active task folder for any ".sym" files.
