@@ -73,7 +73,7 @@ Module modStartUp
       Application.DoEvents()
       Return True
     Catch ex As Exception
-      MsgBox("StartProcess failed with the following error: " & sProcName & " failed with: " & ex.Message.ToString & vbCrLf & vbCrLf & _
+      MsgBox("StartProcess failed with the following error: " & sProcName & " failed with: " & ex.Message & vbCrLf & vbCrLf & _
              "Parameters passed are " & sProcName & " and " & sArgList)
       Return False
     Finally
