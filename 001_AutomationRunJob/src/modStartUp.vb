@@ -546,7 +546,7 @@ Module modStartUp
   '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
   Public Function AutoCADPath() As String
 
-    Dim sVal As String = "", sReturn As String
+    Dim sVal As String = ""
     Dim sValueNames() As String
     Dim i As Integer
     Dim rkRelease As RegistryKey
@@ -593,9 +593,7 @@ Module modStartUp
     End Select
 
     ' Backslashes are doubled for the caller, so C:\Acad gives C:\\Acad\\acad.exe.
-    sReturn = sVal.Replace("\", "\\")
-
-    Return sReturn
+    Return sVal.Replace("\", "\\")
 
   End Function
 
