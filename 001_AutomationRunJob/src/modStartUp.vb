@@ -547,7 +547,7 @@ Module modStartUp
   Public Function AutoCADPath() As String
 
     Dim sVal As String = ""
-    Dim sValueNames() As String
+    Dim sSubKeyNames() As String
     Dim i As Integer
     Dim rkRelease As RegistryKey
 
@@ -557,10 +557,10 @@ Module modStartUp
         ' The first subkey under the release that has an AcadLocation value is used.
         rkRelease = CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R17.0")
         If rkRelease Is Nothing Then Exit Select
-        sValueNames = rkRelease.GetSubKeyNames()
-        For i = 0 To (sValueNames.Length() - 1)
-          If Not (Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.0\" & sValueNames(i), "AcadLocation", Nothing) Is Nothing) Then
-            sVal = Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.0\" & sValueNames(i), "AcadLocation", Nothing) & "\acad.exe"
+        sSubKeyNames = rkRelease.GetSubKeyNames()
+        For i = 0 To (sSubKeyNames.Length() - 1)
+          If Not (Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.0\" & sSubKeyNames(i), "AcadLocation", Nothing) Is Nothing) Then
+            sVal = Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.0\" & sSubKeyNames(i), "AcadLocation", Nothing) & "\acad.exe"
             Exit For
           End If
         Next
@@ -569,10 +569,10 @@ Module modStartUp
       Case Is = 6
         rkRelease = CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R17.1")
         If rkRelease Is Nothing Then Exit Select
-        sValueNames = rkRelease.GetSubKeyNames()
-        For i = 0 To (sValueNames.Length() - 1)
-          If Not (Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.1\" & sValueNames(i), "AcadLocation", Nothing) Is Nothing) Then
-            sVal = Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.1\" & sValueNames(i), "AcadLocation", Nothing) & "\acad.exe"
+        sSubKeyNames = rkRelease.GetSubKeyNames()
+        For i = 0 To (sSubKeyNames.Length() - 1)
+          If Not (Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.1\" & sSubKeyNames(i), "AcadLocation", Nothing) Is Nothing) Then
+            sVal = Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.1\" & sSubKeyNames(i), "AcadLocation", Nothing) & "\acad.exe"
             Exit For
           End If
         Next
@@ -581,10 +581,10 @@ Module modStartUp
       Case Is = 7
         rkRelease = CurrentUser.OpenSubKey("Software\Autodesk\AutoCAD\R17.2")
         If rkRelease Is Nothing Then Exit Select
-        sValueNames = rkRelease.GetSubKeyNames()
-        For i = 0 To (sValueNames.Length() - 1)
-          If Not (Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.2\" & sValueNames(i), "AcadLocation", Nothing) Is Nothing) Then
-            sVal = Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.2\" & sValueNames(i), "AcadLocation", Nothing) & "\acad.exe"
+        sSubKeyNames = rkRelease.GetSubKeyNames()
+        For i = 0 To (sSubKeyNames.Length() - 1)
+          If Not (Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.2\" & sSubKeyNames(i), "AcadLocation", Nothing) Is Nothing) Then
+            sVal = Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\AutoCAD\R17.2\" & sSubKeyNames(i), "AcadLocation", Nothing) & "\acad.exe"
             Exit For
           End If
         Next
