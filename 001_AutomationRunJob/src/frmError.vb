@@ -56,7 +56,7 @@ Public Class frmError
         Catch ex As Exception
 
             MessageBox.Show("An error occurred while sending the email")
-            modStartUp.ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
+            modStartUp.ErrorWrapper(ex.Message, ex.StackTrace, ex.ToString)
 
         Finally
 

@@ -299,7 +299,7 @@ Partial Public Class frmLSPEngine
 
         Catch ex As Exception
             ' ErrorWrapper gets the message, the stack trace and the full exception text.
-            modStartUp.ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
+            modStartUp.ErrorWrapper(ex.Message, ex.StackTrace, ex.ToString)
         End Try
     End Sub
 

@@ -22,7 +22,7 @@ Partial Public Class frmLSPEngine
         Try
 
         Catch ex As Exception
-            ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
+            ErrorWrapper(ex.Message, ex.StackTrace, ex.ToString)
         End Try
     End Function
 
@@ -83,7 +83,7 @@ Partial Public Class frmLSPEngine
                 bSetStartTime = True
             End If
         Catch exc As Exception
-            ErrorWrapper(exc.Message, exc.StackTrace.ToString, exc.ToString)
+            ErrorWrapper(exc.Message, exc.StackTrace, exc.ToString)
         End Try
     End Sub
 
@@ -113,7 +113,7 @@ Partial Public Class frmLSPEngine
 
             RunLSPRoutine()
         Catch exc As Exception
-            ErrorWrapper(exc.Message, exc.StackTrace.ToString, exc.ToString)
+            ErrorWrapper(exc.Message, exc.StackTrace, exc.ToString)
         End Try
     End Sub
 
@@ -137,7 +137,7 @@ Partial Public Class frmLSPEngine
                 FileGen.TouchAndCut(psJobGUID, psPartGUID)
             End If
         Catch exc As Exception
-            ErrorWrapper(exc.Message, exc.StackTrace.ToString, exc.ToString)
+            ErrorWrapper(exc.Message, exc.StackTrace, exc.ToString)
         End Try
     End Sub
 

@@ -71,7 +71,7 @@ Public Class frmLimitsCheckResults
             Data.ds.Tables("LimitCheckerResults").AcceptChanges()
 
         Catch ex As Exception
-            ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString)
+            ErrorWrapper(ex.Message, ex.StackTrace, ex.ToString)
         Finally
             If rpt IsNot Nothing Then
                 rpt.Close()

@@ -293,7 +293,7 @@ ImportData_Error:
 			End If
 			EngineForm = Nothing
 		Catch ex As Exception
-			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
+			ErrorWrapper(ex.Message, ex.StackTrace, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
 		End Try
 
 	End Sub
@@ -622,7 +622,7 @@ ImportData_Error:
 				System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 			End If
 		Catch ex As Exception
-			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
+			ErrorWrapper(ex.Message, ex.StackTrace, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
 		End Try
 	End Function
 	''' <summary>
@@ -639,7 +639,7 @@ ImportData_Error:
 				End If
 			Next N
 		Catch ex As Exception
-			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
+			ErrorWrapper(ex.Message, ex.StackTrace, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
 		End Try
 
 	End Function
@@ -667,7 +667,7 @@ ImportData_Error:
 					Return "0"
 			End Select
 		Catch ex As Exception
-			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
+			ErrorWrapper(ex.Message, ex.StackTrace, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
 		End Try
 	End Function
 	''' <summary>
@@ -692,7 +692,7 @@ ImportData_Error:
 					Return False
 			End Select
 		Catch ex As Exception
-			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
+			ErrorWrapper(ex.Message, ex.StackTrace, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
 		End Try
 	End Function
 
@@ -718,7 +718,7 @@ ImportData_Error:
 					Return False
 			End Select
 		Catch ex As Exception
-			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
+			ErrorWrapper(ex.Message, ex.StackTrace, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
 		End Try
 	End Function
 
@@ -1165,7 +1165,7 @@ ImportData_Error:
 
 			Exit Function
 		Catch ex As Exception
-			ErrorWrapper(ex.Message, ex.StackTrace.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
+			ErrorWrapper(ex.Message, ex.StackTrace, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name)
 		End Try
 	End Function
 	''' <summary>

@@ -64,7 +64,7 @@ Partial Public Class frmLSPEngine
                 bSetStartTime = True
             End If
         Catch exc As Exception
-            ErrorWrapper(exc.Message, exc.StackTrace.ToString, exc.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
+            ErrorWrapper(exc.Message, exc.StackTrace, exc.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
 
@@ -94,7 +94,7 @@ Partial Public Class frmLSPEngine
 
             RunLSPRoutine()
         Catch exc As Exception
-            ErrorWrapper(exc.Message, exc.StackTrace.ToString, exc.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
+            ErrorWrapper(exc.Message, exc.StackTrace, exc.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
 
@@ -118,7 +118,7 @@ Partial Public Class frmLSPEngine
                 FileGen.TouchAndCut(psJobGUID, psPartGUID)
             End If
         Catch exc As Exception
-            ErrorWrapper(exc.Message, exc.StackTrace.ToString, exc.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
+            ErrorWrapper(exc.Message, exc.StackTrace, exc.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
 
