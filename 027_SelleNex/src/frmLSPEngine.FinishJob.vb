@@ -3,10 +3,6 @@ Imports Microsoft.Win32
 Imports rcNCScan
 Imports rcZip
 
-' FinishJob of frmLSPEngine, brought across from 001_AutomationRunJob's copy of the class
-' (frmLSPEngine.FinishJob.vb there) with the names 027's form uses: tmDuration/lblDuration for the run
-' time, lblEndTime for the end time, sTempFolderLocation for the temporary folder, and the
-' four-argument ErrorWrapper and three-argument StartProcess of 027's modStartUp.
 Partial Public Class frmLSPEngine
     Inherits System.Windows.Forms.Form
 

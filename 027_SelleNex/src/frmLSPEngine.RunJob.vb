@@ -2,9 +2,6 @@ Imports System.IO
 Imports System.Threading
 Imports Microsoft.Win32
 
-' The engine core of frmLSPEngine, brought across from 001_AutomationRunJob's copy of the class
-' (frmLSPEngine.RunJob.vb and .StatusAndEvents.vb there) with the names 027's form uses: the run
-' timer is tmDuration shown in lblDuration, and ErrorWrapper takes the procedure name.
 Partial Public Class frmLSPEngine
     Inherits System.Windows.Forms.Form
 
