@@ -59,7 +59,7 @@ Partial Public Class frmLSPEngine
             ' That covers a missing .dat file, an empty first line or text that is not a boolean.
             Try
                 Using shapeDoneDataStream As New StreamReader(shapeDoneDataFile)
-                    bBeamShape = Convert.ToBoolean(shapeDoneDataStream.ReadLine().ToString())
+                    bBeamShape = Convert.ToBoolean(shapeDoneDataStream.ReadLine())
                 End Using
             Catch ex As Exception
             End Try

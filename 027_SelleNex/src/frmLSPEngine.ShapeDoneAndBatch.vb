@@ -46,7 +46,7 @@ Partial Public Class frmLSPEngine
                     ' is missing or its first line does not parse as a Boolean, lbFound stays
                     ' False.
                     Using objItemToCheck As New IO.StreamReader(IO.Path.GetDirectoryName(psShapeDoneFile) & "\" & IO.Path.GetFileNameWithoutExtension(psShapeDoneFile) & ".dat")
-                        lbFound = Convert.ToBoolean(objItemToCheck.ReadLine.ToString)
+                        lbFound = Convert.ToBoolean(objItemToCheck.ReadLine)
                     End Using
                 Catch ex As Exception
                 End Try
