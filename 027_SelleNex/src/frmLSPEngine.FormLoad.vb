@@ -113,8 +113,8 @@ Partial Public Class frmLSPEngine
 
                 '' Should we start a new batch folder? Yes
 
-                Dim sStr As String
-                sStr = Now.Date.ToShortDateString
+                Dim sNowDate As String
+                sNowDate = Now.Date.ToShortDateString
 
                 Dim sTime As String
                 ' The time parts are not zero-padded, so 9:05:07 becomes "9-5-7". Two batches
@@ -122,14 +122,14 @@ Partial Public Class frmLSPEngine
                 sTime = CStr(Now.TimeOfDay.Hours) + "-" + CStr(Now.TimeOfDay.Minutes) + "-" + CStr(Now.TimeOfDay.Seconds)
 
                 '' MM/DD/YYYY becomes MM-DD-YYYY then
-                sStr = Replace(sStr, "/", "-")
+                sNowDate = Replace(sNowDate, "/", "-")
                 '' then HH:MM:SS becomes HH-MM-SS
                 sTime = Replace(sTime, ":", "-")
                 '' then remove all spaces
                 sTime = Replace(sTime, " ", "")
                 ' The name uses the local short date with slashes turned into dashes, because a
                 ' folder name cannot contain "/".
-                sBatchFolderName = "Batch_" + sStr + "_" + sTime
+                sBatchFolderName = "Batch_" + sNowDate + "_" + sTime
                 If Not My.Computer.FileSystem.DirectoryExists( _
                        (CStr(Data.dvSystemDefaults.Item(0).Item( _
                        "GCodeFileDir") & "\" & sBatchFolderName))) Then
