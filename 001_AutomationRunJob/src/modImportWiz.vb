@@ -117,7 +117,7 @@ Module modImportWiz
 		Dim sDOITTemplate As String
 		Dim tmpJobGUID As String
 		Dim sPartGUID As String
-		Dim BadData As Boolean
+		Dim bNewJob As Boolean
 
 		Dim nCount As Integer
 		Dim nTotalParts As Long
@@ -172,7 +172,7 @@ Module modImportWiz
 		' Only the first job's GUID is returned, so only that job is sent to the engine even when
 		' later rows start more jobs.
 		sJobGUID = tmpJobGUID
-		BadData = False
+		bNewJob = False
 		' The total includes rows with an empty part name, which are counted but add no part.
 		nTotalParts = psDataCollection.ImpDataItems.Count
 
@@ -182,21 +182,21 @@ Module modImportWiz
 			sImportFileName = Utilities.AllTrim(psDataCollection.ImpDataItems.Item(nRow).JobName, False)
 
 			If Utilities.AllTrim(psDataCollection.ImpDataItems.Item(nRow).JobDOITFile, True) <> Utilities.AllTrim(sLastDOITName, True) Then
-				BadData = True
+				bNewJob = True
 			End If
 			If Utilities.AllTrim(psDataCollection.ImpDataItems.Item(nRow).JobKNOWFile, True) <> Utilities.AllTrim(sLastKnowName, True) Then
 				' CREATE JOB
-				BadData = True
+				bNewJob = True
 			End If
 
 			If Utilities.AllTrim(psDataCollection.ImpDataItems.Item(nRow).JobPostProcessor, True) <> Utilities.AllTrim(sLastPostName, True) Then
 				' CREATE JOB
-				BadData = True
+				bNewJob = True
 			End If
 
 			If Utilities.AllTrim(psDataCollection.ImpDataItems.Item(nRow).JobName, True) <> Utilities.AllTrim(sLastSingleJobName, True) Then
 				' CREATE JOB
-				BadData = True
+				bNewJob = True
 			End If
 
 			If psProductName = "Tiara" Then
@@ -209,7 +209,7 @@ Module modImportWiz
 			' from the job currently being filled. nCount then restarts at 1, so part numbers
 			' count within each job. Job names A, A, B give parts 1 and 2 in the first job and
 			' part 1 in the second.
-			If BadData = True Then
+			If bNewJob = True Then
 				tmpJobGUID = Data.ImportDataFromImportWizard(psProductName, _
 													psDataCollection.ImpDataItems.Item(nRow).JobDOITFile, _
 													psDataCollection.ImpDataItems.Item(nRow).JobKNOWFile, _
@@ -226,7 +226,7 @@ Module modImportWiz
 				sLastKnowName = psDataCollection.ImpDataItems.Item(nRow).JobKNOWFile
 				sLastPostName = psDataCollection.ImpDataItems.Item(nRow).JobPostProcessor
 				sLastSingleJobName = psDataCollection.ImpDataItems.Item(nRow).JobName
-				BadData = False
+				bNewJob = False
 				nCount = 1
 			End If
 			tmpGUID = Utilities.ReturnGUID()
@@ -746,7 +746,7 @@ ImportData_Error:
 		Dim sDOITTemplate As String
 		Dim tmpJobGUID As String
 		Dim sPartGUID As String
-		Dim BadData As Boolean
+		Dim bNewJob As Boolean
 
 		Dim nCount As Integer
 
@@ -787,26 +787,26 @@ ImportData_Error:
 
 		Dim tmpGUID As String
 		sJobGUID = tmpJobGUID
-		BadData = False
+		bNewJob = False
 		For nRow = 0 To ds.Tables("DataItems").Rows.Count - 1
 			sImportFileName = Utilities.AllTrim(ds.Tables("DataItems").Rows(nRow)("JobName"), False)
 
 			If Utilities.AllTrim(ds.Tables("DataItems").Rows(nRow)("JobDOITFile"), True) <> Utilities.AllTrim(sLastDOITName, True) Then
-				BadData = True
+				bNewJob = True
 			End If
 			If Utilities.AllTrim(ds.Tables("DataItems").Rows(nRow)("JobKnowFile"), True) <> Utilities.AllTrim(sLastKnowName, True) Then
 				' CREATE JOB
-				BadData = True
+				bNewJob = True
 			End If
 
 			If Utilities.AllTrim(ds.Tables("DataItems").Rows(nRow)("JobPostProcessor"), True) <> Utilities.AllTrim(sLastPostName, True) Then
 				' CREATE JOB
-				BadData = True
+				bNewJob = True
 			End If
 
 			If Utilities.AllTrim(ds.Tables("DataItems").Rows(nRow)("JobName"), True) <> Utilities.AllTrim(sLastSingleJobName, True) Then
 				' CREATE JOB
-				BadData = True
+				bNewJob = True
 			End If
 
 			If psProductName = "Tiara" Then
@@ -815,7 +815,7 @@ ImportData_Error:
 			Else
 				CompositeVariable = ds.Tables("DataItems").Rows(nRow)("JobName")
 			End If
-			If BadData = True Then
+			If bNewJob = True Then
 				tmpJobGUID = Data.ImportDataFromImportWizard(psProductName, _
 	ds.Tables("DataItems").Rows(nRow)("JobDoitFile"), _
 	ds.Tables("DataItems").Rows(nRow)("JobKnowFile"), _
@@ -832,7 +832,7 @@ ImportData_Error:
 				sLastKnowName = ds.Tables("DataItems").Rows(nRow)("JobKnowFile")
 				sLastPostName = ds.Tables("DataItems").Rows(nRow)("JobPostProcessor")
 				sLastSingleJobName = ds.Tables("DataItems").Rows(nRow)("JobName")
-				BadData = False
+				bNewJob = False
 				nCount = 1
 			End If
 			' The VarItems table is passed whole. Variables are matched on the row's Expansion10,
