@@ -168,7 +168,7 @@ Module modImportWiz
 
 		CompSinglePartNum += 1
 
-		Dim tmpGUID As String
+		Dim sNewPartGUID As String
 		' Only the first job's GUID is returned, so only that job is sent to the engine even when
 		' later rows start more jobs.
 		sJobGUID = tmpJobGUID
@@ -229,15 +229,15 @@ Module modImportWiz
 				bNewJob = False
 				nCount = 1
 			End If
-			tmpGUID = Utilities.ReturnGUID()
+			sNewPartGUID = Utilities.ReturnGUID()
 
 			'FIRST LOOP THROUGH PUT UP PART DATA
 			vItem = psDataCollection.ImpDataItems.Item(nRow)
-			' The sixth argument is the row's Expansion10 value, not tmpGUID. Inside
+			' The sixth argument is the row's Expansion10 value, not sNewPartGUID. Inside
 			' NewImportedPart it is compared with each variable item's PartGUID, so a file ties
 			' variables to a part by putting the same value in the part's Expansion10 and in the
-			' variable's PartGUID. tmpGUID becomes the new part's PartGUID.
-			NewImportedPart(tmpJobGUID, tmpGUID, vItem, nCount, psDataCollection, psDataCollection.ImpDataItems.Item(nRow).Expansion10, psProductName, psTemplate)
+			' variable's PartGUID. sNewPartGUID becomes the new part's PartGUID.
+			NewImportedPart(tmpJobGUID, sNewPartGUID, vItem, nCount, psDataCollection, psDataCollection.ImpDataItems.Item(nRow).Expansion10, psProductName, psTemplate)
 
 			nCount += 1
 			' Lets the splash screen repaint between parts.
@@ -305,7 +305,7 @@ ImportData_Error:
 								ByRef vItem As Object, _
 								ByVal psPartNumber As Integer, _
 								ByVal psDataCollection As clsDataCollection, _
-								ByVal tmpGUID As String, _
+								ByVal psVarPartGUID As String, _
 								ByVal psProdName As String, _
 								ByVal psTemplateName As String) As Boolean
 		Dim dr As DataRow
@@ -596,9 +596,9 @@ ImportData_Error:
 					For Each vntItem In psDataCollection.ImpVarItems
 						System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
-						' tmpGUID here holds the part's Expansion10 value. Every variable item is
+						' psVarPartGUID here holds the part's Expansion10 value. Every variable item is
 						' scanned for every part, so the cost grows with parts times variables.
-						If vntItem.PartGUID = tmpGUID Then
+						If vntItem.PartGUID = psVarPartGUID Then
 							Dim tagView As DataView = Data.dvTagVars
 
 							dr = Data.ds.Tables("TagVars").NewRow
@@ -785,7 +785,7 @@ ImportData_Error:
 
 		CompSinglePartNum += 1
 
-		Dim tmpGUID As String
+		Dim sNewPartGUID As String
 		sJobGUID = tmpJobGUID
 		bNewJob = False
 		For nRow = 0 To ds.Tables("DataItems").Rows.Count - 1
@@ -837,10 +837,10 @@ ImportData_Error:
 			End If
 			' The VarItems table is passed whole. Variables are matched on the row's Expansion10,
 			' and matched rows are deleted from the table.
-			tmpGUID = Utilities.ReturnGUID()
+			sNewPartGUID = Utilities.ReturnGUID()
 
 			'FIRST LOOP THROUGH PUT UP PART DATA
-			NewImportedPart(tmpJobGUID, tmpGUID, ds.Tables("DataItems").Rows(nRow), nCount, ds.Tables("VarItems"), ds.Tables("DataItems").Rows(nRow).Item("Expansion10"), psProductName, psTemplate)
+			NewImportedPart(tmpJobGUID, sNewPartGUID, ds.Tables("DataItems").Rows(nRow), nCount, ds.Tables("VarItems"), ds.Tables("DataItems").Rows(nRow).Item("Expansion10"), psProductName, psTemplate)
 
 			nCount += 1
 			System.Windows.Forms.Application.DoEvents()
@@ -882,7 +882,7 @@ ImportData_Error:
 								ByRef pdr As DataRow, _
 								ByVal psPartNumber As Integer, _
 								ByVal dt As DataTable, _
-								ByVal tmpGUID As String, _
+								ByVal psVarPartGUID As String, _
 								ByVal psProdName As String, _
 								ByVal psTemplateName As String) As Boolean
 		Dim dr As DataRow
@@ -1143,7 +1143,7 @@ ImportData_Error:
 				For nVCount = dt.Rows.Count - 1 To 0 Step -1
 					System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
-					If dt.Rows(nVCount).Item("PartGUID") = tmpGUID Then
+					If dt.Rows(nVCount).Item("PartGUID") = psVarPartGUID Then
 						Dim tagView As DataView = Data.dvTagVars
 
 						dr = Data.ds.Tables("TagVars").NewRow
