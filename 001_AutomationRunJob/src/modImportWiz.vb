@@ -1176,25 +1176,25 @@ ImportData_Error:
 	Private Function GenNameKey() As String
 		On Error GoTo GenNameKey_err
 		Dim psd1, psd2, psd3, psd4, psd5 As String
-		Select Case Trim(Data.dvJobRecords.Item(0).Item("NameSpace2")).ToString.Length
+		Select Case Trim(Data.dvJobRecords.Item(0).Item("NameSpace2")).Length
 			Case 1
 				psd2 = "0" & Data.dvJobRecords.Item(0).Item("NameSpace2")
 			Case Else
 				psd2 = Data.dvJobRecords.Item(0).Item("NameSpace2")
 		End Select
-		Select Case Trim(Data.dvJobRecords.Item(0).Item("NameSpace3")).ToString.Length
+		Select Case Trim(Data.dvJobRecords.Item(0).Item("NameSpace3")).Length
 			Case 1
 				psd3 = "0" & Data.dvJobRecords.Item(0).Item("NameSpace3")
 			Case Else
 				psd3 = Data.dvJobRecords.Item(0).Item("NameSpace3")
 		End Select
-		Select Case Trim(Data.dvJobRecords.Item(0).Item("NameSpace4")).ToString.Length
+		Select Case Trim(Data.dvJobRecords.Item(0).Item("NameSpace4")).Length
 			Case 1
 				psd4 = "0" & Data.dvJobRecords.Item(0).Item("NameSpace4")
 			Case Else
 				psd4 = Data.dvJobRecords.Item(0).Item("NameSpace4")
 		End Select
-		Select Case Trim(Data.dvJobRecords.Item(0).Item("NameSpace5")).ToString.Length
+		Select Case Trim(Data.dvJobRecords.Item(0).Item("NameSpace5")).Length
 			Case 1
 				psd5 = "0" & Data.dvJobRecords.Item(0).Item("NameSpace5")
 			Case Else
