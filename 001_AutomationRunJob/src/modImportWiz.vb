@@ -1175,7 +1175,7 @@ ImportData_Error:
 	''' </summary>
 	Private Function GenNameKey() As String
 		On Error GoTo GenNameKey_err
-		Dim psd1, psd2, psd3, psd4, psd5 As String
+		Dim psd2, psd3, psd4, psd5 As String
 		Select Case Trim(Data.dvJobRecords.Item(0).Item("NameSpace2")).Length
 			Case 1
 				psd2 = "0" & Data.dvJobRecords.Item(0).Item("NameSpace2")
