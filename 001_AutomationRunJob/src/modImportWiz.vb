@@ -113,10 +113,7 @@ Module modImportWiz
 		Dim sLastPostName As String
 		Dim sLastSingleJobName As String
 
-		Dim sSingleJobName As String
-		Dim sDOITTemplate As String
 		Dim tmpJobGUID As String
-		Dim sPartGUID As String
 		Dim bNewJob As Boolean
 
 		Dim nCount As Integer
@@ -742,10 +739,7 @@ ImportData_Error:
 		Dim sLastPostName As String
 		Dim sLastSingleJobName As String
 
-		Dim sSingleJobName As String
-		Dim sDOITTemplate As String
 		Dim tmpJobGUID As String
-		Dim sPartGUID As String
 		Dim bNewJob As Boolean
 
 		Dim nCount As Integer
