@@ -48,14 +48,14 @@ Public Class clsNCScan
         ' Each job record holds six comma-separated fields. Only the second, a program file name
         ' relative to the job file's folder, is used.
         Do While Not EOF(nFFile)
-            Dim s1, s2, s As String
+            Dim s1, sCodeFile, s As String
             Input(nFFile, s1)
-            Input(nFFile, s2)
+            Input(nFFile, sCodeFile)
             Input(nFFile, s)
             Input(nFFile, s)
             Input(nFFile, s)
             Input(nFFile, s)
-            ScanCodeFile(sFolder + s2, psScanParms, psJobName)
+            ScanCodeFile(sFolder + sCodeFile, psScanParms, psJobName)
         Loop
         ProcessNCCodeFiles = EventList
         Finally
