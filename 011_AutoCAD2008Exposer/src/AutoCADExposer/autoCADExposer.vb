@@ -20,7 +20,7 @@ Public Class autoCADExposer
     Private bCutMade As Boolean
     Private bPartWorked As Boolean
     Private bMsgHasBeenAdded As Boolean
-    Private strJobGUID() As String
+    Private strJobFields() As String
     ''' <summary>
     ''' The database is the default one in DBSettings.xml, the one whose SysVarChangedEntries the job
     ''' status form polls; if it is unreachable, Open fails silently and every later insert throws.
@@ -117,10 +117,10 @@ Public Class autoCADExposer
         AddHandler acApp.SystemVariableChanged, AddressOf SysVarChanged
         ' The job line is "GUID,FileDia,CmdDia"; with fewer fields the Catch leaves both dialog
         ' settings unchanged.
-        strJobGUID = strJobLine.Split(","c)
+        strJobFields = strJobLine.Split(","c)
         Try
-            acApp.SetSystemVariable("FileDia", CInt(strJobGUID(1)))
-            acApp.SetSystemVariable("CmdDia", CInt(strJobGUID(2)))
+            acApp.SetSystemVariable("FileDia", CInt(strJobFields(1)))
+            acApp.SetSystemVariable("CmdDia", CInt(strJobFields(2)))
         Catch
         End Try
 
@@ -139,7 +139,7 @@ Public Class autoCADExposer
             "INSERT INTO SysVarChangedEntries (JobGUID, Description, Entry_Date_Time, Status, Color) VALUES (" & _
             "@JobGUID, @Description, @Entry_Date_Time, 0, @Color)"
         cmd.Parameters.Clear()
-        cmd.Parameters.AddWithValue("@JobGUID", strJobGUID(0))
+        cmd.Parameters.AddWithValue("@JobGUID", strJobFields(0))
         cmd.Parameters.AddWithValue("@Description", txt)
         cmd.Parameters.AddWithValue("@Entry_Date_Time", Now.ToString)
         cmd.Parameters.AddWithValue("@Color", col.Name)
