@@ -2,7 +2,6 @@ Option Explicit On
 
 Module basRegistry
     Private Const KEY_ENUMERATE_SUB_KEYS As Short = &H8S
-    Private Const KEY_ALL_ACCESS As Boolean = True
 
     Private Declare Function RegCloseKey Lib "advapi32.dll" (ByVal hKey As Integer) As Integer
     Private Declare Function RegOpenKeyEx Lib "advapi32.dll" Alias "RegOpenKeyExA" (ByVal hKey As Integer, ByVal lpSubKey As String, ByVal ulOptions As Integer, ByVal samDesired As Integer, ByRef hKeyHandle As Integer) As Integer
