@@ -367,20 +367,20 @@ Public Class clsACAD2007
 
         Dim sMaterial As String
 
-        Dim properPS As AcadEntity
+        Dim ACADEnt As AcadEntity
         Dim properText As AcadText
-        Dim Blockname As AcadBlock
-        Dim Rootdog As AcadLayout
+        Dim ACADBlk As AcadBlock
+        Dim oLayout As AcadLayout
 
         oDBXDoc.Open(psFileName)
 
-        For Each Rootdog In oDBXDoc.Layouts
-            Blockname = Rootdog.Block
-            For Each properPS In Blockname
-                If UCase(properPS.ObjectName) = "ACDBTEXT" Then
+        For Each oLayout In oDBXDoc.Layouts
+            ACADBlk = oLayout.Block
+            For Each ACADEnt In ACADBlk
+                If UCase(ACADEnt.ObjectName) = "ACDBTEXT" Then
                     'its a text
 
-                    properText = properPS
+                    properText = ACADEnt
                     If UCase(properText.Layer) = "MATERIAL" And Len(properText.TextString) > 0 Then
                         sMaterial = properText.TextString
 
@@ -389,8 +389,8 @@ Public Class clsACAD2007
 
                 End If
 
-            Next properPS
-        Next Rootdog
+            Next ACADEnt
+        Next oLayout
 
 aaaa:
         ' possibility for long material descriptions to be wrong-line wrapped into a NCPCFG variable block
@@ -476,10 +476,10 @@ aaaa:
     ''' </summary>
     Public Function ReadShapeDonePartNameLayer(ByVal psFileName As String) As String
 
-        Dim properPS As AcadEntity
+        Dim ACADEnt As AcadEntity
         Dim properText As AcadText
-        Dim Blockname As AcadBlock
-        Dim Rootdog As AcadLayout
+        Dim ACADBlk As AcadBlock
+        Dim oLayout As AcadLayout
 
         InitObjectDBX()
 
@@ -490,13 +490,13 @@ aaaa:
             Throw
         End Try
 
-        For Each Rootdog In oDBXDoc.Layouts
-            Blockname = Rootdog.Block
-            For Each properPS In Blockname
-                If UCase(properPS.ObjectName) = "ACDBTEXT" Then
+        For Each oLayout In oDBXDoc.Layouts
+            ACADBlk = oLayout.Block
+            For Each ACADEnt In ACADBlk
+                If UCase(ACADEnt.ObjectName) = "ACDBTEXT" Then
                     'its a text
 
-                    properText = properPS
+                    properText = ACADEnt
                     If UCase(properText.Layer) = "NC_PARTNAME" And Len(properText.TextString) > 0 Then
                         ReadShapeDonePartNameLayer = properText.TextString
 
@@ -505,8 +505,8 @@ aaaa:
 
                 End If
 
-            Next properPS
-        Next Rootdog
+            Next ACADEnt
+        Next oLayout
 
 aaaa:
         KillObjectDBX()
@@ -520,10 +520,10 @@ aaaa:
     ''' </summary>
     Public Function ReadShapeDoneNoRotationLayer(ByVal psFileName As String) As Boolean
 
-        Dim properPS As AcadEntity
+        Dim ACADEnt As AcadEntity
         Dim properText As AcadText
-        Dim Blockname As AcadBlock
-        Dim Rootdog As AcadLayout
+        Dim ACADBlk As AcadBlock
+        Dim oLayout As AcadLayout
 
         InitObjectDBX()
 
@@ -532,13 +532,13 @@ aaaa:
         Dim bRotate As Boolean = False
         Dim sMarker As String
 
-        For Each Rootdog In oDBXDoc.Layouts
-            Blockname = Rootdog.Block
-            For Each properPS In Blockname
-                If UCase(properPS.ObjectName) = "ACDBTEXT" Then
+        For Each oLayout In oDBXDoc.Layouts
+            ACADBlk = oLayout.Block
+            For Each ACADEnt In ACADBlk
+                If UCase(ACADEnt.ObjectName) = "ACDBTEXT" Then
                     'its a text
 
-                    properText = properPS
+                    properText = ACADEnt
                     If UCase(properText.Layer) = "NC_NOROTATE" And Len(properText.TextString) > 0 Then
                         sMarker = properText.TextString
 
@@ -550,8 +550,8 @@ aaaa:
 
                 End If
 
-            Next properPS
-        Next Rootdog
+            Next ACADEnt
+        Next oLayout
 
         KillObjectDBX()
 
