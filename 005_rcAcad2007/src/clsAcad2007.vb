@@ -384,7 +384,7 @@ Public Class clsACAD2007
                     If UCase(properText.Layer) = "MATERIAL" And Len(properText.TextString) > 0 Then
                         sMaterial = properText.TextString
 
-                        GoTo aaaa
+                        GoTo TextFound
                     End If
 
                 End If
@@ -392,7 +392,7 @@ Public Class clsACAD2007
             Next ACADEnt
         Next oLayout
 
-aaaa:
+TextFound:
         ' possibility for long material descriptions to be wrong-line wrapped into a NCPCFG variable block
 
         Return sMaterial
@@ -500,7 +500,7 @@ aaaa:
                     If UCase(properText.Layer) = "NC_PARTNAME" And Len(properText.TextString) > 0 Then
                         ReadShapeDonePartNameLayer = properText.TextString
 
-                        GoTo aaaa
+                        GoTo TextFound
                     End If
 
                 End If
@@ -508,7 +508,7 @@ aaaa:
             Next ACADEnt
         Next oLayout
 
-aaaa:
+TextFound:
         KillObjectDBX()
 
     End Function
