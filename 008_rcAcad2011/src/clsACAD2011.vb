@@ -481,22 +481,22 @@ Public Class clsACAD2011
     Public Sub Width(ByVal val As Integer)
         ' While the window is maximized (3 is acMax) the size is neither set nor read. The getters
         ' then return 0.
-        If ACADApp.WindowState <> 3 Then
+        If ACADApp.WindowState <> AcWindowState.acMax Then
             ACADApp.Width = val
         End If
     End Sub
     Public Function Width() As Integer
-        If ACADApp.WindowState <> 3 Then
+        If ACADApp.WindowState <> AcWindowState.acMax Then
             Width = ACADApp.Width
         End If
     End Function
     Public Function Height() As Integer
-        If ACADApp.WindowState <> 3 Then
+        If ACADApp.WindowState <> AcWindowState.acMax Then
             Height = ACADApp.Height
         End If
     End Function
     Public Sub Height(ByVal val As Integer)
-        If ACADApp.WindowState <> 3 Then
+        If ACADApp.WindowState <> AcWindowState.acMax Then
             ACADApp.Height = val
         End If
     End Sub
