@@ -4,9 +4,8 @@ Public Class clsVersionInfo
     Private bIsRCIM2011 As Boolean = False
     Public ReadOnly Property RCIMVersion()
         Get
-            Dim sVersion As String = "Version 2012"
             ' Yields "Version 2012.2.15".
-            Return sVersion & mRCIMVersion
+            Return "Version 2012" & mRCIMVersion
         End Get
     End Property
     Public ReadOnly Property RCIMBuildVersion()
