@@ -64,18 +64,18 @@
 
     Public Function ScanShapeDoneFolder(ByVal psShapeDoneFolder As String, ByVal psKnowledgeFolder As String)
 
-        Dim lsFolder As String, lsFolderName As String
+        Dim lsFile As String, lsFolderName As String
 
         ' Dir with no attribute argument lists files only, so each file gets a folder named after
         ' it without its three-character extension.
-        lsFolder = Dir(psKnowledgeFolder & "\" & "*.*")
+        lsFile = Dir(psKnowledgeFolder & "\" & "*.*")
 
         ' Dir() with no argument continues the search started above, and Dir keeps only one search
         ' at a time. Any Dir call inside this loop, including DoesExist or KillFile, would restart
         ' it.
-        Do While lsFolder <> vbNullString
+        Do While lsFile <> vbNullString
 
-            lsFolderName = psShapeDoneFolder & "\" & StripExt(lsFolder)
+            lsFolderName = psShapeDoneFolder & "\" & StripExt(lsFile)
 
             If Not My.Computer.FileSystem.DirectoryExists(lsFolderName) Then
 
@@ -83,7 +83,7 @@
 
             End If
 
-            lsFolder = Dir()
+            lsFile = Dir()
 
         Loop
 
