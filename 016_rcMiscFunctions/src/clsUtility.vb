@@ -1243,7 +1243,7 @@
     ''' </summary>
     Public Function CreateFolder(ByVal psPath As String) As Boolean
 
-        Dim lsTemp As String, lsFolder As String, liIndex As Short, lbDone As Boolean
+        Dim lsTemp As String, liIndex As Short, lbDone As Boolean
 
         Dim lbExists As Boolean
 
