@@ -1243,7 +1243,7 @@
     ''' </summary>
     Public Function CreateFolder(ByVal psPath As String) As Boolean
 
-        Dim lsTemp As String, liIndex As Short, lbDone As Boolean
+        Dim lsPrefix As String, liIndex As Short, lbDone As Boolean
 
         Dim lbExists As Boolean
 
@@ -1257,17 +1257,17 @@
 
             lbDone = False                           'assume we are not done
 
-            lsTemp = ""
+            lsPrefix = ""
 
             For liIndex = 1 To Len(psPath)
 
-                lsTemp = lsTemp & Mid(psPath, liIndex, 1)   'build up folder path
+                lsPrefix = lsPrefix & Mid(psPath, liIndex, 1)   'build up folder path
 
                 If Mid(psPath, liIndex, 1) = "\" Then                   'check for slash
 
-                    If Not My.Computer.FileSystem.DirectoryExists(lsTemp) Then  'check for existance
+                    If Not My.Computer.FileSystem.DirectoryExists(lsPrefix) Then  'check for existance
 
-                        My.Computer.FileSystem.CreateDirectory(lsTemp)          'if not, create it
+                        My.Computer.FileSystem.CreateDirectory(lsPrefix)          'if not, create it
 
                     End If
 
