@@ -166,7 +166,7 @@
 
     Public Function GetPartType(ByVal psString As String) As String
 
-        Dim liOffset As Integer, liDot As Integer, liLen As Integer
+        Dim liOffset As Integer, liLen As Integer
 
         liLen = Len(psString)                           'get length of string
 
