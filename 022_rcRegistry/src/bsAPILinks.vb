@@ -112,7 +112,6 @@ Friend Module bsAPILinks
         Dim ProcessEnum(200) As Integer  ' for the NT version of process listing
         Dim lpcbNeeded As Integer        '       "
         Dim PEnum As Integer
-        Dim sModName As String
         Dim lPos As Integer
         Dim sFirstAppName, sToken As String
 
