@@ -12,7 +12,6 @@ Partial Public Class frmLSPEngine
                                       ByVal psPassedPartName As String, ByVal psShapeDoneFile As String, _
                                       ByVal psAnestPartsLoc As String, ByVal psAnestPartName As String, _
                                       ByVal pbIsAssembly As Boolean, ByVal pintPartCntr As Integer, ByVal psMatCode As String)
-        Dim lsShapeDoneStatus As String
         Dim lsVECName As String
         Dim lsDWGName As String
         Dim lsOutputPath As String
