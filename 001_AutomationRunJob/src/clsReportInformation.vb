@@ -179,7 +179,7 @@ Public Class clsReportInformation
 
 
     Private Sub ReadTiaraSYM(ByVal psFileName As String)
-        Dim nIndex2, nIndex3 As Integer
+        Dim nOpenParenPos, nCloseParenPos As Integer
         Dim sMatDimensions As String
         Dim nXPos, nSheetQty, nStrcntr, nStrLen As Integer
         Dim sAllJobStrings As String
@@ -205,13 +205,13 @@ Public Class clsReportInformation
                 nStrLen = Len(Utilities.AllTrim(sLine))
                 For nStrcntr = 1 To nStrLen
                     If Mid(sLine, nStrcntr, 1) = "(" Then
-                        nIndex2 = nStrcntr
+                        nOpenParenPos = nStrcntr
                         nStrcntr = nStrLen
                     End If
                 Next nStrcntr
                 For nStrcntr = 1 To nStrLen
                     If Mid(sLine, nStrcntr, 1) = ")" Then
-                        nIndex3 = nStrcntr
+                        nCloseParenPos = nStrcntr
                         nStrcntr = nStrLen
                     End If
                 Next nStrcntr
@@ -226,7 +226,7 @@ Public Class clsReportInformation
                 nSheetQty = Val(Utilities.AllTrim(Mid(sLine, nXPos + 1)))
 
                 ' Find the materials dimensions
-                sMatDimensions = Mid(sLine, nIndex2 + 1, nIndex3 - nIndex2 - 1)
+                sMatDimensions = Mid(sLine, nOpenParenPos + 1, nCloseParenPos - nOpenParenPos - 1)
 
                 ' Check for part quantity
                 For ctr = nSheetQty To 1 Step -1
@@ -242,7 +242,7 @@ Public Class clsReportInformation
 
 
     Private Sub ReadSYM(ByVal psFileName As String)
-        Dim nIndex2, nIndex3 As Integer
+        Dim nOpenParenPos, nCloseParenPos As Integer
         Dim sMatDimensions As String
         Dim nXPos, nSheetQty, nStrcntr, nStrLen As Integer
         Dim AnestMatCode As String
@@ -352,7 +352,7 @@ Public Class clsReportInformation
                         ' match the position keeps its value from the previous Stock Sheet line,
                         ' or 0.
                         If Mid(sLine, nStrcntr, 1) = "(" Then   'Find the position of the first opening parenthesis
-                            nIndex2 = nStrcntr
+                            nOpenParenPos = nStrcntr
                             nStrcntr = nStrLen
                         End If
                     Next nStrcntr
@@ -360,7 +360,7 @@ Public Class clsReportInformation
                     'Finding the  closing parenthesis
                     For nStrcntr = 1 To nStrLen
                         If Mid(sLine, nStrcntr, 1) = ")" Then 'Find the position of the first closing parenthesis
-                            nIndex3 = nStrcntr
+                            nCloseParenPos = nStrcntr
                             nStrcntr = nStrLen
                         End If
                     Next nStrcntr
@@ -380,7 +380,7 @@ Public Class clsReportInformation
                     nSheetQty = Val(Utilities.AllTrim(Mid(sLine, nXPos + 1)))
 
                     ' Find the materials dimensions
-                    sMatDimensions = Mid(sLine, nIndex2 + 1, nIndex3 - nIndex2 - 1)
+                    sMatDimensions = Mid(sLine, nOpenParenPos + 1, nCloseParenPos - nOpenParenPos - 1)
 
                     'Splitting material dimensions into array based on single space delimeter
                     arrTemp = sMatDimensions.Split(" "c)
