@@ -98,8 +98,8 @@ Partial Public Class frmLSPEngine
         ' order.
         If Me.lstEntries.InvokeRequired Then
             ' It's on a different thread so use invoke to Update the UI
-            Dim d As New SetCallback(AddressOf AddItemToLstEntries)
-            Me.Invoke(d, New Object() {txt, col})
+            Dim callback As New SetCallback(AddressOf AddItemToLstEntries)
+            Me.Invoke(callback, New Object() {txt, col})
         Else
             ' It's on the UI thread so no worries..  .:)
             Try

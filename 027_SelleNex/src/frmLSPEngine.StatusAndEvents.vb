@@ -156,10 +156,10 @@ Partial Public Class frmLSPEngine
         ' calling thread to the thread ID of the creating thread.
         ' If these threads are different, it returns true.
         If lstEntries.InvokeRequired Then
-            Dim d As New SetCallback(AddressOf AddItemToLstEntries)
+            Dim callback As New SetCallback(AddressOf AddItemToLstEntries)
             ' Invoke runs this same method again on the UI thread and waits until it finishes, so
             ' the controls are only touched from the thread that created them.
-            Me.Invoke(d, New Object() {txt, col})
+            Me.Invoke(callback, New Object() {txt, col})
         Else
             Try
 
