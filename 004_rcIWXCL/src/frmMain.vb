@@ -602,7 +602,7 @@ Partial Friend Class frmMain
                 cboSavedFormat.Items.Add(WizFormat.FormatName)
 			Next WizFormat
         Catch ex As Exception
-            MsgBox("Error occurred in " & System.Reflection.MethodInfo.GetCurrentMethod.Name.ToString & ". Error message is: " & ex.Message.ToString)
+            MsgBox("Error occurred in " & System.Reflection.MethodInfo.GetCurrentMethod.Name & ". Error message is: " & ex.Message)
         End Try
 	End Sub
 	
@@ -816,7 +816,7 @@ Partial Friend Class frmMain
 				End If
 			Next WizFormat
 		Catch ex As Exception
-			MsgBox("Error occurred in " & System.Reflection.MethodInfo.GetCurrentMethod.Name.ToString & ". Error message is: " & ex.Message.ToString)
+			MsgBox("Error occurred in " & System.Reflection.MethodInfo.GetCurrentMethod.Name & ". Error message is: " & ex.Message)
 		End Try
     End Sub
 
@@ -839,7 +839,7 @@ Partial Friend Class frmMain
                 Next x
             End If
         Catch ex As Exception
-            MsgBox("Error occurred in " & System.Reflection.MethodInfo.GetCurrentMethod.Name.ToString & ". Error message is: " & ex.Message.ToString)
+            MsgBox("Error occurred in " & System.Reflection.MethodInfo.GetCurrentMethod.Name & ". Error message is: " & ex.Message)
         End Try
     End Sub
 

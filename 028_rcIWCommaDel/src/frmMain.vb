@@ -393,7 +393,7 @@ Public Class frmMain
             Next
 
         Catch ex As Exception
-            MsgBox("Error occurred in " & System.Reflection.MethodBase.GetCurrentMethod.Name.ToString & ". Error message is: " & ex.Message.ToString)
+            MsgBox("Error occurred in " & System.Reflection.MethodBase.GetCurrentMethod.Name & ". Error message is: " & ex.Message)
         End Try
 
 
@@ -613,7 +613,7 @@ Public Class frmMain
                 End If
             Next
         Catch ex As Exception
-            MsgBox("Error occurred in " & System.Reflection.MethodBase.GetCurrentMethod.Name.ToString & ". Error message is: " & ex.Message.ToString)
+            MsgBox("Error occurred in " & System.Reflection.MethodBase.GetCurrentMethod.Name & ". Error message is: " & ex.Message)
         End Try
     End Sub
 
@@ -639,7 +639,7 @@ Public Class frmMain
                 Next
             End If
         Catch ex As Exception
-            MsgBox("Error occurred in " & System.Reflection.MethodBase.GetCurrentMethod.Name.ToString & ". Error message is: " & ex.Message.ToString)
+            MsgBox("Error occurred in " & System.Reflection.MethodBase.GetCurrentMethod.Name & ". Error message is: " & ex.Message)
         End Try
 
 
@@ -805,7 +805,7 @@ Public Class frmMain
 
             End If
         Catch ex As Exception
-            MsgBox("Error occurred in " & System.Reflection.MethodBase.GetCurrentMethod.Name.ToString & ". Error message is: " & ex.Message.ToString)
+            MsgBox("Error occurred in " & System.Reflection.MethodBase.GetCurrentMethod.Name & ". Error message is: " & ex.Message)
         End Try
     End Sub
 
@@ -1687,7 +1687,7 @@ Public Class frmMain
 
             Exit Sub
         Catch ex As Exception
-            MsgBox("Error occurred in " & System.Reflection.MethodBase.GetCurrentMethod.Name.ToString & ". Error message is: " & ex.Message.ToString)
+            MsgBox("Error occurred in " & System.Reflection.MethodBase.GetCurrentMethod.Name & ". Error message is: " & ex.Message)
         End Try
     End Sub
 
@@ -1716,7 +1716,7 @@ Public Class frmMain
             Application.DoEvents()
             StartProcess = True
         Catch ex As Exception
-            MsgBox("StartProcess failed with the following error: " & sProcName & " failed with: " & ex.Message.ToString & vbNewLine & vbNewLine & "Parameters passed are " & sProcName & " and " & sArgList)
+            MsgBox("StartProcess failed with the following error: " & sProcName & " failed with: " & ex.Message & vbNewLine & vbNewLine & "Parameters passed are " & sProcName & " and " & sArgList)
             StartProcess = False
         Finally
             p.Dispose()

@@ -140,7 +140,7 @@ Partial Public Class x_frmNewImpWiz
             End While
 
         Catch ex As Exception
-            MsgBox("Error occurred in " & System.Reflection.MethodBase.GetCurrentMethod().Name.ToString() & ". Error message is: " & ex.Message.ToString())
+            MsgBox("Error occurred in " & System.Reflection.MethodBase.GetCurrentMethod().Name & ". Error message is: " & ex.Message)
         End Try
     End Function
 
@@ -238,7 +238,7 @@ Partial Public Class x_frmNewImpWiz
                 cboSavedFormat.Items.Add(f.FormatName)
             Next
         Catch ex As Exception
-            MsgBox("Error occurred in " & System.Reflection.MethodBase.GetCurrentMethod().Name.ToString() & ". Error message is: " & ex.Message.ToString())
+            MsgBox("Error occurred in " & System.Reflection.MethodBase.GetCurrentMethod().Name & ". Error message is: " & ex.Message)
         End Try
     End Sub
 
@@ -625,7 +625,7 @@ Partial Public Class x_frmNewImpWiz
                 GetFile = sExcelFileName
             End If
         Catch ex As Exception
-            MsgBox("Error occurred in " & System.Reflection.MethodBase.GetCurrentMethod().Name.ToString() & ". Error message is: " & ex.Message.ToString())
+            MsgBox("Error occurred in " & System.Reflection.MethodBase.GetCurrentMethod().Name & ". Error message is: " & ex.Message)
         End Try
     End Function
     Public Function StartProcess(ByVal sProcName As String, ByVal sArgList As String) As Boolean
@@ -645,7 +645,7 @@ Partial Public Class x_frmNewImpWiz
             StartProcess = True
 
         Catch ex As Exception
-            MsgBox("StartProcess failed with the following error: " & sProcName & " failed with: " & ex.Message.ToString & vbCrLf & vbCrLf & "Parameters passed are " & sProcName & " and " & sArgList)
+            MsgBox("StartProcess failed with the following error: " & sProcName & " failed with: " & ex.Message & vbCrLf & vbCrLf & "Parameters passed are " & sProcName & " and " & sArgList)
             ' False means the process could not be started. The child's exit code is not examined.
             StartProcess = False
         Finally
