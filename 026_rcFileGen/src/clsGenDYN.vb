@@ -21,7 +21,6 @@ Public Class clsGenDYN
 	End Function
     
 	Public Function WriteData(psJobGUID As String) As Boolean
-        Dim n As Integer
 
         ' Each matching variable gives two lines, its name and then its value, both in upper case.
         ' For example, width = 12a is written as WIDTH and then 12A.

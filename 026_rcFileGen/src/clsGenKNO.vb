@@ -241,7 +241,7 @@ Public Class clsGenKNO
     ''' </summary>
     Private Sub WriteAnestSysFile(BridgeWidth As String, ToleranceAngle As Double, TextWidthSF As Double, TextLengthSF As Double, AutoTextSF As Double)
         Dim rsr As StreamReader, rsw As StreamWriter, CurrentLineStr As String
-        Dim TempString As String = "", nCurrentLine As Integer
+        Dim TempString As String = ""
         Dim nLineCount As Integer = 0, bBridgeFound As Boolean, bTextFound As Boolean, nTextLineCount As Integer
 
         rsr = New StreamReader(RCIMROOT & "\Anest.sys")

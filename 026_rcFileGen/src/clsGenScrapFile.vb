@@ -28,10 +28,8 @@ Public Class clsGenScrapFile
 
         'get all accepted scrap for this material - 05/20/09 check dims
 
-        Dim liLoop As Integer
         Dim lsLine As String
-        Dim lsDim1, lsDim2, lsDim0 As String
-        Dim liDigitsBeforeDecPt, liDigitsAfterDecPt, liPadding As Integer
+        Dim lsDim1, lsDim2 As String
         Dim sQty As String = ""
         Dim sFN As String = bsGlobal.objCommonSettings.sDefaultStaticQueue & "\" & psMatCode.Trim & ".srp"
         ' The file is opened before the Try, so a failure here leaves nothing to close. An
