@@ -1078,7 +1078,6 @@ Partial Friend Class frmMain
             Dim sTempLabelInfo8 As String
 
             Dim sTempFillerQty As Integer
-            Dim sTempRotateAngle As Integer
             Dim sTempStartPointLong As Boolean
             Dim sTempNestRotation As String
             Dim strTempMirror As String

@@ -129,7 +129,6 @@ Module Module2
         'Color GREEN = 4 , vbGreen
         'Color CYAN = 5 , vbCyan
         'Color BLACK = 0 , vbBlack
-        Dim i As Short
 
         ' ACI codes not listed here fall through and return 0.
         Select Case acadColor

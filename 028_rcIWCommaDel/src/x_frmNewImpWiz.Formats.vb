@@ -16,10 +16,8 @@ Partial Public Class x_frmNewImpWiz
         Dim b2PosWarned As Boolean
         Dim strW As String = ""
         Dim nW As Int16
-        Dim nPos As Int16
         Dim bDone As Boolean
         Dim nTemp As Int16
-        Dim nCol As Int16
         Dim nColString As Int16
 
         Dim numCommas As Integer = 0

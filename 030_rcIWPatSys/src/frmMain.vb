@@ -36,17 +36,11 @@ Friend Class frmMain
         Dim strThkMax As String
         Dim strSetNum As String
         Dim strQty As String
-        Dim strData As String
-        Dim strPartFile As String
-        Dim strSetupFile As String
         Dim strOptFile As String
         Dim strGrpCode As String
         Dim strLabelFld1 As String
         Dim strLabelFld2 As String
-        Dim intSheetId As Short
-        Dim intSheetZrot As Short
         Dim strSheetZrot As String
-        Dim strSheetDim As String
         Dim strVenName As String
         Dim strGrain As String
         Dim strTotSlices As String
