@@ -1891,8 +1891,8 @@ Partial Friend Class frmMain
     ''' import.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim x As New x_frmVarQTY
-        x.ShowDialog()
+        Dim frmVarQty As New x_frmVarQTY
+        frmVarQty.ShowDialog()
         LoadVarArray()
 
     End Sub

@@ -1695,8 +1695,8 @@ Public Class frmMain
     ''' sVarArray is reloaded after the dialog so changed settings apply to the next import.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim x As New x_frmVarQTY
-        x.ShowDialog()
+        Dim frmVarQty As New x_frmVarQTY
+        frmVarQty.ShowDialog()
         Me.LoadVarArray()
     End Sub
     ''' <summary>
