@@ -1726,7 +1726,7 @@ Public Class frmMain
     Private Sub txtHeaderRows_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtHeaderRows.TextChanged
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveFormatAsDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Microsoft.Win32.Registry.SetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "ImportWizardSavedFormat", Me.cboSavedFormat.Text)
         MsgBox("This format has been saved as the default format for the standard CSV/xls import wizard.", MsgBoxStyle.Information, "Format Save")
         Exit Sub
