@@ -1555,8 +1555,7 @@ Public Class clsMain
 
         Dim R As JobRecord
         R = Data.Job_Function_GetJobRecordByGUID(psJobGUID)
-        Dim P As rcNewDataLayer.clsReturnValueBase
-        P = Data.PartRecord_Function_GetRecord(psPartGUID)
+        Data.PartRecord_Function_GetRecord(psPartGUID)
 
         If R.ReturnStatus Then
             If R.JobGUID = psJobGUID Then
