@@ -1616,9 +1616,7 @@ Public Class clsMain
                 sNestNum4 = Str(Data.Container_JobRecord.CNCNameSpace4).Trim
                 sNestNum5 = Str(Data.Container_JobRecord.CNCNameSpace5).Trim
 
-                Dim rr As rcNewDataLayer.Material
-                rr = Data.Material_Function_GetEntity_Using_MaterialID(Data.Container_PartRecord.MaterialID)
-                sMatCode = rr.MatCode.Trim
+                sMatCode = Data.Material_Function_GetEntity_Using_MaterialID(Data.Container_PartRecord.MaterialID).MatCode.Trim
                 sJobName = bsGlobal.objCommonSettings.CheckNull(Data.Container_JobRecord.JobName, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString)
                 sMatCode = bsGlobal.objCommonSettings.CheckNull(sMatCode, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.nVString)
                 sAttribute1 = bsGlobal.objCommonSettings.CheckNull(Data.Material_Function_Return_Attribute1_from_MatDesc(sMatCode), _
