@@ -2,7 +2,7 @@ Partial Public Class x_frmNewImpWiz
     Inherits System.Windows.Forms.Form
 
     Function GetPath(ByVal psPath As String) As String
-        Dim p As String
+        Dim sChar As String
         Dim nLen As Short
         Dim j As Short
 
@@ -10,8 +10,8 @@ Partial Public Class x_frmNewImpWiz
         ' Example: "C:\Jobs\parts.csv" (17 chars, backslash at 8) gives nLen 9 and returns
         ' "C:\Jobs\". With no backslash the result is Nothing.
         For j = Len(psPath) To 1 Step -1
-            p = Mid(psPath, j, 1)
-            If p = "\" Then
+            sChar = Mid(psPath, j, 1)
+            If sChar = "\" Then
                 nLen = Len(psPath) - j
                 GetPath = Mid(psPath, 1, Len(psPath) - nLen)
                 ' Setting j to 0 makes Next step it to -1 and end the loop, so only the rightmost
@@ -25,11 +25,11 @@ Partial Public Class x_frmNewImpWiz
     Private Function ImportFile(ByVal psFileName As String) As Object
         ' Library Reference ExcelDataReader
         ' Library Reference DTG.Excle (version 2, DTGExcel.dll)
-        Dim nxR As Excel.IExcelDataReader
+        Dim oExcelReader As Excel.IExcelDataReader
         Dim nIndex As Short = 0
         DTG.Excel.ExcelWorkbook.SetLicenseCode("YOUR-LICENSE-CODE")
         Try
-            Dim q As DTG.Excel.ExcelWorkbook
+            Dim oWorkbook As DTG.Excel.ExcelWorkbook
 
             Dim sExt As String = System.IO.Path.GetExtension(psFileName).ToLower
 
@@ -37,14 +37,14 @@ Partial Public Class x_frmNewImpWiz
                 Case ".xlsx"
                     Using stream As IO.FileStream = IO.File.Open(psFileName, IO.FileMode.Open, IO.FileAccess.Read)
                     Dim lstSheets As New List(Of bsMisc.SheetList)
-                    nxR = Excel.ExcelReaderFactory.CreateOpenXmlReader(stream)
-                    Dim nCountOf As Integer = nxR.AsDataSet.Tables.Count
+                    oExcelReader = Excel.ExcelReaderFactory.CreateOpenXmlReader(stream)
+                    Dim nCountOf As Integer = oExcelReader.AsDataSet.Tables.Count
 
                     For nWork As Integer = 0 To nCountOf - 1
                         Dim sheetData As New bsMisc.SheetList
 
                         sheetData.nIndex = nWork
-                        sheetData.Name = nxR.AsDataSet.Tables(nWork).TableName
+                        sheetData.Name = oExcelReader.AsDataSet.Tables(nWork).TableName
                         lstSheets.Add(sheetData)
                     Next
 
@@ -55,17 +55,17 @@ Partial Public Class x_frmNewImpWiz
                         ' back to the first sheet. A workbook with no tables throws at Tables(0)
                         ' and lands in the outer handler.
                         If IsNothing(sSelectedSheet) Then
-                            sSelectedSheet = nxR.AsDataSet.Tables(0).TableName
+                            sSelectedSheet = oExcelReader.AsDataSet.Tables(0).TableName
                         Else
                             If sSelectedSheet = "" Then
-                                sSelectedSheet = nxR.AsDataSet.Tables(0).TableName
+                                sSelectedSheet = oExcelReader.AsDataSet.Tables(0).TableName
                             End If
                         End If
                     Else
-                        sSelectedSheet = nxR.AsDataSet.Tables(0).TableName
+                        sSelectedSheet = oExcelReader.AsDataSet.Tables(0).TableName
                     End If
 
-                    dsImport = nxR.AsDataSet.Tables.Item(sSelectedSheet)
+                    dsImport = oExcelReader.AsDataSet.Tables.Item(sSelectedSheet)
                     End Using
                     ' Every successful load path appends an extra "N/A" column, so gdData always
                     ' has one more column than the file.
@@ -76,14 +76,14 @@ Partial Public Class x_frmNewImpWiz
                         Using stream As IO.FileStream = IO.File.Open(psFileName, IO.FileMode.Open, IO.FileAccess.Read)
                         Dim lstSheets As New List(Of bsMisc.SheetList)
 
-                        nxR = Excel.ExcelReaderFactory.CreateBinaryReader(stream)
-                        Dim nCountOf As Integer = nxR.AsDataSet.Tables.Count
+                        oExcelReader = Excel.ExcelReaderFactory.CreateBinaryReader(stream)
+                        Dim nCountOf As Integer = oExcelReader.AsDataSet.Tables.Count
 
                         For nWork As Integer = 0 To nCountOf - 1
                             Dim sheetData As New bsMisc.SheetList
 
                             sheetData.nIndex = nWork
-                            sheetData.Name = nxR.AsDataSet.Tables(nWork).TableName
+                            sheetData.Name = oExcelReader.AsDataSet.Tables(nWork).TableName
                             lstSheets.Add(sheetData)
                         Next
 
@@ -91,25 +91,25 @@ Partial Public Class x_frmNewImpWiz
                         If nCountOf > 1 Then
                             sSelectedSheet = GetSheetNumber(lstSheets)
                             If IsNothing(sSelectedSheet) Then
-                                sSelectedSheet = nxR.AsDataSet.Tables(0).TableName
+                                sSelectedSheet = oExcelReader.AsDataSet.Tables(0).TableName
                             Else
                                 If sSelectedSheet = "" Then
-                                    sSelectedSheet = nxR.AsDataSet.Tables(0).TableName
+                                    sSelectedSheet = oExcelReader.AsDataSet.Tables(0).TableName
                                 End If
                             End If
                         Else
-                            sSelectedSheet = nxR.AsDataSet.Tables(0).TableName
+                            sSelectedSheet = oExcelReader.AsDataSet.Tables(0).TableName
                         End If
 
-                        dsImport = nxR.AsDataSet.Tables.Item(sSelectedSheet)
+                        dsImport = oExcelReader.AsDataSet.Tables.Item(sSelectedSheet)
                         dsImport.Columns.Add("N/A")
                         End Using
                     Catch ex As Exception
                         ' Any failure of the binary reader falls back to DTG.Excel, which reads
                         ' only the first worksheet, so the sheet choice is not offered on this
                         ' path.
-                        q = DTG.Excel.ExcelWorkbook.ReadXLS(psFileName)
-                        dsImport = q.Worksheets(0).WriteToDataTable
+                        oWorkbook = DTG.Excel.ExcelWorkbook.ReadXLS(psFileName)
+                        dsImport = oWorkbook.Worksheets(0).WriteToDataTable
                         dsImport.Columns.Add("N/A")
                     End Try
                     Me.gdData.DataSource = dsImport
