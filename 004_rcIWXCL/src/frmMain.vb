@@ -473,13 +473,13 @@ Partial Friend Class frmMain
 	''' With no backslash the result is Nothing.
 	''' </summary>
 	Function GetPath(ByVal psPath As String) As String
-		Dim lLoop2 As Short
+		Dim lTailLen As Short
 		Dim lChar As Short
 		
 		For lChar = Len(psPath) To 1 Step -1
 			If Mid(psPath, lChar, 1) = "\" Then
-				lLoop2 = Len(psPath) - lChar
-				GetPath = Mid(psPath, 1, Len(psPath) - lLoop2)
+				lTailLen = Len(psPath) - lChar
+				GetPath = Mid(psPath, 1, Len(psPath) - lTailLen)
 				lChar = 0
 				Exit For
 			End If
