@@ -86,36 +86,36 @@ Public Class frmMain
     Private Sub btnSelectFile_Click(sender As System.Object, e As System.EventArgs) Handles btnSelectFile.Click
 
         Dim lastPath As Object
-        Dim xFileName As OpenFileDialog
+        Dim dlgOpenFile As OpenFileDialog
 
         lastPath = Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", _
         "PathsLastSelectedCommaPath", "")
 
-        xFileName = OpenFileDialog1
+        dlgOpenFile = OpenFileDialog1
 
         ' Len treats Nothing as zero, so a missing registry key also falls back to C:\.
         If Len(lastPath) > 0 Then
-            xFileName.InitialDirectory = CType(lastPath, String)
+            dlgOpenFile.InitialDirectory = CType(lastPath, String)
         Else
-            xFileName.InitialDirectory = "C:\"
+            dlgOpenFile.InitialDirectory = "C:\"
         End If
 
-        xFileName.Filter = "Data Files (*.txt)|*.txt|All Files (*.*)|*.*"
+        dlgOpenFile.Filter = "Data Files (*.txt)|*.txt|All Files (*.*)|*.*"
 
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            sExcelFileName = xFileName.FileName
+            sExcelFileName = dlgOpenFile.FileName
             '=========================================================================================
             ' Save Value to Registry
             '=========================================================================================
             Registry.SetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", _
-            "PathsLastSelectedCommaPath", Path.GetDirectoryName(xFileName.FileName))
-            ImportExcelSpreadsheet(xFileName.FileName)
-            txtDataLocation.Text = xFileName.FileName
+            "PathsLastSelectedCommaPath", Path.GetDirectoryName(dlgOpenFile.FileName))
+            ImportExcelSpreadsheet(dlgOpenFile.FileName)
+            txtDataLocation.Text = dlgOpenFile.FileName
             ' Import stays disabled until a file has been loaded into the grid.
             btnImport.Enabled = True
         End If
 
-        xFileName = Nothing
+        dlgOpenFile = Nothing
 
     End Sub
 
@@ -124,7 +124,7 @@ Public Class frmMain
         Dim RenlaRelFileReader As StreamReader
         Dim RenlaRelReader As StreamReader
         Dim nCounter As Int16
-        Dim sa() As String
+        Dim sFields() As String
         Dim i, ColumnMax, RowMax As Int16
 
         ' The file is read twice. This pass only counts lines for the progress bar, and the file
@@ -134,8 +134,8 @@ Public Class frmMain
         RenlaRelReader = RenlaRelFileReader
 
         ' discover how many columns we will be dealing with so we don't need a REDIM
-        sa = RenlaRelFileReader.ReadLine.Split(New Char() {","c})
-        ColumnMax = CType(sa.Length, Int16)
+        sFields = RenlaRelFileReader.ReadLine.Split(New Char() {","c})
+        ColumnMax = CType(sFields.Length, Int16)
 
         ' grab the number of records (virtual rows) to process
         i = 1
@@ -162,17 +162,17 @@ Public Class frmMain
         For nCounter = 0 To CType(RowMax - 2, Int16)
             ' Fields are split on every comma and all double quotes are removed, so a quoted field
             ' cannot hold a comma.
-            sa = RenlaRelFileReader.ReadLine.Split(New Char() {","c})
+            sFields = RenlaRelFileReader.ReadLine.Split(New Char() {","c})
             ProgressBar1.Value = ProgressBar1.Value + 1
             dg.Rows.Add()
 
-            dg.Rows.Item(CType(nCounter, Integer)).Cells(0).Value = IIf(IsDBNull(sa(0)), "", sa(0).Replace("""", ""))
+            dg.Rows.Item(CType(nCounter, Integer)).Cells(0).Value = IIf(IsDBNull(sFields(0)), "", sFields(0).Replace("""", ""))
 
             ' ColumnMax is taken per line, so each row fills only as many cells as that line has
             ' fields. Each line must have no more than nine fields, the grid's column count.
-            ColumnMax = CType(sa.Length, Int16)
+            ColumnMax = CType(sFields.Length, Int16)
             For i = 1 To CType(ColumnMax - 1, Int16)
-                dg.Rows.Item(CType(nCounter, Integer)).Cells(CType(i, Integer)).Value = IIf(IsDBNull(sa(i)), "", sa(i).Replace("""", ""))
+                dg.Rows.Item(CType(nCounter, Integer)).Cells(CType(i, Integer)).Value = IIf(IsDBNull(sFields(i)), "", sFields(i).Replace("""", ""))
             Next
 
         Next
