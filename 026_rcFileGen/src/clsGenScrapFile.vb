@@ -179,14 +179,14 @@ Public Class clsGenScrapFile
             DigitsLeftOfDecMark = 1
         End If
 
-        Dim lnChars = lsTemp.ToString.Length                            ' Total Characters
+        Dim lnChars = lsTemp.Length                                     ' Total Characters
         Dim lnPoint = lsTemp.IndexOf(".") + 1                           ' first Character past the point is 1
         Dim lnPadding = 0
         Dim lnDecimal = lnChars - lnPoint                               'Decimal places currently in the string.
         Dim lnFill = psPlaces - lnDecimal                               ' this is either positive or negative.
 
         If lnFill < 0 Then                                              ' chop off digits if needed.
-            lnPadding = CInt(lnFill)
+            lnPadding = lnFill
             lnPadding = lnPadding * -1
             lnFill = 0
         End If

@@ -1765,7 +1765,7 @@ Public Class clsMain
                         ' is at most three characters after trimming. "12" passes; "1234" and "A1"
                         ' do not. Null values are skipped, so a list of only nulls, or no parts at
                         ' all, reports True.
-                        If Not Int32.TryParse(strVal.ToString.Trim, outVal) Or strVal.ToString.Trim.Length > 3 Then
+                        If Not Int32.TryParse(strVal.Trim, outVal) Or strVal.Trim.Length > 3 Then
                             blnSortFieldInt = True
                         End If
                     End If
