@@ -586,7 +586,7 @@ Public Class frmMain
     ''' </summary>
     Private Sub txtHeaderRows_Validated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtHeaderRows.Validated
         If Not IsNumeric(Me.txtHeaderRows.Text) Then
-            txtHeaderRows.Text = CInt(0)
+            txtHeaderRows.Text = 0
         End If
         If Me.txtHeaderRows.Text < 0 Then
             Me.txtHeaderRows.Text = 0
@@ -1177,7 +1177,7 @@ Public Class frmMain
                 If commandline Then
                     If sJobName Is "" Then
                         sJobName = IO.Path.GetFileNameWithoutExtension(psFileName)
-                        If sJobName.ToString.ToUpper.Trim = "xl2csv".ToUpper.Trim Then sJobName = Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "ImportWizardConvertedExcelFileName", "xl2csv")
+                        If sJobName.ToUpper.Trim = "xl2csv".ToUpper.Trim Then sJobName = Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\BRAVINOR.COM\Applications\Router-SELTEVIA", "ImportWizardConvertedExcelFileName", "xl2csv")
 
                     End If
                 End If
