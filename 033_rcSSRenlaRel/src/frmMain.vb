@@ -258,7 +258,7 @@ Public Class frmMain
                 If Macros.SCNs.Count > 0 Then
                     ' SCNs is indexed from 1 to Count. A variable is stored only when Field5 is
                     ' "TAGGED"; Field2, Field3 and Field4 supply its name, formula and value.
-                    For nVariable As Integer = 1 To CType(Macros.SCNs.Count, Integer)
+                    For nVariable As Integer = 1 To Macros.SCNs.Count
                         If Macros.SCNs(nVariable).Field5.Trim = "TAGGED" Then
                             TaggedGUID = objCommonSettings.ReturnGUID()
                             Dim tVar As New rcNewDataLayer.TagVar
@@ -504,23 +504,23 @@ Public Class frmMain
         For i = 1 To Len(psLabel)
 
             sLetter = Mid(psLabel, i, 1)
-            If sLetter = CStr(1) Then
+            If sLetter = "1" Then
                 sOut = sOut + sFolderNameCaption & dg.Item(0, nIndex - 1).Value
-            ElseIf sLetter = CStr(2) Then
+            ElseIf sLetter = "2" Then
                 sOut = sOut + sDXFFileNameCaption & dg.Item(1, nIndex - 1).Value
-            ElseIf sLetter = CStr(3) Then
+            ElseIf sLetter = "3" Then
                 sOut = sOut + sQuantityCaption & dg.Item(2, nIndex - 1).Value
-            ElseIf sLetter = CStr(4) Then
+            ElseIf sLetter = "4" Then
                 sOut = sOut + sMatCodeCaption & dg.Item(3, nIndex - 1).Value
-            ElseIf sLetter = CStr(5) Then
+            ElseIf sLetter = "5" Then
                 sOut = sOut + sCustomerNameCaption & dg.Item(4, nIndex - 1).Value
-            ElseIf sLetter = CStr(6) Then
+            ElseIf sLetter = "6" Then
                 sOut = sOut + sActOrderQtyCaption & dg.Item(5, nIndex - 1).Value
-            ElseIf sLetter = CStr(7) Then
+            ElseIf sLetter = "7" Then
                 sOut = sOut + sExpShipDateCaption & dg.Item(6, nIndex - 1).Value
-            ElseIf sLetter = CStr(8) Then
+            ElseIf sLetter = "8" Then
                 sOut = sOut + sPONumberCaption & dg.Item(7, nIndex - 1).Value
-            ElseIf sLetter = CStr(9) Then
+            ElseIf sLetter = "9" Then
                 sOut = sOut + sQtyInStockCaption & dg.Item(8, nIndex - 1).Value
             End If
 
