@@ -346,7 +346,7 @@ Partial Public Class frmUnpack
                 Dim dt As DataTable
 
                 Dim i As Integer
-                Dim i2 As Int16
+                Dim nLastColumn As Int16
                 Dim nRow As Integer
 
                 dt = dtPackingList(PackingListIndex)
@@ -385,10 +385,10 @@ Partial Public Class frmUnpack
 
                         dtSysDef = sysDefDataSet.Tables(0).Copy
 
-                        i2 = CShort(dtSysDef.Columns.Count - 1)
+                        nLastColumn = CShort(dtSysDef.Columns.Count - 1)
                         pbSecondaryProgressBar.Maximum = dtSysDef.Rows.Count
                         For i = 0 To dtSysDef.Rows.Count - 1
-                            Do While nColumn <= i2
+                            Do While nColumn <= nLastColumn
                                 Try
                                     ' A UNC-style value loses its second backslash: "\\srv\x"
                                     ' becomes "C:\srv\x". A single leading backslash gets "C:" in
