@@ -442,7 +442,6 @@ Partial Public Class frmUnpack
                         rsSysDef.Open(tempFile)
                         Try
 
-                        Dim i2 As Int16 = CShort(rsSysDef.Fields.Count - 1)
                         Do While rsSysDef.EOF <> True
 
                             UpdateSystemDefaultFromDataRow(rsSysDef.Fields)
