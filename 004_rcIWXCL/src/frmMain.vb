@@ -1011,7 +1011,6 @@ Partial Friend Class frmMain
             Dim nPrintNests As Integer = dg.Columns.Count - 1
             Dim nPrintSingle As Integer = dg.Columns.Count - 1
             Dim nJobName As Integer = dg.Columns.Count - 1
-            Dim nVariable As Integer = dg.Columns.Count - 1
             Dim nLabelInfo5 As Integer = dg.Columns.Count - 1
             Dim nLabelInfo6 As Integer = dg.Columns.Count - 1
             Dim nLabelInfo7 As Integer = dg.Columns.Count - 1

@@ -18,12 +18,10 @@ Friend Class frmMain
     End Sub
     Private Sub ImportCBWareJob(ByRef DXFDir As String)
         Dim FileList() As String
-        Dim Params As String
         Dim Ln As Short
         Dim TotalDxfs, CurrentDXF As Short
         Dim FileName, RadiusNum As String
         Dim Both_Sides As Boolean
-        Dim Part_Name As String
         Dim Description As String
         Dim Quantity As String
         Dim Material As String

@@ -615,8 +615,6 @@ Public Class clsMain
             Dim sCompStatus As Short
 
             Dim varcoll As Short
-            Dim bNewMaterial As Boolean = True
-            Dim nPrevMatID As Integer = -999
 
             Dim sLabel1Use As String
             Dim sLabel2Use As String
@@ -719,7 +717,6 @@ Public Class clsMain
                 Data.Entity_List_PartRecord.SortMe(PartRecord_List.SortFields.JobPartNo)
 
                 Dim rPR As PartRecord
-                Dim NestAssemblyLabelsFromMaster As String = ""
                 For Each rPR In Data.Entity_List_PartRecord
                     Dim rPartList As New PartList
                     'assign master drawing in the event of master job

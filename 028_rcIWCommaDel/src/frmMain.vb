@@ -845,7 +845,6 @@ Public Class frmMain
         Dim PrintNestsColumn As Integer = dg.Columns.Count - 1
         Dim PrintSinglePartsColumn As Integer = dg.Columns.Count - 1
         Dim JobNameColumn As Integer = dg.Columns.Count - 1
-        Dim VariableColumn As Integer = dg.Columns.Count - 1
         Dim LabelInfo5Column As Integer = dg.Columns.Count - 1
         Dim LabelInfo6Column As Integer = dg.Columns.Count - 1
         Dim LabelInfo7Column As Integer = dg.Columns.Count - 1
@@ -860,8 +859,6 @@ Public Class frmMain
         Dim VeneerLocationPointColumn As Integer = dg.Columns.Count - 1
         Dim VeneerNormalVectorColumn As Integer = dg.Columns.Count - 1
         Dim VeneerRotColumn As Integer = dg.Columns.Count - 1
-        Dim VeneerExpansion1Column As Integer = dg.Columns.Count - 1
-        Dim VeneerExpansion2Column As Integer = dg.Columns.Count - 1
         Dim PackingDirectionColumn As Integer = dg.Columns.Count - 1
         Dim NestingStartColumn As Integer = dg.Columns.Count - 1
         Dim SheetOriginColumn As Integer = dg.Columns.Count - 1

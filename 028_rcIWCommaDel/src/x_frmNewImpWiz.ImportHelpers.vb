@@ -133,7 +133,6 @@ Partial Public Class x_frmNewImpWiz
             ' columns plus "N/A" gives 5, so gd2 columns 5 and up are hidden. Columns below that
             ' count are not unhidden here.
             nIndex = gdData.DisplayLayout.Bands(0).Columns.Count
-            Dim vgd1Count As Integer = gd2.DisplayLayout.Bands(0).Columns.Count
             While nIndex <= gd2.DisplayLayout.Bands(0).Columns.Count - 1
                 gd2.DisplayLayout.Bands(0).Columns(nIndex).Hidden = True
                 nIndex = nIndex + 1

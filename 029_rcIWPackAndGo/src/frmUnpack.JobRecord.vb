@@ -141,7 +141,6 @@ Partial Public Class frmUnpack
                             Dim dsFolderStruc As New DataSet
                             Dim dtFolderStruc As New DataTable
                             Dim dvFolderStruc As New DataView
-                            Dim folders(2) As String
                             Dim JobNameFolder As String
                             ' The folder table is looked for beside the job file, named as the
                             ' job file without its extension (the packer writes <JobName>FolderStructure.xml).
