@@ -1,7 +1,6 @@
 Friend Class frmMain
 
     Public DataCollection As rcIWDataCollection.clsDataCollection
-    Dim ColItem As Object
 
     Private Sub ImportCabvisJob(ByRef InFile As String)
 

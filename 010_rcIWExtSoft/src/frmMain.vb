@@ -7,7 +7,6 @@ Friend Class frmMain
 	''' This form never creates it; it must be assigned before the import button is clicked.
 	''' </summary>
 	Public DataCollection As rcIWDataCollection.clsDataCollection
-	Dim ColItem As Object
 	Private Translator As New fennoTra.clsData
 	Private LangId As Integer
 	

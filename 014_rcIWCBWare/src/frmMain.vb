@@ -4,7 +4,6 @@ Imports rcIWDataCollection
 Friend Class frmMain
 	Inherits System.Windows.Forms.Form
     Public DataCollection As clsDataCollection
-    Private ColItem
     Dim Translator As New fennoTra.clsData
     Private LangId As Integer
     Private Sub btnImportCbwareDXFs_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnImportCbwareDXFs.Click

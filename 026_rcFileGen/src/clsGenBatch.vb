@@ -2,7 +2,6 @@ Public Class clsGenBatch
 
 	Public nFileNum As Integer
 	Dim oFile As System.IO.StreamWriter
-	Dim sFileName As String
 
 	Dim Data As rcNewDataLayer.clsInterface
 	

@@ -1,7 +1,6 @@
 Public Class clsGenIXLayerList
 
 	Public nFileNum As Integer
-	Dim sFileName As String
 	Dim oFile As System.IO.StreamWriter
     Dim Data As rcNewDataLayer.clsInterface
 

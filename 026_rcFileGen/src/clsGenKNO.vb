@@ -10,7 +10,7 @@ Imports System.IO
 Public Class clsGenKNO
 
     Public nFileNum As Integer
-    Private sFileName As String, oFile As StreamWriter
+    Private oFile As StreamWriter
     Private Data As rcNewDataLayer.clsInterface
     Private sDefaultAnestLoc As String
 

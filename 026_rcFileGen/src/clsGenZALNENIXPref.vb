@@ -1,7 +1,6 @@
 Public Class clsGenZALNENIXPref
     
     Public nFileNum As Integer
-    Private sFileName As String
     Private oFile As System.IO.StreamWriter
 
     Private Data As rcNewDataLayer.clsInterface

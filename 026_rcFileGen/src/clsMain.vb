@@ -71,7 +71,6 @@ Public Class clsMain
     Private sMasterlabel8 As String
     Private nLabelAssemUsageSetting As Integer
 
-    Private intPartIndex As Integer
 
     ''' <summary>
     ''' Holds the parts list returned by GenerateSingleJobRun. It is cleared at the start of each

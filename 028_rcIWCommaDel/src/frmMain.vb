@@ -67,7 +67,6 @@ Public Class frmMain
         ReInitGrid()
         ImportExcelSpreadsheet(sExcelFileName)
     End Sub
-    Private dbConnection As System.Data.OleDb.OleDbConnection
     Private sVarArray() As String
 
     ''' <summary>

@@ -20,7 +20,6 @@ Public Class clsPackAndGo
 
 #End Region
 
-    Dim mvarTempFolder As String
     Public Defaults As DataView
 
 

@@ -10,7 +10,6 @@ Friend Class frmMain
 	Inherits System.Windows.Forms.Form
 
     Public DataCollection As rcIWDataCollection.clsDataCollection
-    Private ColItem As Object
     Private bImportSuccessful As Boolean
 
 	''' <summary>

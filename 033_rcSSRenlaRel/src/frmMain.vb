@@ -31,8 +31,6 @@ Public Class frmMain
     Public sQtyInStockCaption As String
 
     Private sExcelFileName As String
-    Private nVariableNumber As Integer
-    Private nIgnoreNumber As Integer
 
     Public sLabel1 As String
     Public sLabel2 As String
