@@ -1025,15 +1025,15 @@ Public Class frmMain
 
         While nCounter <= dg.RowCount
 
-            sPartName = bsMisc.objCommonSettings.CheckNull(dg.Item(PartNameColumn, nCounter - 1).Value, 1)
+            sPartName = bsMisc.objCommonSettings.CheckNull(dg.Item(PartNameColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
             If Len(sPartName) = 0 Then
                 'skip
             Else
-                sJobName = bsMisc.objCommonSettings.CheckNull(dg.Item(JobNameColumn, nCounter - 1).Value, 1)
-                sPartMat = bsMisc.objCommonSettings.CheckNull(dg.Item(MaterialColumn, nCounter - 1).Value, 1)
-                sXDim = bsMisc.objCommonSettings.CheckNull(dg.Item(xDimColumn, nCounter - 1).Value, 1)
-                sYDim = bsMisc.objCommonSettings.CheckNull(dg.Item(yDimColumn, nCounter - 1).Value, 1)
-                sZDim = bsMisc.objCommonSettings.CheckNull(dg.Item(zDimColumn, nCounter - 1).Value, 1)
+                sJobName = bsMisc.objCommonSettings.CheckNull(dg.Item(JobNameColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sPartMat = bsMisc.objCommonSettings.CheckNull(dg.Item(MaterialColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sXDim = bsMisc.objCommonSettings.CheckNull(dg.Item(xDimColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sYDim = bsMisc.objCommonSettings.CheckNull(dg.Item(yDimColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sZDim = bsMisc.objCommonSettings.CheckNull(dg.Item(zDimColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
                 ' Split always yields at least one element, so this branch is the one taken.
                 ' GetQTYVar returns -99, so the quantity is the job default when UseDefaultQTY is
                 ' set, otherwise the Qty column, or 1 when no Qty column was found.
@@ -1044,7 +1044,7 @@ Public Class frmMain
                             If Not bQtyColFound Then
                                 sQty = 1
                             Else
-                                sQty = bsMisc.objCommonSettings.CheckNull(dg.Item(QuantityColumn, nCounter - 1).Value, 1)
+                                sQty = bsMisc.objCommonSettings.CheckNull(dg.Item(QuantityColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
                             End If
                         Else
                             sQty = lQTYVar
@@ -1057,19 +1057,19 @@ Public Class frmMain
                     If Not bQtyColFound Then
                         sQty = 1
                     Else
-                        sQty = bsMisc.objCommonSettings.CheckNull(dg.Item(QuantityColumn, nCounter - 1).Value, 1)
+                        sQty = bsMisc.objCommonSettings.CheckNull(dg.Item(QuantityColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
                     End If
                 End If
 
-                sDesc = bsMisc.objCommonSettings.CheckNull(dg.Item(DescriptionColumn, nCounter - 1).Value, 1)
+                sDesc = bsMisc.objCommonSettings.CheckNull(dg.Item(DescriptionColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
 
-                sIgnPanel = bsMisc.objCommonSettings.CheckNull(dg.Item(IgnorePanelColumn, nCounter - 1).Value, 1)
-                sBack = bsMisc.objCommonSettings.CheckNull(dg.Item(BacksideColumn, nCounter - 1).Value, 1)
-                sLab1 = bsMisc.objCommonSettings.CheckNull(dg.Item(LabelInfo1Column, nCounter - 1).Value, 1)
-                sLab2 = bsMisc.objCommonSettings.CheckNull(dg.Item(LabelInfo2Column, nCounter - 1).Value, 1)
-                sLab3 = bsMisc.objCommonSettings.CheckNull(dg.Item(LabelInfo3Column, nCounter - 1).Value, 1)
-                sLab4 = bsMisc.objCommonSettings.CheckNull(dg.Item(LabelInfo4Column, nCounter - 1).Value, 1)
-                sRotPart = bsMisc.objCommonSettings.CheckNull(dg.Item(RotatePartColumn, nCounter - 1).Value, 1)
+                sIgnPanel = bsMisc.objCommonSettings.CheckNull(dg.Item(IgnorePanelColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sBack = bsMisc.objCommonSettings.CheckNull(dg.Item(BacksideColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sLab1 = bsMisc.objCommonSettings.CheckNull(dg.Item(LabelInfo1Column, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sLab2 = bsMisc.objCommonSettings.CheckNull(dg.Item(LabelInfo2Column, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sLab3 = bsMisc.objCommonSettings.CheckNull(dg.Item(LabelInfo3Column, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sLab4 = bsMisc.objCommonSettings.CheckNull(dg.Item(LabelInfo4Column, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sRotPart = bsMisc.objCommonSettings.CheckNull(dg.Item(RotatePartColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
                 ' A cell that was never filled gives 90 degrees. A filled cell must convert with
                 ' CInt.
                 If dg.Item(RotateAngleColumn, nCounter - 1).Value Is Nothing Then
@@ -1081,17 +1081,17 @@ Public Class frmMain
                         nRotAngleDefault = CInt(dg.Item(RotateAngleColumn, nCounter - 1).Value)
                     End If
                 End If
-                sKnowDraw = bsMisc.objCommonSettings.CheckNull(dg.Item(KnowledgeDrawingColumn, nCounter - 1).Value, 1)
-                sDOIT = bsMisc.objCommonSettings.CheckNull(dg.Item(DOITFileColumn, nCounter - 1).Value, 1)
-                sPostProc = bsMisc.objCommonSettings.CheckNull(dg.Item(PostProcessorColumn, nCounter - 1).Value, 1)
-                sPrintNests = bsMisc.objCommonSettings.CheckNull(dg.Item(PrintNestsColumn, nCounter - 1).Value, 1)
-                sPrintSingle = bsMisc.objCommonSettings.CheckNull(dg.Item(PrintSinglePartsColumn, nCounter - 1).Value, 1)
-                sLab5 = bsMisc.objCommonSettings.CheckNull(dg.Item(LabelInfo5Column, nCounter - 1).Value, 1)
-                sLab6 = bsMisc.objCommonSettings.CheckNull(dg.Item(LabelInfo6Column, nCounter - 1).Value, 1)
-                sLab7 = bsMisc.objCommonSettings.CheckNull(dg.Item(LabelInfo7Column, nCounter - 1).Value, 1)
-                sLab8 = bsMisc.objCommonSettings.CheckNull(dg.Item(LabelInfo8Column, nCounter - 1).Value, 1)
-                nFillerQty = CInt(bsMisc.objCommonSettings.CheckNull(dg.Item(FillerQtyColumn, nCounter - 1).Value, 2))
-                bStartPointLongestSide = CBool(bsMisc.objCommonSettings.CheckNull(dg.Item(StartPointLongestSideColumn, nCounter - 1).Value, 2))
+                sKnowDraw = bsMisc.objCommonSettings.CheckNull(dg.Item(KnowledgeDrawingColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sDOIT = bsMisc.objCommonSettings.CheckNull(dg.Item(DOITFileColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sPostProc = bsMisc.objCommonSettings.CheckNull(dg.Item(PostProcessorColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sPrintNests = bsMisc.objCommonSettings.CheckNull(dg.Item(PrintNestsColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sPrintSingle = bsMisc.objCommonSettings.CheckNull(dg.Item(PrintSinglePartsColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sLab5 = bsMisc.objCommonSettings.CheckNull(dg.Item(LabelInfo5Column, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sLab6 = bsMisc.objCommonSettings.CheckNull(dg.Item(LabelInfo6Column, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sLab7 = bsMisc.objCommonSettings.CheckNull(dg.Item(LabelInfo7Column, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                sLab8 = bsMisc.objCommonSettings.CheckNull(dg.Item(LabelInfo8Column, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.String)
+                nFillerQty = CInt(bsMisc.objCommonSettings.CheckNull(dg.Item(FillerQtyColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.Integer))
+                bStartPointLongestSide = CBool(bsMisc.objCommonSettings.CheckNull(dg.Item(StartPointLongestSideColumn, nCounter - 1).Value, rc_wcf_RemoteCommAPI.clsGlobalEnums.nVarType.Integer))
                 ' These defaults apply only to cells that were never filled, because the field is
                 ' unmapped or the line was short. A blank field from the file arrives as "" and is
                 ' kept as is. IIf evaluates both branches, so the cell is read twice. Packing
