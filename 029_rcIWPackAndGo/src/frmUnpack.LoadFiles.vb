@@ -167,10 +167,10 @@ Partial Public Class frmUnpack
                         '*** GCODE Folder Restructuring ***
                         Dim strTempPath As String = dt.Rows(r).Item(1)
                         Dim strTempPathDrive = Strings.Left(strTempPath, 3)
-                        If strTempPathDrive <> Strings.Left(dbData.SysDef.GCodeFileDir.ToString.ToUpper, 3) Then
+                        If strTempPathDrive <> Strings.Left(dbData.SysDef.GCodeFileDir.ToUpper, 3) Then
                             strTempPath = Replace(strTempPath, strTempPathDrive, Strings.Left(dbData.SysDef.GCodeFileDir, 3))
                         End If
-                        strTempPath = strTempPath.ToUpper.Replace(dbData.SysDef.GCodeFileDir.ToString.ToUpper, "").Replace("\" & mstrOrigJobName.ToUpper & "\", "")
+                        strTempPath = strTempPath.ToUpper.Replace(dbData.SysDef.GCodeFileDir.ToUpper, "").Replace("\" & mstrOrigJobName.ToUpper & "\", "")
                         Dim aryThreadPath As String() = strTempPath.Split("\")
                         Try
                             If aryThreadPath(0) = strFileName Then
