@@ -27,7 +27,7 @@ Public Class clsGenMaterialList
 
                 ' Split looks only for "." so a value without a point, like "12", gets no padding
                 ' and stays "12".
-                Dim validCoordinateParts() As String = ReturnValue.ToString().Split(".") 'resulting array is scalar because the above check on IsNumeric has been done.
+                Dim validCoordinateParts() As String = ReturnValue.Split(".") 'resulting array is scalar because the above check on IsNumeric has been done.
                 If (validCoordinateParts.Length = 2) Then
                     If (validCoordinateParts(1).Length < psPlaces) Then
                         Do Until (validCoordinateParts(1).Length = psPlaces)
