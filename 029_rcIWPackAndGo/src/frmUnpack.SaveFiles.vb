@@ -254,9 +254,9 @@ Partial Public Class frmUnpack
                             Else
                                 'Post files'
                                 If My.Computer.FileSystem.FileExists(sTempFolder(TempFolderIndex) & Mid(dtTemp.Rows(i)(1), 3)) Then
-                                    Dim f1 As New IO.FileInfo(sTempFolder(TempFolderIndex) & Mid(dtTemp.Rows(i)(1), 3)), f2 As New IO.FileInfo(targetLocation & "\ncpost\" & FileName)
-                                    If f1.LastWriteTime > f2.LastWriteTime Then
-                                        f1.CopyTo(targetLocation & "\ncpost\" & FileName, True)
+                                    Dim fiPacked As New IO.FileInfo(sTempFolder(TempFolderIndex) & Mid(dtTemp.Rows(i)(1), 3)), fiInstalled As New IO.FileInfo(targetLocation & "\ncpost\" & FileName)
+                                    If fiPacked.LastWriteTime > fiInstalled.LastWriteTime Then
+                                        fiPacked.CopyTo(targetLocation & "\ncpost\" & FileName, True)
                                     End If
                                 Else
                                     MessageBox.Show("Post related file " & Path.GetFileName(dtTemp.Rows(i)(1)) & " is missing from the pag.  This job will not be complete." & vbNewLine & vbNewLine & "A new Pack and Go file is needed.  The person creating the Pack and Go should confirm all files exist and are available to them.", _
@@ -275,9 +275,9 @@ Partial Public Class frmUnpack
                             Else
                                 'Post files'
                                 If My.Computer.FileSystem.FileExists(sTempFolder(TempFolderIndex) & Mid(dtTemp.Rows(i)(1), 3)) Then
-                                    Dim f1 As New IO.FileInfo(sTempFolder(TempFolderIndex) & Mid(dtTemp.Rows(i)(1), 3)), f2 As New IO.FileInfo(dbData.SysDef.RcimLoc & "\ncpost\" & FileName)
-                                    If f1.LastWriteTime > f2.LastWriteTime Then
-                                        f1.CopyTo(dbData.SysDef.RcimLoc & "\ncpost\" & FileName, True)
+                                    Dim fiPacked As New IO.FileInfo(sTempFolder(TempFolderIndex) & Mid(dtTemp.Rows(i)(1), 3)), fiInstalled As New IO.FileInfo(dbData.SysDef.RcimLoc & "\ncpost\" & FileName)
+                                    If fiPacked.LastWriteTime > fiInstalled.LastWriteTime Then
+                                        fiPacked.CopyTo(dbData.SysDef.RcimLoc & "\ncpost\" & FileName, True)
                                     End If
                                 Else
                                     MessageBox.Show("Post related file " & Path.GetFileName(dtTemp.Rows(i)(1)) & " is missing from the pag.  This job will not be complete." & vbNewLine & vbNewLine & "A new Pack and Go file is needed.  The person creating the Pack and Go should confirm all files exist and are available to them.", _
@@ -309,9 +309,9 @@ Partial Public Class frmUnpack
                         Else
                             'Post files'
                             If My.Computer.FileSystem.FileExists(sTempFolder(TempFolderIndex) & Mid(.Fields(1).Value, 3)) Then
-                                Dim f1 As New IO.FileInfo(sTempFolder(TempFolderIndex) & Mid(.Fields(1).Value, 3)), f2 As New IO.FileInfo(dbData.SysDef.RcimLoc & "\ncpost\" & FileName)
-                                If f1.LastWriteTime > f2.LastWriteTime Then
-                                    f1.CopyTo(dbData.SysDef.RcimLoc & "\ncpost\" & FileName, True)
+                                Dim fiPacked As New IO.FileInfo(sTempFolder(TempFolderIndex) & Mid(.Fields(1).Value, 3)), fiInstalled As New IO.FileInfo(dbData.SysDef.RcimLoc & "\ncpost\" & FileName)
+                                If fiPacked.LastWriteTime > fiInstalled.LastWriteTime Then
+                                    fiPacked.CopyTo(dbData.SysDef.RcimLoc & "\ncpost\" & FileName, True)
                                 End If
                             Else
                                 MessageBox.Show("Post related file " & Path.GetFileName(.Fields(1).Value) & " is missing from the pag.  This job will not be complete." & vbNewLine & vbNewLine & "A new Pack and Go file is needed.  The person creating the Pack and Go should confirm all files exist and are available to them.", _
