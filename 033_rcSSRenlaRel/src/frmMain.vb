@@ -549,15 +549,15 @@ Public Class frmMain
         ' digit 1 to 9 checks the box for its column, and any other character is ignored.
         RetrieveRegSettings()
 
-        Dim sLen As Integer
-        sLen = Len(sLabel1)
-        Dim sLoop As Integer
+        Dim nLen As Integer
+        nLen = Len(sLabel1)
+        Dim nLoop As Integer
         Dim sLetter As String
 
         newfrmConfigLabels.txtLabel1.Text = ""
 
-        For sLoop = 0 To sLen - 1
-            sLetter = sLabel1.Substring(sLoop, 1)
+        For nLoop = 0 To nLen - 1
+            sLetter = sLabel1.Substring(nLoop, 1)
             Select Case sLetter
                 Case "1"
                     newfrmConfigLabels.chkFolderName1.Checked = True
@@ -580,11 +580,11 @@ Public Class frmMain
             End Select
         Next
 
-        sLen = Len(sLabel2)
+        nLen = Len(sLabel2)
         newfrmConfigLabels.txtLabel2.Text = ""
 
-        For sLoop = 0 To sLen - 1
-            sLetter = sLabel2.Substring(sLoop, 1)
+        For nLoop = 0 To nLen - 1
+            sLetter = sLabel2.Substring(nLoop, 1)
             Select Case sLetter
                 Case "1"
                     newfrmConfigLabels.chkFolderName2.Checked = True
@@ -607,11 +607,11 @@ Public Class frmMain
             End Select
         Next
 
-        sLen = Len(sLabel3)
+        nLen = Len(sLabel3)
         newfrmConfigLabels.txtLabel3.Text = ""
 
-        For sLoop = 0 To sLen - 1
-            sLetter = sLabel3.Substring(sLoop, 1)
+        For nLoop = 0 To nLen - 1
+            sLetter = sLabel3.Substring(nLoop, 1)
             Select Case sLetter
                 Case "1"
                     newfrmConfigLabels.chkFolderName3.Checked = True
@@ -634,11 +634,11 @@ Public Class frmMain
             End Select
         Next
 
-        sLen = Len(sLabel4)
+        nLen = Len(sLabel4)
         newfrmConfigLabels.txtLabel4.Text = ""
 
-        For sLoop = 0 To sLen - 1
-            sLetter = sLabel4.Substring(sLoop, 1)
+        For nLoop = 0 To nLen - 1
+            sLetter = sLabel4.Substring(nLoop, 1)
             Select Case sLetter
                 Case "1"
                     newfrmConfigLabels.chkFolderName4.Checked = True
