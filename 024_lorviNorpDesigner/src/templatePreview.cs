@@ -36,9 +36,6 @@ namespace lorviNor.pDesigner
                     return;
                 }
 
-                int initialX = 0;
-                int initialY = 0;
-
                 int rowsDone = 0;
                 int panelsInRow = 0;
 
