@@ -45,8 +45,8 @@ namespace lorviNor.pDesigner
                 float scaleX = (float)this.Size.Width / layout.PageSizeHorizontal;
                 float scaleY = (float)this.Size.Height / layout.PageSizeVertical;
 
-                int initialPageMarginX = (int)(layout.PageMarginHorizontal * scaleX);
-                int initialPageMarginY = (int)(layout.PageMarginVertical * scaleY);
+                int panelX = (int)(layout.PageMarginHorizontal * scaleX);
+                int panelY = (int)(layout.PageMarginVertical * scaleY);
                 
                 Graphics gfx = pe.Graphics;
                                
@@ -59,12 +59,12 @@ namespace lorviNor.pDesigner
                 {
                     panelsInRow++;
 
-                    AddBorder(ref gfx, initialPageMarginX, initialPageMarginY, (int)(layout.PanelSizeHorizontal*scaleX), (int)(layout.PanelSizeVertical*scaleY), 1); //edge border
+                    AddBorder(ref gfx, panelX, panelY, (int)(layout.PanelSizeHorizontal*scaleX), (int)(layout.PanelSizeVertical*scaleY), 1); //edge border
 
                     if (panelsInRow == layout.NumPanelsHorizontal)
                     {
-                        initialPageMarginX = (int)(layout.PageMarginHorizontal * scaleX);
-                        initialPageMarginY = initialPageMarginY + (int)(layout.PanelMarginVertical * scaleY + layout.PanelSizeVertical*scaleY);
+                        panelX = (int)(layout.PageMarginHorizontal * scaleX);
+                        panelY = panelY + (int)(layout.PanelMarginVertical * scaleY + layout.PanelSizeVertical*scaleY);
                         rowsDone++;
                         panelsInRow = 0;
                     }
@@ -73,7 +73,7 @@ namespace lorviNor.pDesigner
                         // Each step is truncated to int, so with fractional scales the positions
                         // can drift by up to a pixel per panel. For example, a 10 px margin, 50 px
                         // panels and a 5 px gap give x = 10, 65, 120.
-                        initialPageMarginX = initialPageMarginX + (int)(layout.PanelMarginHorizontal * scaleX + layout.PanelSizeHorizontal*scaleX);
+                        panelX = panelX + (int)(layout.PanelMarginHorizontal * scaleX + layout.PanelSizeHorizontal*scaleX);
                     }
                 }
             }
