@@ -80,11 +80,11 @@ namespace lorviNor.pDesigner
 
         private void newButton_Click(Object sender, EventArgs e)
         {
-            TemplateCreatorForm template = new TemplateCreatorForm();
-            template.ShowDialog();
-            if(template.SaveTemplate())
+            TemplateCreatorForm dialog = new TemplateCreatorForm();
+            dialog.ShowDialog();
+            if(dialog.SaveTemplate())
             {
-                LabelLayoutTemplate layout = template.GetTemplate();
+                LabelLayoutTemplate layout = dialog.GetTemplate();
                 // The file name is built from layout.Name, so a template with an existing name
                 // overwrites that file and takes its place in the list.
                 xmlSerializer.SerializeLabelLayoutTemplate("C:\\Router-SELTEVIA\\LabelTemplates\\Layouts\\" + layout.Name + ".xml", layout);
@@ -109,12 +109,12 @@ namespace lorviNor.pDesigner
             LabelLayoutTemplate currLayout = layoutList[layoutGridView.SelectedRows[0].Index];
             string oldName = currLayout.Name;
 
-            TemplateCreatorForm template = new TemplateCreatorForm(ref currLayout);
-            template.ShowDialog();
+            TemplateCreatorForm dialog = new TemplateCreatorForm(ref currLayout);
+            dialog.ShowDialog();
             
-            if(template.SaveTemplate())
+            if(dialog.SaveTemplate())
             {
-                LabelLayoutTemplate layout = template.GetTemplate();
+                LabelLayoutTemplate layout = dialog.GetTemplate();
                 // Replacing the item in the bound list raises a change that the grid shows.
                 layoutList[layoutGridView.SelectedRows[0].Index] = layout;
                 xmlSerializer.SerializeLabelLayoutTemplate("C:\\Router-SELTEVIA\\LabelTemplates\\Layouts\\" + layout.Name + ".xml", layout);
