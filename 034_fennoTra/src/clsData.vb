@@ -19,8 +19,6 @@ Public Class clsData
     Public Sub New()
         Dim strCn As String
         Try
-            Dim st As String = My.Application.Info.DirectoryPath.ToString
-            Dim arr() As String = st.Split("\")
 
             ' The local copy of the database is used when present; otherwise the shared network
             ' path is used.
