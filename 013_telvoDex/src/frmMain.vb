@@ -11,7 +11,6 @@ Public Class frmMain
     End Function
     Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         'Save the Database information
-        Dim Instances() As String = My.Application.Info.DirectoryPath.ToString.Split("\")
         ' Commits pending edits so the written file holds only current row values. This runs on
         ' every close, including Cancel.
         DBData.AcceptChanges()
