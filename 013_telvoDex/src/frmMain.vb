@@ -48,7 +48,7 @@ Public Class frmMain
         txtServerName.UseSystemPasswordChar = True
     End Sub
 
-    Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowSQLDataRoot(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim sPath As String
         Dim sKeyCheck As String
         sPath = "SOFTWARE\Microsoft\Microsoft SQL Server\Instance Names\SQL"
@@ -99,9 +99,9 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub Button2_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim x As New frmSelectDatabase
-        x.ShowDialog()
+    Private Sub ShowSelectDatabase(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim frmSelect As New frmSelectDatabase
+        frmSelect.ShowDialog()
     End Sub
 
     ''' <summary>
