@@ -114,7 +114,6 @@ Module bsFunctions
     End Function
 
     Friend Function ExecuteSQLStmt(sql As String) As Boolean
-        Dim rc As Integer
         ' Requires conn to be created already, as CreateDB does. An open connection is closed
         ' first so the current module ConnectionString is applied on reopen, and the connection is
         ' left open afterwards.
@@ -250,7 +249,6 @@ Module bsFunctions
         WriteToRegistry = True
         Dim regKey As Microsoft.Win32.RegistryKey
         Dim regParentKey As Microsoft.Win32.RegistryKey
-        Dim StrSubKeyName As String
 
         Try
             Select Case ParentKeyHive
@@ -298,7 +296,6 @@ Module bsFunctions
         Dim regKey As Microsoft.Win32.RegistryKey
         Dim regParentKey As Microsoft.Win32.RegistryKey
         Dim DatabaseNameList As String
-        Dim StrSubKeyName As String
         Dim coll As New Collection
         Dim dbList() As String
         Dim dbRecord As clsGenericDataTypes.DatabaseRecord
@@ -345,8 +342,6 @@ Module bsFunctions
     End Function
 
     Friend Function UpdateDatabaseList() As Boolean
-        Dim regKey As Microsoft.Win32.RegistryKey
-        Dim regParentKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser
         Dim fUpdatedXMLNeeded As Boolean = False
         Dim dtTable As DataTable = New DataTable
 
