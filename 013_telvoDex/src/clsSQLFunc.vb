@@ -762,8 +762,6 @@ Public Class clsSQLFunc
 
             End If
 
-            Dim DBFolder() As String = My.Application.Info.DirectoryPath.ToString.Split("\")
-
             'Finally, let's write out the new xml file 
             DBData.AcceptChanges()
             ' The data and its schema are written together because every reader loads the xsd
@@ -994,13 +992,10 @@ Public Class clsSQLFunc
     ''' </summary>
     Public Sub SetConnectionString()
 
-        Dim DBFolder() As String
         Dim leTable As New DataTable
 
         leTable.ReadXmlSchema(objCommonSettings.RCIMWork & "\Automation\bin\DBSettings.xsd")
         leTable.ReadXml(objCommonSettings.RCIMWork & "\Automation\bin\DBSettings.xml")
-
-        DBFolder = My.Application.Info.DirectoryPath.ToString.Split("\")
 
         Try
 

@@ -10,8 +10,6 @@ Public Class frmDBMaintenance
         If DBData Is Nothing Then
             'Create a table that will store the database information of the user.
             DBData = New DataTable
-            'Get the application path.
-            Dim basePath() As String = My.Application.Info.DirectoryPath.ToString.Split("\")
 
             'Read the schema for the table from the XSD file. The schema
             'mimics the structure of the table.
@@ -32,8 +30,6 @@ Public Class frmDBMaintenance
         ' result. msAction becomes 1 even if nothing was added.
         Dim frmMain As New frmMain
         frmMain.ShowDialog()
-        'Get the application path.
-        Dim basePath() As String = My.Application.Info.DirectoryPath.ToString.Split("\")
         'Save the changes to the schema in the XML file.
         DBData.AcceptChanges()
         ' The settings are written after every action rather than only on close, to the same pair
@@ -239,8 +235,6 @@ Public Class frmDBMaintenance
     ''' reload and uses this table.
     ''' </summary>
     Private Sub frmDBMaintenance_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        'Get the application path.
-        Dim basePath() As String = My.Application.Info.DirectoryPath.ToString.Split("\")
         'Save the changes to the schema in the XML file.
         DBData.AcceptChanges()
         DBData.WriteXml(objCommonSettings.RCIMWork & "\Automation\bin\DBSettings.xml")
@@ -297,8 +291,6 @@ Public Class frmDBMaintenance
                         Exit For
                     End If
                 Next
-                'Get the application path.
-                Dim basePath() As String = My.Application.Info.DirectoryPath.ToString.Split("\")
                 'Save the changes to the schema in the XML file.
                 DBData.AcceptChanges()
                 DBData.WriteXml(objCommonSettings.RCIMWork & "\Automation\bin\DBSettings.xml")
@@ -341,8 +333,6 @@ Public Class frmDBMaintenance
                     Exit For
                 End If
             Next
-            'Get the application path.
-            Dim basePath() As String = My.Application.Info.DirectoryPath.ToString.Split("\")
             'Save the changes to the schema in the XML file.
             DBData.AcceptChanges()
             DBData.WriteXml(objCommonSettings.RCIMWork & "\Automation\bin\DBSettings.xml")
@@ -439,8 +429,6 @@ Public Class frmDBMaintenance
                 End If
             Next
         End With
-        'Get the application path.
-        Dim basePath() As String = My.Application.Info.DirectoryPath.ToString.Split("\")
         'Save the changes to the schema in the XML file.
         DBData.AcceptChanges()
         DBData.WriteXml(objCommonSettings.RCIMWork & "\Automation\bin\DBSettings.xml")
@@ -464,8 +452,6 @@ Public Class frmDBMaintenance
             ' Each database is backed up on the server named in its own row.
             objclsSQLFunc.Backup(dgvDatabases.SelectedRows(x).Cells("Database").Value, DateBackup, strServer)
         Next
-        'Get the application path.
-        Dim basePath() As String = My.Application.Info.DirectoryPath.ToString.Split("\")
         'Save the changes to the schema in the XML file.
         DBData.AcceptChanges()
         DBData.WriteXml(objCommonSettings.RCIMWork & "\Automation\bin\DBSettings.xml")
@@ -484,8 +470,6 @@ Public Class frmDBMaintenance
         Dim objclsSQLFunc As New clsSQLFunc
         objclsSQLFunc.BackupAll()
 
-        'Get the application path.
-        Dim basePath() As String = My.Application.Info.DirectoryPath.ToString.Split("\")
         'Save the changes to the schema in the XML file.
         DBData.AcceptChanges()
         DBData.WriteXml(objCommonSettings.RCIMWork & "\Automation\bin\DBSettings.xml")
