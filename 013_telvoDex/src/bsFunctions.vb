@@ -129,7 +129,7 @@ Module bsFunctions
             cmd.ExecuteNonQuery()
             Return True
         Catch ex As SqlClient.SqlException
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
             Return False
         Catch ex As InvalidOperationException
             Return False
