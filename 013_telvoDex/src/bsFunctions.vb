@@ -232,15 +232,15 @@ Module bsFunctions
     End Function
 
     Friend Function GetDataPath() As String
-        Dim rcimInstNuance As String
+        Dim rcimInstanceId As String
         Dim sqlDataDir As String
         Dim rootDir As String
         Dim ERR_STRING As String = ""
 
         ' The instance names key maps the named instance to its internal id, whose setup key holds
         ' SQLDataRoot. If either lookup finds nothing, the result is just "\data".
-        rcimInstNuance = RegValue(Microsoft.Win32.RegistryHive.LocalMachine, "SOFTWARE\Microsoft\Microsoft SQL Server\Instance Names\SQL", "RCIMSQLDATA2012", ERR_STRING)
-        sqlDataDir = "SOFTWARE\Microsoft\Microsoft SQL Server\" & rcimInstNuance & "\setup"
+        rcimInstanceId = RegValue(Microsoft.Win32.RegistryHive.LocalMachine, "SOFTWARE\Microsoft\Microsoft SQL Server\Instance Names\SQL", "RCIMSQLDATA2012", ERR_STRING)
+        sqlDataDir = "SOFTWARE\Microsoft\Microsoft SQL Server\" & rcimInstanceId & "\setup"
         rootDir = RegValue(Microsoft.Win32.RegistryHive.LocalMachine, sqlDataDir, "SQLDataRoot", ERR_STRING)
         Return rootDir & "\data"
     End Function
@@ -295,7 +295,7 @@ Module bsFunctions
     Public Function RetrieveValueList(ParentKeyHive As Microsoft.Win32.RegistryHive, ByVal SubKeyName As String) As Collection
         Dim regKey As Microsoft.Win32.RegistryKey
         Dim regParentKey As Microsoft.Win32.RegistryKey
-        Dim DatabaseNameList As String
+        Dim sDatabaseName As String
         Dim coll As New Collection
         Dim dbList() As String
         Dim dbRecord As clsGenericDataTypes.DatabaseRecord
@@ -326,10 +326,10 @@ Module bsFunctions
             ' is read from a fixed CurrentUser key.
             dbList = regKey.GetValueNames()
             dbRecord = New clsGenericDataTypes.DatabaseRecord
-            For Each DatabaseNameList In dbList
+            For Each sDatabaseName In dbList
 
-                dbRecord.DatabaseName = DatabaseNameList
-                dbRecord.ConnectionString = RegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\Bravinor\Router-SELTEVIA 2008\InstallDatabase", DatabaseNameList)
+                dbRecord.DatabaseName = sDatabaseName
+                dbRecord.ConnectionString = RegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\Bravinor\Router-SELTEVIA 2008\InstallDatabase", sDatabaseName)
                 coll.Add(dbRecord)
             Next
             For Each rec As clsGenericDataTypes.DatabaseRecord In coll
@@ -350,13 +350,13 @@ Module bsFunctions
             dtTable.ReadXmlSchema(objCommonSettings.RCIMWork & "\Automation\bin\DBSettings.xsd")
             dtTable.ReadXml(objCommonSettings.RCIMWork & "\Automation\bin\DBSettings.xml")
             For Each dRow As DataRow In dtTable.Rows
-                Dim x As String = dRow.Item("Database").ToString
-                Dim s As String = dRow.Item("Server").ToString
+                Dim sDatabase As String = dRow.Item("Database").ToString
+                Dim sServer As String = dRow.Item("Server").ToString
                 ' The check ignores case. Rows already using a trusted connection are kept; others
                 ' are rewritten by FormatAConnectionString.
                 If dRow.Item("ConnectionString").ToString.ToUpper.Contains("TRUSTED_CONNECTION") Then
                 Else
-                    dRow.Item("ConnectionString") = FormatAConnectionString(s, "sa", "<password>", x)
+                    dRow.Item("ConnectionString") = FormatAConnectionString(sServer, "sa", "<password>", sDatabase)
                     fUpdatedXMLNeeded = True
                 End If
             Next
