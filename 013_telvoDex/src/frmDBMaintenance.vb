@@ -402,13 +402,12 @@ Public Class frmDBMaintenance
     ''' servers stays distinct. The flag is stored as the text "True" or "False".
     ''' </summary>
     Private Sub tsbSetAsDefault_Click(sender As Object, e As EventArgs) Handles tsbSetAsDefault.Click
-        Dim dtData As DataTable = DBData
         'The current database is selected in the database grid view
         If dgvDatabases.SelectedRows.Count > 1 Then
             MessageBox.Show("Only one database can be selected.", "Router-SELTEVIA Automation", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return
         End If
-        With dtData
+        With DBData
             ' Grid row x is assumed to be DBData row x. This holds because LoadDGVDatabases builds
             ' the grid in table order. Sorting the grid, or adding table rows without a reload,
             ' would flag and recolour the wrong rows.
