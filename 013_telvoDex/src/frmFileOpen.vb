@@ -16,7 +16,6 @@ Public Class frmFileOpen
     Dim bRefreshDataTable As Boolean
     Dim dt As DataTable
     Dim dvFiles As DataView
-    Dim arDriveList As New ArrayList
 
     Private Sub frmFileOpen_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         bRefreshDataTable = True
