@@ -30,11 +30,6 @@ Partial Public Class clsData
 
 
         'reads connection string from dbsettings.xml file
-        Dim path As String = My.Application.Info.DirectoryPath.ToString()
-
-
-        Dim folders As String() = path.Split("\")
-
         Dim DbSettings As New DataTable()
         ' The schema is read before the data so that IsDefaultDatabase comes in typed for CBool.
         DbSettings.ReadXmlSchema("C:\Router-SELTEVIA\Automation\bin\DBSettings.xsd")

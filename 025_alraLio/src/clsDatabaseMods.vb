@@ -199,7 +199,7 @@ Public Class clsDatabaseMods
         End Try
     End Function
     Private Function ConvertMDBData() As Boolean
-        Dim konverktieInToActual As New SqlClient.SqlDataAdapter, da As New OleDb.OleDbDataAdapter, _
+        Dim da As New OleDb.OleDbDataAdapter, _
             sConnection As String
 
         sConnection = "provider=Microsoft.Jet.OLEDB.4.0;data source = C:\Router-SELTEVIA\ncpost\Machines.mdb"
