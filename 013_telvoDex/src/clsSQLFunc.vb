@@ -643,9 +643,6 @@ Public Class clsSQLFunc
             res.Database = "rst_" & DatabaseName
             res.ReplaceDatabase = True
 
-            Dim rilogicalData As New RelocateFile()
-            Dim rilogicalLog As New RelocateFile()
-
             bdeBackupData = New BackupDeviceItem(BackupPath, DeviceType.File)
 
             res.Devices.Add(bdeBackupData)
@@ -1168,9 +1165,6 @@ Public Class clsSQLFunc
             Dim res As New Restore()
             res.Database = Database
             res.ReplaceDatabase = True
-
-            Dim rilogicalData As New RelocateFile()
-            Dim rilogicalLog As New RelocateFile()
 
             'If Mode = 0 then we need a brand new database.
             If Mode = 0 Then
