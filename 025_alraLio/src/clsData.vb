@@ -114,9 +114,6 @@ Partial Public Class clsData : Inherits rcNewDataLayer.clsInterface
             da.SelectCommand = New SqlCommand
             da.SelectCommand.Connection = New SqlConnection(strConn)
 
-            ''split the path for the database location
-            Dim strDir() As String = My.Application.Info.DirectoryPath.ToString.Split("\")
-
             ''open the database connection
             Try
                 ' This failure is rethrown, unlike the upgrade steps that follow, which are
@@ -264,9 +261,6 @@ Partial Public Class clsData : Inherits rcNewDataLayer.clsInterface
         ''prepare the data adapter for loading dataviews
         da.SelectCommand = New SqlCommand
         da.SelectCommand.Connection = New SqlConnection(strConn)
-
-        ''split the path for the database location
-        Dim strDir() As String = My.Application.Info.DirectoryPath.ToString.Split("\")
 
         ''Clear all constraints
         ds.Relations.Clear()
