@@ -795,21 +795,21 @@ Public Class clsSQLFunc
 
             End If
 
-            Dim bkTest As New Backup()
-            bkTest.Devices.AddDevice(objCommonSettings.DatabaseBackupLocation & "\" & Fldr & "\" & Database & ".bak", DeviceType.File)
+            Dim bkDatabase As New Backup()
+            bkDatabase.Devices.AddDevice(objCommonSettings.DatabaseBackupLocation & "\" & Fldr & "\" & Database & ".bak", DeviceType.File)
 
-            bkTest.Database = Database
-            bkTest.Action = BackupActionType.Database
+            bkDatabase.Database = Database
+            bkDatabase.Action = BackupActionType.Database
             ' Initialize = True overwrites any backup sets already in the .bak file instead of
             ' appending to it.
-            bkTest.Initialize = True
+            bkDatabase.Initialize = True
             ' This raises PercentComplete about every 10 percent, which ProgressEventHandler
             ' writes to the console.
-            bkTest.PercentCompleteNotification = 10
+            bkDatabase.PercentCompleteNotification = 10
 
-            AddHandler bkTest.PercentComplete, AddressOf ProgressEventHandler
+            AddHandler bkDatabase.PercentComplete, AddressOf ProgressEventHandler
 
-            bkTest.SqlBackup(CIMDB)
+            bkDatabase.SqlBackup(CIMDB)
 
         Catch
             Backup = False
