@@ -1287,9 +1287,7 @@ Public Class clsSQLFunc
                     ' If that connection fails, the SMO server's own connection is used to enable
                     ' the sa login and set its password. The same statement is then retried
                     ' through the settings connection string.
-                    Dim zConString As String = CIMDB.ConnectionContext.ConnectionString
-
-                    setupCmd.Connection = New SqlClient.SqlConnection(zConString)
+                    setupCmd.Connection = New SqlClient.SqlConnection(CIMDB.ConnectionContext.ConnectionString)
 
                     setupCmd.CommandType = CommandType.Text
                     setupCmd.CommandText = "ALTER LOGIN sa ENABLE " & vbCrLf & " " & vbCrLf & _
