@@ -175,7 +175,7 @@ Partial Public Class clsData
         Dim i As Integer
         Dim lColDesc As Integer
         Dim lColCode As Integer
-        Dim intTmp As Integer = 0
+        Dim intDuplicates As Integer = 0
         Dim intCheck As Integer
 
         With dvMaterialsTmp
@@ -200,7 +200,7 @@ Partial Public Class clsData
                 ' duplicate.
                 If lColCode > 1 Then
                     'Duplicate Material Code
-                    intTmp = 1
+                    intDuplicates = 1
 
                 End If
 
@@ -220,12 +220,12 @@ Partial Public Class clsData
                     .RowFilter = ""
                     If lColDesc > 1 Then
                         'Duplicate Material Description
-                        intTmp = intTmp + 2
+                        intDuplicates = intDuplicates + 2
 
                     End If
                     ' Results are 0 for none, 1 for a duplicate code, 2 for a duplicate
                     ' description and 3 for both.
-                    intCheck = intTmp
+                    intCheck = intDuplicates
                 End If
             End If
         End With
