@@ -73,7 +73,7 @@ Partial Public Class clsData
         fn = Path.Combine(Path.GetTempPath(), Path.GetFileName(fn))
         sw = New StreamWriter(fn, True)
       End Try
-      sw.WriteLine("Message:   ERROR DISPOSING DATAVIEWS - " & ex.Message.ToString)
+      sw.WriteLine("Message:   ERROR DISPOSING DATAVIEWS - " & ex.Message)
       sw.WriteLine("Module:    clsData.vb")
       sw.WriteLine("Procedure: CloseConn")
       sw.WriteLine("Line Num:  line: " & Erl() & "   ex: " & ex.ToString)
@@ -103,7 +103,7 @@ Partial Public Class clsData
         fn = Path.Combine(Path.GetTempPath(), Path.GetFileName(fn))
         sw = New StreamWriter(fn, True)
       End Try
-      sw.WriteLine("Message:   ERROR CLOSING/DISPOSING CONNECTION - " & ex.Message.ToString)
+      sw.WriteLine("Message:   ERROR CLOSING/DISPOSING CONNECTION - " & ex.Message)
       sw.WriteLine("Module:    clsData.vb")
       sw.WriteLine("Procedure: CloseConn")
       sw.WriteLine("Line Num:  line: " & Erl() & "   ex: " & ex.ToString)
@@ -132,7 +132,7 @@ Partial Public Class clsData
         fn = Path.Combine(Path.GetTempPath(), Path.GetFileName(fn))
         sw = New StreamWriter(fn, True)
       End Try
-      sw.WriteLine("Message:   ERROR CONNECTION=NOTHING - " & ex.Message.ToString)
+      sw.WriteLine("Message:   ERROR CONNECTION=NOTHING - " & ex.Message)
       sw.WriteLine("Module:    clsData.vb")
       sw.WriteLine("Procedure: CloseConn")
       sw.WriteLine("Line Num:  line: " & Erl() & "   ex: " & ex.ToString)
@@ -162,7 +162,7 @@ Partial Public Class clsData
         fn = Path.Combine(Path.GetTempPath(), Path.GetFileName(fn))
         sw = New StreamWriter(fn, True)
       End Try
-      sw.WriteLine("Message:   ERROR DISPOSING SELECTCOMMAND - " & ex.Message.ToString)
+      sw.WriteLine("Message:   ERROR DISPOSING SELECTCOMMAND - " & ex.Message)
       sw.WriteLine("Module:    clsData.vb")
       sw.WriteLine("Procedure: CloseConn")
       sw.WriteLine("Line Num:  line: " & Erl() & "   ex: " & ex.ToString)
@@ -199,7 +199,7 @@ Partial Public Class clsData
         fn = Path.Combine(Path.GetTempPath(), Path.GetFileName(fn))
         sw = New StreamWriter(fn, True)
       End Try
-      sw.WriteLine("Message:   ERROR DISPOSING DS - " & ex.Message.ToString)
+      sw.WriteLine("Message:   ERROR DISPOSING DS - " & ex.Message)
       sw.WriteLine("Module:    clsData.vb")
       sw.WriteLine("Procedure: CloseConn")
       sw.WriteLine("Line Num:  line: " & Erl() & "   ex: " & ex.ToString)

@@ -43,7 +43,7 @@ Partial Public Class clsData
                     MessageBox.Show("Unable to connect to the SQL Database Server.  Confirm the server is running." & vbCrLf & vbCrLf & _
                                     "If this computer was recently turned on, it may take a few minutes for the server to start.  Try restarting Automation again." & vbCrLf & vbCrLf & _
                                     "Please record and forward important diagnostic displayed below:" & vbCrLf & vbCrLf & _
-                                    exsql.Message.ToString, _
+                                    exsql.Message, _
                                     "Router-SELTEVIA Automation Suite", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 Catch ex As Exception
