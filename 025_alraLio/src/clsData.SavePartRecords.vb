@@ -35,28 +35,28 @@ Partial Public Class clsData
             param = New SqlParameter("@JobGUID", SqlDbType.VarChar)
             ' ToString on a DBNull column gives an empty string, so every string column sent this
             ' way passes "" instead of NULL to the procedure.
-            param.Value = CStr(dvPartRecords(i)("JobGUID").ToString)
+            param.Value = dvPartRecords(i)("JobGUID").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@PartName", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("PartName").ToString)
+            param.Value = dvPartRecords(i)("PartName").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@PartMaterial", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("PartMaterial").ToString)
+            param.Value = dvPartRecords(i)("PartMaterial").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@XDim", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("XDim").ToString)
+            param.Value = dvPartRecords(i)("XDim").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@YDim", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("YDim").ToString)
+            param.Value = dvPartRecords(i)("YDim").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@ZDim", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("ZDim").ToString)
+            param.Value = dvPartRecords(i)("ZDim").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Qty", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Qty").ToString)
+            param.Value = dvPartRecords(i)("Qty").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Description", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Description").ToString)
+            param.Value = dvPartRecords(i)("Description").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@IgnorePanel", SqlDbType.Bit)
             ' Bit, BigInt and DateTime columns are passed as the raw column value, so a DBNull
@@ -65,53 +65,53 @@ Partial Public Class clsData
             param.Value = dvPartRecords(i)("IgnorePanel")
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Backside", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Backside").ToString)
+            param.Value = dvPartRecords(i)("Backside").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@LabelInfo1", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("LabelInfo1").ToString)
+            param.Value = dvPartRecords(i)("LabelInfo1").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@LabelInfo2", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("LabelInfo2").ToString)
+            param.Value = dvPartRecords(i)("LabelInfo2").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@LabelInfo3", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("LabelInfo3").ToString)
+            param.Value = dvPartRecords(i)("LabelInfo3").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@LabelInfo4", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("LabelInfo4").ToString)
+            param.Value = dvPartRecords(i)("LabelInfo4").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@CabvisOrCbware", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("CabvisOrCbware").ToString)
+            param.Value = dvPartRecords(i)("CabvisOrCbware").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@ManualOrgin", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("ManualOrgin").ToString)
+            param.Value = dvPartRecords(i)("ManualOrgin").ToString
             cmdQuery.Parameters.Add(param)
 
             'Starting with P&P 2.0.0, this field will be used to store the DOIT file name that is calculated during the APPRUN routine.
             'The reason for this change is that the value of this field is currently not used anywhere else in processing.
             param = New SqlParameter("@Expansion3", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Expansion3").ToString)
+            param.Value = dvPartRecords(i)("Expansion3").ToString
             cmdQuery.Parameters.Add(param)
 
             param = New SqlParameter("@Expansion4", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Expansion4").ToString)
+            param.Value = dvPartRecords(i)("Expansion4").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Expansion5", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Expansion5").ToString)
+            param.Value = dvPartRecords(i)("Expansion5").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Expansion6", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Expansion6").ToString)
+            param.Value = dvPartRecords(i)("Expansion6").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Expansion7", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Expansion7").ToString)
+            param.Value = dvPartRecords(i)("Expansion7").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Expansion8", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Expansion8").ToString)
+            param.Value = dvPartRecords(i)("Expansion8").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Expansion9", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Expansion9").ToString)
+            param.Value = dvPartRecords(i)("Expansion9").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Expansion10", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Expansion10").ToString)
+            param.Value = dvPartRecords(i)("Expansion10").ToString
             cmdQuery.Parameters.Add(param)
             ' NumberofVars, RotateAngle, PartNum, MaterialId and FillerQty all go as BigInt. A
             ' column value outside the Int64 range, or one that is not numeric, fails only at
@@ -120,7 +120,7 @@ Partial Public Class clsData
             param.Value = dvPartRecords(i)("NumberofVars")
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@PartType", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("PartType").ToString)
+            param.Value = dvPartRecords(i)("PartType").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@IsAssembly", SqlDbType.Bit)
             ' IsAssembly is the only Bit column that goes through a helper before being sent; the
@@ -128,25 +128,25 @@ Partial Public Class clsData
             param.Value = Utilities.CheckBooleanNull(dvPartRecords(i)("IsAssembly"))
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@AssemblyGUID", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("AssemblyGUID").ToString)
+            param.Value = dvPartRecords(i)("AssemblyGUID").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@DOITFilePrimary", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("DOITFilePrimary").ToString)
+            param.Value = dvPartRecords(i)("DOITFilePrimary").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@DOITFileSecondary", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("DOITFileSecondary").ToString)
+            param.Value = dvPartRecords(i)("DOITFileSecondary").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@KnowDrawPrim", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("KnowDrawPrim").ToString)
+            param.Value = dvPartRecords(i)("KnowDrawPrim").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@KnowDrawSec", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("KnowDrawSec").ToString)
+            param.Value = dvPartRecords(i)("KnowDrawSec").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@PostPrim", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("PostPrim").ToString)
+            param.Value = dvPartRecords(i)("PostPrim").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@PostSec", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("PostSec").ToString)
+            param.Value = dvPartRecords(i)("PostSec").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@RotatePart", SqlDbType.Bit)
             param.Value = dvPartRecords(i)("RotatePart")
@@ -155,19 +155,19 @@ Partial Public Class clsData
             param.Value = dvPartRecords(i)("RotateAngle")
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@PassedPartName", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("PassedPartName").ToString)
+            param.Value = dvPartRecords(i)("PassedPartName").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@PartNum", SqlDbType.BigInt)
             param.Value = dvPartRecords(i)("PartNum")
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@OrginX", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("OrginX").ToString)
+            param.Value = dvPartRecords(i)("OrginX").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@OrginY", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("OrginY").ToString)
+            param.Value = dvPartRecords(i)("OrginY").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@OrginZ", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("OrginZ").ToString)
+            param.Value = dvPartRecords(i)("OrginZ").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@UseSecKnow", SqlDbType.Bit)
             param.Value = dvPartRecords(i)("UseSecKnow")
@@ -188,7 +188,7 @@ Partial Public Class clsData
             param.Value = dvPartRecords(i)("InheritLabelData")
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@CNCFileNamecomponent", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("CNCFileNamecomponent").ToString)
+            param.Value = dvPartRecords(i)("CNCFileNamecomponent").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@InheritPrimDOIT", SqlDbType.Bit)
             param.Value = dvPartRecords(i)("InheritPrimDOIT")
@@ -215,29 +215,29 @@ Partial Public Class clsData
             param.Value = dvPartRecords(i)("ShapeDone")
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@LabelInfo5", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("LabelInfo5").ToString)
+            param.Value = dvPartRecords(i)("LabelInfo5").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@LabelInfo6", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("LabelInfo6").ToString)
+            param.Value = dvPartRecords(i)("LabelInfo6").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@LabelInfo7", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("LabelInfo7").ToString)
+            param.Value = dvPartRecords(i)("LabelInfo7").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@LabelInfo8", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("LabelInfo8").ToString)
+            param.Value = dvPartRecords(i)("LabelInfo8").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@MaterialId", SqlDbType.BigInt)
             param.Value = dvPartRecords(i)("MaterialId")
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@NestPartRotation", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("NestPartRotation").ToString)
+            param.Value = dvPartRecords(i)("NestPartRotation").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@FillerQty", SqlDbType.BigInt)
             param.Value = dvPartRecords(i)("FillerQty")
             cmdQuery.Parameters.Add(param)
             ' PartGUID is sent with every update and is the only value the delete pass sends.
             param = New SqlParameter("@PartGUID", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("PartGUID").ToString)
+            param.Value = dvPartRecords(i)("PartGUID").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@OpenCartControlKey", SqlDbType.VarChar)
             ' Unlike the other string columns, this value and MirrorType below are passed without
@@ -282,110 +282,110 @@ Partial Public Class clsData
             ' or removed from one list has to be matched in the other list and in both procedures.
             cmdQuery.Parameters.Clear()
             param = New SqlParameter("@JobGUID", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("JobGUID").ToString)
+            param.Value = dvPartRecords(i)("JobGUID").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@PartName", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("PartName").ToString)
+            param.Value = dvPartRecords(i)("PartName").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@PartMaterial", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("PartMaterial").ToString)
+            param.Value = dvPartRecords(i)("PartMaterial").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@XDim", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("XDim").ToString)
+            param.Value = dvPartRecords(i)("XDim").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@YDim", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("YDim").ToString)
+            param.Value = dvPartRecords(i)("YDim").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@ZDim", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("ZDim").ToString)
+            param.Value = dvPartRecords(i)("ZDim").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Qty", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Qty").ToString)
+            param.Value = dvPartRecords(i)("Qty").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Description", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Description").ToString)
+            param.Value = dvPartRecords(i)("Description").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@IgnorePanel", SqlDbType.Bit)
             param.Value = dvPartRecords(i)("IgnorePanel")
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Backside", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Backside").ToString)
+            param.Value = dvPartRecords(i)("Backside").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@LabelInfo1", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("LabelInfo1").ToString)
+            param.Value = dvPartRecords(i)("LabelInfo1").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@LabelInfo2", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("LabelInfo2").ToString)
+            param.Value = dvPartRecords(i)("LabelInfo2").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@LabelInfo3", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("LabelInfo3").ToString)
+            param.Value = dvPartRecords(i)("LabelInfo3").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@LabelInfo4", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("LabelInfo4").ToString)
+            param.Value = dvPartRecords(i)("LabelInfo4").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@CabvisOrCbware", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("CabvisOrCbware").ToString)
+            param.Value = dvPartRecords(i)("CabvisOrCbware").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@ManualOrgin", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("ManualOrgin").ToString)
+            param.Value = dvPartRecords(i)("ManualOrgin").ToString
             cmdQuery.Parameters.Add(param)
 
             'Starting with P&P 2.0.0, this field will be used to store the DOIT file name that is calculated during the APPRUN routine.
             'The reason for this change is that the value of this field is currently not used anywhere else in processing.
             param = New SqlParameter("@Expansion3", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Expansion3").ToString)
+            param.Value = dvPartRecords(i)("Expansion3").ToString
             cmdQuery.Parameters.Add(param)
 
             param = New SqlParameter("@Expansion4", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Expansion4").ToString)
+            param.Value = dvPartRecords(i)("Expansion4").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Expansion5", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Expansion5").ToString)
+            param.Value = dvPartRecords(i)("Expansion5").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Expansion6", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Expansion6").ToString)
+            param.Value = dvPartRecords(i)("Expansion6").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Expansion7", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Expansion7").ToString)
+            param.Value = dvPartRecords(i)("Expansion7").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Expansion8", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Expansion8").ToString)
+            param.Value = dvPartRecords(i)("Expansion8").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Expansion9", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Expansion9").ToString)
+            param.Value = dvPartRecords(i)("Expansion9").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@Expansion10", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("Expansion10").ToString)
+            param.Value = dvPartRecords(i)("Expansion10").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@NumberofVars", SqlDbType.BigInt)
             param.Value = dvPartRecords(i)("NumberofVars")
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@PartType", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("PartType").ToString)
+            param.Value = dvPartRecords(i)("PartType").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@IsAssembly", SqlDbType.Bit)
             param.Value = Utilities.CheckBooleanNull(dvPartRecords(i)("IsAssembly"))
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@AssemblyGUID", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("AssemblyGUID").ToString)
+            param.Value = dvPartRecords(i)("AssemblyGUID").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@DOITFilePrimary", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("DOITFilePrimary").ToString)
+            param.Value = dvPartRecords(i)("DOITFilePrimary").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@DOITFileSecondary", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("DOITFileSecondary").ToString)
+            param.Value = dvPartRecords(i)("DOITFileSecondary").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@KnowDrawPrim", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("KnowDrawPrim").ToString)
+            param.Value = dvPartRecords(i)("KnowDrawPrim").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@KnowDrawSec", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("KnowDrawSec").ToString)
+            param.Value = dvPartRecords(i)("KnowDrawSec").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@PostPrim", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("PostPrim").ToString)
+            param.Value = dvPartRecords(i)("PostPrim").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@PostSec", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("PostSec").ToString)
+            param.Value = dvPartRecords(i)("PostSec").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@RotatePart", SqlDbType.Bit)
             param.Value = dvPartRecords(i)("RotatePart")
@@ -394,19 +394,19 @@ Partial Public Class clsData
             param.Value = dvPartRecords(i)("RotateAngle")
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@PassedPartName", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("PassedPartName").ToString)
+            param.Value = dvPartRecords(i)("PassedPartName").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@PartNum", SqlDbType.BigInt)
             param.Value = dvPartRecords(i)("PartNum")
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@OrginX", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("OrginX").ToString)
+            param.Value = dvPartRecords(i)("OrginX").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@OrginY", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("OrginY").ToString)
+            param.Value = dvPartRecords(i)("OrginY").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@OrginZ", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("OrginZ").ToString)
+            param.Value = dvPartRecords(i)("OrginZ").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@UseSecKnow", SqlDbType.Bit)
             param.Value = dvPartRecords(i)("UseSecKnow")
@@ -427,7 +427,7 @@ Partial Public Class clsData
             param.Value = dvPartRecords(i)("InheritLabelData")
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@CNCFileNamecomponent", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("CNCFileNamecomponent").ToString)
+            param.Value = dvPartRecords(i)("CNCFileNamecomponent").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@InheritPrimDOIT", SqlDbType.Bit)
             param.Value = dvPartRecords(i)("InheritPrimDOIT")
@@ -454,28 +454,28 @@ Partial Public Class clsData
             param.Value = dvPartRecords(i)("ShapeDone")
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@LabelInfo5", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("LabelInfo5").ToString)
+            param.Value = dvPartRecords(i)("LabelInfo5").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@LabelInfo6", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("LabelInfo6").ToString)
+            param.Value = dvPartRecords(i)("LabelInfo6").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@LabelInfo7", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("LabelInfo7").ToString)
+            param.Value = dvPartRecords(i)("LabelInfo7").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@LabelInfo8", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("LabelInfo8").ToString)
+            param.Value = dvPartRecords(i)("LabelInfo8").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@MaterialId", SqlDbType.BigInt)
             param.Value = dvPartRecords(i)("MaterialId")
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@NestPartRotation", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("NestPartRotation").ToString)
+            param.Value = dvPartRecords(i)("NestPartRotation").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@FillerQty", SqlDbType.BigInt)
             param.Value = dvPartRecords(i)("FillerQty")
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@PartGUID", SqlDbType.VarChar)
-            param.Value = CStr(dvPartRecords(i)("PartGUID").ToString)
+            param.Value = dvPartRecords(i)("PartGUID").ToString
             cmdQuery.Parameters.Add(param)
             param = New SqlParameter("@OpenCartControlKey", SqlDbType.VarChar)
             param.Value = dvPartRecords(i)("OpenCartControlKey")
@@ -505,7 +505,7 @@ Partial Public Class clsData
             ' for the Original version, would throw. A row that was added and then deleted before
             ' this save is removed from the table outright, so it never reaches this pass and no
             ' delete is sent for it.
-            param.Value = CStr(dvPartRecords(i)("PartGUID").ToString)
+            param.Value = dvPartRecords(i)("PartGUID").ToString
             cmdQuery.Parameters.Add(param)
             cmdQuery.ExecuteNonQuery()
         Next
