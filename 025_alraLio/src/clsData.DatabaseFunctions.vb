@@ -467,8 +467,8 @@ lerror:
 
                 ' Compares text, so psXdim "96.0000" matches a material XDim of 96, but "96" does
                 ' not.
-                If CBool(Utilities.AllTrim(psXdim, False) = GetPaddedDim(.Item(i)("XDim"))) And _
-                CBool(Utilities.AllTrim(psYdim, False) = GetPaddedDim(.Item(i)("YDim"))) Then
+                If Utilities.AllTrim(psXdim, False) = GetPaddedDim(.Item(i)("XDim")) And _
+                Utilities.AllTrim(psYdim, False) = GetPaddedDim(.Item(i)("YDim")) Then
                     IsFullSheet = True
                     Exit For
 
@@ -549,8 +549,8 @@ lerror:
 
                 ' psXdim and psYdim must already be in the same four-decimal text form, because
                 ' this compares strings, not numbers.
-                If CBool(Utilities.AllTrim(lXDim, False) = Utilities.AllTrim(psXdim, False)) And _
-                CBool(Utilities.AllTrim(lYDim, False) = Utilities.AllTrim(psYdim, False)) Then
+                If Utilities.AllTrim(lXDim, False) = Utilities.AllTrim(psXdim, False) And _
+                Utilities.AllTrim(lYDim, False) = Utilities.AllTrim(psYdim, False) Then
 
                     'delete a piece of scrap
 
