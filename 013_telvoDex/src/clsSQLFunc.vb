@@ -45,9 +45,9 @@ Public Class clsSQLFunc
     ''' catalog, schema, table name and table type; "TABLE" leaves out views and system tables. The
     ''' returned DataTable remains usable after Using closes the connection.
     ''' </summary>
-    Public Function GetSchemaTable(ByVal connectionString As String) As DataTable
+    Public Function GetSchemaTable(ByVal psFileName As String) As DataTable
 
-        sAccessConnString = "provider=Microsoft.Jet.OLEDB.4.0; data source = " & connectionString
+        sAccessConnString = "provider=Microsoft.Jet.OLEDB.4.0; data source = " & psFileName
 
         Using connection = New OleDb.OleDbConnection(sAccessConnString)
 
