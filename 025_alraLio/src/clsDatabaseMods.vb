@@ -24,30 +24,30 @@ Public Class clsDatabaseMods
     ''' NullReferenceException.
     ''' </summary>
     Public Sub New()
-        Dim ds As DataTable, i As Integer
+        Dim dtSettings As DataTable, i As Integer
 
         da = New SqlClient.SqlDataAdapter
 
-        ds = New DataTable
+        dtSettings = New DataTable
         ' DataTable.ReadXml cannot infer a schema, so the schema file is loaded first. Without it,
         ' ReadXml throws unless the XML carries its own inline schema.
-        ds.ReadXmlSchema("C:\Router-SELTEVIA\Automation\bin\DBSettings.xsd")
-        ds.ReadXml("C:\Router-SELTEVIA\Automation\bin\DBSettings.xml")
+        dtSettings.ReadXmlSchema("C:\Router-SELTEVIA\Automation\bin\DBSettings.xsd")
+        dtSettings.ReadXml("C:\Router-SELTEVIA\Automation\bin\DBSettings.xml")
 
         ' This single SqlCommand carries every statement in the class. CommandText and CommandType
         ' are overwritten on each call, so calls must not overlap.
         da.SelectCommand = New SqlCommand
 
-        For i = 0 To ds.Rows.Count - 1
+        For i = 0 To dtSettings.Rows.Count - 1
             ' A DBNull in IsDefaultDatabase makes CBool throw an InvalidCastException, so the
             ' constructor fails before any later row is checked.
-            If CBool(ds.Rows(i).Item("IsDefaultDatabase")) Then
-                da.SelectCommand.Connection = New SqlConnection(CStr(ds.Rows(i).Item("ConnectionString")))
+            If CBool(dtSettings.Rows(i).Item("IsDefaultDatabase")) Then
+                da.SelectCommand.Connection = New SqlConnection(CStr(dtSettings.Rows(i).Item("ConnectionString")))
                 ' The first flagged row wins; any later rows also flagged true are ignored.
                 Exit For
             End If
         Next
-        ds.Dispose()
+        dtSettings.Dispose()
     End Sub
     ''' <summary>
     ''' Opens only when the connection is not already open, so calling this twice does nothing
