@@ -18,7 +18,6 @@ Partial Public Class clsData : Inherits rcNewDataLayer.clsInterface
 
 #Region "Connection Variables"
     Public strConn As String
-    Private strMachineConn As String
 #End Region
 
 #Region "Datatable Variables"
