@@ -24,11 +24,11 @@ Partial Public Class clsData
     Private Function FindNestCorner(ByVal psPostName As String, ByVal psPostLocation As String) As String
 
         Dim lsLine As String
-        Dim lsTempPath As String
+        Dim lsPostPath As String
 
         'check the post processed file
-        lsTempPath = psPostLocation & "\" & psPostName
-        Using lsr As New StreamReader(lsTempPath)
+        lsPostPath = psPostLocation & "\" & psPostName
+        Using lsr As New StreamReader(lsPostPath)
             While Not (lsr.EndOfStream)
                 lsLine = lsr.ReadLine
                 ' Mid on a line shorter than 12 characters gives a shorter string, so short lines
@@ -50,11 +50,11 @@ Partial Public Class clsData
     Private Function FindSheetCorner(ByVal psPostName As String, ByVal psPostLocation As String) As String
 
         Dim lsLine As String
-        Dim lsTempPath As String
+        Dim lsPostPath As String
 
         'check the post processed file
-        lsTempPath = psPostLocation & "\" & psPostName
-        Using lsr As New StreamReader(lsTempPath)
+        lsPostPath = psPostLocation & "\" & psPostName
+        Using lsr As New StreamReader(lsPostPath)
             While Not (lsr.EndOfStream)
                 lsLine = lsr.ReadLine
                 If Mid(lsLine, 2, 12) = "=SHEETCORNER" Then
@@ -75,11 +75,11 @@ Partial Public Class clsData
     Private Function FindNCExt(ByVal psPostName As String, ByVal psPostLocation As String) As String
 
         Dim lsLine As String
-        Dim lsTempPath As String
+        Dim lsPostPath As String
 
         'check the post processed file
-        lsTempPath = psPostLocation & "\" & psPostName
-        Using lsr As New StreamReader(lsTempPath)
+        lsPostPath = psPostLocation & "\" & psPostName
+        Using lsr As New StreamReader(lsPostPath)
             While Not (lsr.EndOfStream)
                 lsLine = lsr.ReadLine
                 If Mid(lsLine, 1, 6) = "NCEXT=" Then
