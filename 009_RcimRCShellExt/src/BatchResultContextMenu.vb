@@ -264,25 +264,25 @@ exitTag:
         Dim strKey4 As String
         Dim strKey5 As String
 
-        If Trim(CStr(Data.dvJobRecords(0).Item("NameSpace2"))).ToString.Length = 1 Then
+        If Trim(CStr(Data.dvJobRecords(0).Item("NameSpace2"))).Length = 1 Then
             strKey2 = "0" & Data.dvJobRecords(0).Item("NameSpace2")
         Else
             strKey2 = Data.dvJobRecords(0).Item("NameSpace2")
         End If
 
-        If Trim(CStr(Data.dvJobRecords(0).Item("NameSpace3"))).ToString.Length = 1 Then
+        If Trim(CStr(Data.dvJobRecords(0).Item("NameSpace3"))).Length = 1 Then
             strKey3 = "0" & Data.dvJobRecords(0).Item("NameSpace3")
         Else
             strKey3 = Data.dvJobRecords(0).Item("NameSpace3")
         End If
 
-        If Trim(CStr(Data.dvJobRecords(0).Item("NameSpace4"))).ToString.Length = 1 Then
+        If Trim(CStr(Data.dvJobRecords(0).Item("NameSpace4"))).Length = 1 Then
             strKey4 = "0" & Data.dvJobRecords(0).Item("NameSpace4")
         Else
             strKey4 = Data.dvJobRecords(0).Item("NameSpace4")
         End If
 
-        If Trim(CStr(Data.dvJobRecords(0).Item("NameSpace5"))).ToString.Length = 1 Then
+        If Trim(CStr(Data.dvJobRecords(0).Item("NameSpace5"))).Length = 1 Then
             strKey5 = "0" & Data.dvJobRecords(0).Item("NameSpace5")
         Else
             strKey5 = Data.dvJobRecords(0).Item("NameSpace5")
@@ -362,11 +362,11 @@ exitTag:
             ' The .scn and .xls extension keys are written unconditionally. The ProgID keys
             ' below are written only when the ProgID exists.
             shellExtKey = rootKey.CreateSubKey(".scn\\shellex\\ContextMenuHandlers\\scn")
-            shellExtKey.SetValue("", guid.ToString())
+            shellExtKey.SetValue("", guid)
             shellExtKey.Close()
             rootKey = Microsoft.Win32.Registry.ClassesRoot
             shellExtKey = rootKey.CreateSubKey(".xls\\shellex\\ContextMenuHandlers\\xls")
-            shellExtKey.SetValue("", guid.ToString())
+            shellExtKey.SetValue("", guid)
             shellExtKey.Close()
 
             ' Registry.GetValue returns Nothing only when the key itself is missing. The
@@ -374,45 +374,45 @@ exitTag:
             ' present.
             If Microsoft.Win32.Registry.GetValue("HKEY_CLASSES_ROOT\Excel.Sheet", "", "BLAH") IsNot Nothing Then
                 shellExtKey = rootKey.CreateSubKey("Excel.Sheet\\shellex\\ContextMenuHandlers\\xls")
-                shellExtKey.SetValue("", guid.ToString())
+                shellExtKey.SetValue("", guid)
             End If
 
             If Microsoft.Win32.Registry.GetValue("HKEY_CLASSES_ROOT\Excel.Sheet.12", "", "BLAH") IsNot Nothing Then
                 shellExtKey = rootKey.CreateSubKey("Excel.Sheet.12\\shellex\\ContextMenuHandlers\\xls")
-                shellExtKey.SetValue("", guid.ToString())
+                shellExtKey.SetValue("", guid)
             End If
 
             If Microsoft.Win32.Registry.GetValue("HKEY_CLASSES_ROOT\Excel.Sheet.5", "", "BLAH") IsNot Nothing Then
                 shellExtKey = rootKey.CreateSubKey("Excel.Sheet.5\\shellex\\ContextMenuHandlers\\xls")
-                shellExtKey.SetValue("", guid.ToString())
+                shellExtKey.SetValue("", guid)
             End If
 
             If Microsoft.Win32.Registry.GetValue("HKEY_CLASSES_ROOT\Excel.Sheet.8", "", "BLAH") IsNot Nothing Then
                 shellExtKey = rootKey.CreateSubKey("Excel.Sheet.8\\shellex\\ContextMenuHandlers\\xls")
-                shellExtKey.SetValue("", guid.ToString())
+                shellExtKey.SetValue("", guid)
             End If
 
             rootKey = Microsoft.Win32.Registry.ClassesRoot
             If Microsoft.Win32.Registry.GetValue("HKEY_CLASSES_ROOT\AutoCAD.Drawing.16", "", "BLAH") IsNot Nothing Then
                 shellExtKey = rootKey.CreateSubKey("AutoCAD.Drawing.16\\shellex\\ContextMenuHandlers\\dwg")
-                shellExtKey.SetValue("", guid.ToString())
+                shellExtKey.SetValue("", guid)
             End If
 
             If Microsoft.Win32.Registry.GetValue("HKEY_CLASSES_ROOT\AutoCAD.Drawing.17", "", "BLAH") IsNot Nothing Then
                 shellExtKey = rootKey.CreateSubKey("AutoCAD.Drawing.17\\shellex\\ContextMenuHandlers\\dwg")
-                shellExtKey.SetValue("", guid.ToString())
+                shellExtKey.SetValue("", guid)
             End If
             shellExtKey.Close()
 
             rootKey = Microsoft.Win32.Registry.ClassesRoot
             If Microsoft.Win32.Registry.GetValue("HKEY_CLASSES_ROOT\AutoCADDrawingInterchange.16", "", "BLAH") IsNot Nothing Then
                 shellExtKey = rootKey.CreateSubKey("AutoCADDrawingInterchange.16\\shellex\\ContextMenuHandlers\\dxf")
-                shellExtKey.SetValue("", guid.ToString())
+                shellExtKey.SetValue("", guid)
             End If
 
             If Microsoft.Win32.Registry.GetValue("HKEY_CLASSES_ROOT\AutoCADDrawingInterchange.17", "", "BLAH") IsNot Nothing Then
                 shellExtKey = rootKey.CreateSubKey("AutoCADDrawingInterchange.17\\shellex\\ContextMenuHandlers\\dxf")
-                shellExtKey.SetValue("", guid.ToString())
+                shellExtKey.SetValue("", guid)
             End If
             shellExtKey.Close()
 
