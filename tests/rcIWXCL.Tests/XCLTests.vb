@@ -36,7 +36,7 @@ Public Class XCLTests
         Assert.Equal(2, rows.Count)
         Assert.Equal({"C:\Parts\DOOR.dxf", "MEL34", "2", "12", "Left", "90", "Kitchen"}, {rows(0)("PartName"), rows(0)("PartMaterial"), rows(0)("Qty"), rows(0)("YDim"), rows(0)("Description"), rows(0)("RotateAngle").ToString, rows(0)("JobName")})
         ' a bare DXF name is put in the default DXF folder
-        Assert.Equal({CStr(New alraLio.clsData().SysDef.DefaultDXFDir).Trim & "\SIDE.dxf", "MEL58", "1.0", "30", "Right"}, {rows(1)("PartName"), rows(1)("PartMaterial"), rows(1)("Qty"), rows(1)("YDim"), rows(1)("Description")})
+        Assert.Equal({New alraLio.clsData().SysDef.DefaultDXFDir.Trim & "\SIDE.dxf", "MEL58", "1.0", "30", "Right"}, {rows(1)("PartName"), rows(1)("PartMaterial"), rows(1)("Qty"), rows(1)("YDim"), rows(1)("Description")})
     End Sub
 
     <Fact>
