@@ -31,7 +31,7 @@ Public Class CBWareTests
         Dim p = dc.ImpDataItems(1)
         Assert.Equal({d & "\PANEL3.dxf", "MEL 3/4", "4", "Left end", "2", "PVC", "", "PVC", "NONE", "90", "2", "", "True", "0", "Same as Material", "False", "0"},
                      {p.PartName, p.PartMaterial, p.Qty, p.Description, p.Backside, p.LabelInfo1, p.LabelInfo2, p.LabelInfo3, p.LabelInfo4, p.RotateAngle,
-                      CStr(p.JobPrintNests), p.JobName, CStr(p.ShapeDone), CStr(p.FillerQty), p.PartNestRotation, CStr(p.Mirror), p.MirrorType})
+                      CStr(p.JobPrintNests), p.JobName, CStr(p.ShapeDone), p.FillerQty, p.PartNestRotation, CStr(p.Mirror), p.MirrorType})
     End Sub
 
     <Fact>
