@@ -15,7 +15,6 @@ Public Class frmDataIntegrityCheck
     Private Sub DrawOutput(ByVal g As Graphics)
         Dim stfOutputString As String
         Dim Line As Long
-        Dim strTemp As String
         Dim boolFlag As Boolean
 
         Dim font1 As Font = New Font("Times", 16)

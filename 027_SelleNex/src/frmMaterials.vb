@@ -41,8 +41,6 @@ Public Class frmMaterials
     ''' </summary>
     Private Sub FormatDgMaterials()
 
-        Dim dgColumn As DataGridViewColumn
-        Dim dgcbColumn As DataGridViewComboBoxColumn
         Dim dgTextBoxColumn As DataGridViewTextBoxColumn
         Dim dgCheckBoxColumn As DataGridViewCheckBoxColumn
 
@@ -1691,7 +1689,6 @@ Public Class frmMaterials
 
         'Compacting database will invalidate old archived jobs, so we need to either archive or delete the old jobs prior to compacting
 
-        Dim strPath, strPath2 As String
         ' MessageBox.Show returns a DialogResult, stored here as MsgBoxResult under Option Strict
         ' Off. Both enums give Yes the value 6, so the comparison below holds.
         Dim dgRes As MsgBoxResult
