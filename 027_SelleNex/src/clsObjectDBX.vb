@@ -1158,7 +1158,7 @@ Public Class clsObjectDBX
             My.Application.nACADProcessID = My.Application.GetACADProcessID()
 
         Catch ex As System.Exception
-            MsgBox("clsObjectDBX module New failed with the following error: " & ex.Message.ToString)
+            MsgBox("clsObjectDBX module New failed with the following error: " & ex.Message)
         End Try
 
     End Sub

@@ -28,7 +28,7 @@ Public Class frmError
             message = "Name: " & Environment.UserName & vbNewLine
             message += "Email: " & Me.txtEmailAddress.Text & vbNewLine
 
-            If Environment.OSVersion.Version.Major.ToString <= 5 Then
+            If Environment.OSVersion.Version.Major <= 5 Then
                 'OS XP
             Else
                 'OS 7/8

@@ -1826,7 +1826,7 @@ Public Class frmMaterials
                 My.Computer.FileSystem.DeleteFile(strLocalXMLFile)
                 My.Computer.FileSystem.DeleteFile(strLocalXSCFile)
 
-                MsgBox(SaveFileDialog1.FileName.ToString() & " has been created. The folder where this file has been created will open when this window closes.", MsgBoxStyle.OkOnly, "Materials Export")
+                MsgBox(SaveFileDialog1.FileName & " has been created. The folder where this file has been created will open when this window closes.", MsgBoxStyle.OkOnly, "Materials Export")
 
                 ' Starting a folder path opens it in the shell's file browser.
                 Process.Start(System.IO.Path.GetDirectoryName(.FileName))

@@ -201,7 +201,7 @@ Partial Public Class frmPartProperties
                     ' and map to codes 1, 2 and 3. So nest is 1 here instead of 0, and the
                     ' backside option is 3 instead of 1. optBoth and optIrregularStock are
                     ' disabled in this mode.
-                    If CStr(Data.dvPartRecords(0)("ManualOrgin") & "") = "MANUAL ORIGIN" Then
+                    If (Data.dvPartRecords(0)("ManualOrgin") & "") = "MANUAL ORIGIN" Then
                         If optNestPart.Checked Then Data.dvPartRecords(0)("BackSide") = "1"
                         If optCodeAsSinglePart.Checked Then Data.dvPartRecords(0)("BackSide") = "2"
                         If optHasBacksideMacro.Checked Then Data.dvPartRecords(0)("BackSide") = "3"

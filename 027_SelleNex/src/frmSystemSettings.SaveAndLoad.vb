@@ -347,7 +347,7 @@ Partial Public Class frmSystemSettings
         ' The tree must be built before the saved folder node can be found and selected below.
         LoadFolderStructure()
 
-        If My.Settings.AssemblyImportfolder.ToString.Length > 0 Then
+        If My.Settings.AssemblyImportfolder.Length > 0 Then
             ' The text box and its Tag come from the registry values written in btnOK_Click. The
             ' node to select is looked up by the GUID in My.Settings.
             txtFolder.Text = GetSetting("SelleNex", "ImportWizard", "AssemblyFolder", "")
