@@ -148,13 +148,13 @@ lvDates_ItemSelectionChanged_ErrorHandler:
         Try
 
             ' Only language 2 gets the Chinese prompt; 1 and any other value use English.
-            If (modStartUp.Data.Defaults.LanguageId) = 1 Then
+            If (modStartUp.Data.Defaults.LanguageId) = LanguageCode.English Then
                 ResultDialog = MessageBox.Show("Are you sure you want to restore " & _
                                                Me.lvDatabases.SelectedItems(0).Text & "?", _
                                                MSGBOX_CAPTION, _
                                                MessageBoxButtons.YesNo, _
                                                MessageBoxIcon.Question)
-            ElseIf (modStartUp.Data.Defaults.LanguageId) = 2 Then
+            ElseIf (modStartUp.Data.Defaults.LanguageId) = LanguageCode.Chinese Then
                 ' Chinese Version
                 ResultDialog = MessageBox.Show("是你是一定的你想要恢复 " & _
                                                Me.lvDatabases.SelectedItems(0).Text & _

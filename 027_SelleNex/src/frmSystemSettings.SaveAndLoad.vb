@@ -38,13 +38,13 @@ Partial Public Class frmSystemSettings
             ' (Mono's registry tells names apart by case).
             If cboLanguages.Text = "English" Then
                 SaveSetting("Mac2Code", "Language", "val", "1")
-                Data.Defaults.LanguageId = 1
+                Data.Defaults.LanguageId = LanguageCode.English
             ElseIf cboLanguages.Text = "Simplified Chinese" Then
                 SaveSetting("Mac2Code", "Language", "val", "2")
-                Data.Defaults.LanguageId = 2
+                Data.Defaults.LanguageId = LanguageCode.Chinese
             ElseIf cboLanguages.Text = "Spanish" Then
                 SaveSetting("Mac2Code", "Language", "val", "3")
-                Data.Defaults.LanguageId = 3
+                Data.Defaults.LanguageId = LanguageIdEnum.Spanish
             End If
 
             If chkMaximizeAcad.Checked = True Then
