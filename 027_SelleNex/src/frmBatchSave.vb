@@ -31,7 +31,7 @@ Public Class frmBatchSave
     Private Sub txtBatchedJobName_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtBatchedJobName.KeyDown
         'This will allow the user to do a batch job SAVE function by pressing the ENTER key after they
         'enter a batch job name
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             Save()
         End If
     End Sub

@@ -241,8 +241,8 @@ Partial Public Class frmMaterialsProperties
     ''' Ask for confirmation before the Delete key removes rows from the grid.
     ''' </summary>
     Private Sub dgvAlternateStock_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvAlternateStock.KeyDown
-        ' Key code 46 is the Delete key. Every other key passes through untouched.
-        If e.KeyValue = 46 Then
+        ' Every other key passes through untouched.
+        If e.KeyValue = Keys.Delete Then
             ' With an empty grid there is no prompt, and the key is left to the grid.
             If dgvAlternateStock.RowCount > 0 Then
                 Dim ans As DialogResult

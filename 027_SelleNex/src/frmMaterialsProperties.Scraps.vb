@@ -386,9 +386,9 @@ Partial Public Class frmMaterialsProperties
     End Sub
 
     Private Sub dgScraps_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgScraps.KeyDown
-        ' 46 is the Delete key. If the user answers No, the key press is suppressed so the grid
+        ' If the user answers No, the key press is suppressed so the grid
         ' keeps its rows. If the user answers Yes, only the data rows are deleted here.
-        If e.KeyValue = 46 Then
+        If e.KeyValue = Keys.Delete Then
             If dgScraps.RowCount > 0 Then
                 Dim dlgResult As DialogResult
                 Select Case Data.Defaults.LanguageId
