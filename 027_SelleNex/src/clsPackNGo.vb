@@ -396,7 +396,6 @@ Public Class clsPackNGo
         Dim sJobName, sTagPartGUID As String
 
         Dim rsPart As Recordset
-        Dim intCounter1 As Integer
         Dim intCounter2 As Integer
 
         'Filter part records on job to be exported then create DSR
@@ -466,7 +465,6 @@ Public Class clsPackNGo
 
                 'Go through the part record recordset for the job and create appropriate
                 'tagged variable recordset, drs files and lists.
-                intCounter1 = 1
                 ' After the loop, sTagPartGUID holds the last part's GUID. Only the ADTG branch of
                 ' CreateTaggedVarDSR uses it.
                 For intCounter2 = 0 To .Count - 1
@@ -1814,7 +1812,6 @@ Public Class clsPackNGo
         Dim newRecordset As New ADODB.Recordset
         Dim Row As DataRow
         Dim intCount As Integer
-        Dim intLoopCounter As Integer
 
         ' A client-side cursor lets callers use Sort, Filter and Save on this recordset without a
         ' connection.
@@ -1842,7 +1839,6 @@ Public Class clsPackNGo
             ' Each AddNew commits the row added before it. The last row stays pending until the
             ' caller calls Update or moves the cursor, so callers do one of these before Save.
             newRecordset.AddNew()
-            intLoopCounter = 0
             For intCount = 0 To intColumnCount - 1
                 newRecordset.Fields(intCount).Value = Row.Item(intCount)
             Next

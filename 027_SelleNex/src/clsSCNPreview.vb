@@ -50,8 +50,6 @@ Public Class clsSCNPreview
 
     Private Sub GenStartUpFile()
         Try
-            Dim PreviewFile As Integer
-            PreviewFile = FreeFile()
             ' A new StreamWriter on this path replaces any existing startup file rather than
             ' appending to it.
             oFile = New System.IO.StreamWriter(PREVIEW_DIR & M2CSTARTUP)

@@ -579,7 +579,7 @@ Public Class frmMaterials
     ''' </summary>
     Private Sub HighlightDuplicates()
 
-        Dim currentRow, currentRow2, rowsCount, innerRowCount, colorRow As Integer
+        Dim currentRow, rowsCount, innerRowCount, colorRow As Integer
 
         With Data.dvMaterials
 
@@ -587,7 +587,6 @@ Public Class frmMaterials
             For rowsCount = 0 To .Count - 1
 
                 currentRow = 0
-                currentRow2 = 0
 
                 For innerRowCount = 0 To .Count - 1
 

@@ -213,9 +213,6 @@ Partial Public Class frmPartProperties
                         If optIrregularStock.Checked Then Data.dvPartRecords(0)("BackSide") = "5"
                     End If
             End Select
-            Dim blnNestPart As Boolean = optNestPart.Checked
-            Dim blnCodeAsSinglePart As Boolean = optCodeAsSinglePart.Checked
-            Dim blnHasBacksideMacro As Boolean = optHasBacksideMacro.Checked
             If chkUseShapeDonePart.CheckState <> System.Windows.Forms.CheckState.Indeterminate Then
                 partRows(rowCntr).Cells("ShapeDone").Value = chkUseShapeDonePart.Checked
             End If

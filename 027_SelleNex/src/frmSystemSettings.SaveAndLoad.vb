@@ -373,9 +373,7 @@ Partial Public Class frmSystemSettings
 
     Private Sub LoadFolderStructure()
         Dim bContinue As Boolean
-        Dim iCtr As Integer
         Dim iFolderIdx As Integer
-        Dim iTreeViewCount As Integer
 
         Dim arrTreeNodes() As TreeNode
         Dim strFilter As String
@@ -396,7 +394,6 @@ Partial Public Class frmSystemSettings
         Data.dvFolderStructures.RowFilter = ""
 
         Dim oTreeNodes As TreeNodeCollection = TreeView1.Nodes
-        iCtr = 0
         bContinue = True
         ' Each pass adds every folder whose parent node already exists. A child listed before its
         ' parent is skipped on one pass and picked up on a later one. The loop stops after a pass
@@ -405,7 +402,6 @@ Partial Public Class frmSystemSettings
         While bContinue = True
             bContinue = False
             For iFolderIdx = 0 To Data.dvFolderStructures.Count - 1
-                iTreeViewCount = TreeView1.Nodes.Count
                 strFolderGUID = Data.dvFolderStructures(iFolderIdx)("FolderGUID")
                 strFolderName = Data.dvFolderStructures(iFolderIdx)("FolderName")
                 strSubordinateTo = Data.dvFolderStructures(iFolderIdx)("SubordinateTo")

@@ -132,14 +132,12 @@ Public Class frmTouchAndCut
     End Sub
 
     Private Sub WriteDOITLOCDAT(ByVal psDOITFile As String)
-        Dim FileNumber As Integer
         Dim sFileName As String
         Dim sw As System.IO.StreamWriter
         Try
             If My.Computer.FileSystem.FileExists(Data.Defaults.zalnenixPath & "\DOITLoc.dat") Then
                 My.Computer.FileSystem.DeleteFile(Data.Defaults.zalnenixPath & "\DOITLoc.dat")
             End If
-            FileNumber = FreeFile()
             sFileName = Data.Defaults.zalnenixPath & "\DOITLoc.dat"
             sw = New System.IO.StreamWriter(sFileName)
             ' The path is written with forward slashes.
