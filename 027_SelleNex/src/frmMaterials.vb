@@ -579,27 +579,27 @@ Public Class frmMaterials
     ''' </summary>
     Private Sub HighlightDuplicates()
 
-        Dim currentRow, rowsCount, innerRowCount, colorRow As Integer
+        Dim matchCount, outerRow, innerRow, colorRow As Integer
 
         With Data.dvMaterials
 
 
-            For rowsCount = 0 To .Count - 1
+            For outerRow = 0 To .Count - 1
 
-                currentRow = 0
+                matchCount = 0
 
-                For innerRowCount = 0 To .Count - 1
+                For innerRow = 0 To .Count - 1
 
-                    If .Item(rowsCount).Item("MatCode").ToString.ToUpper = .Item(innerRowCount).Item("MatCode").ToString.ToUpper Or .Item(rowsCount).Item("MatDesc").ToString.ToUpper = .Item(innerRowCount).Item("MatDesc").ToString.ToUpper Then
+                    If .Item(outerRow).Item("MatCode").ToString.ToUpper = .Item(innerRow).Item("MatCode").ToString.ToUpper Or .Item(outerRow).Item("MatDesc").ToString.ToUpper = .Item(innerRow).Item("MatDesc").ToString.ToUpper Then
 
-                        currentRow = currentRow + 1 ' found a matching row
+                        matchCount = matchCount + 1 ' found a matching row
                         ' Colouring goes by value, not by index, so every grid row sharing the
                         ' code or description turns yellow, the first one included.
-                        If currentRow > 1 Then ' need to color matching rows
+                        If matchCount > 1 Then ' need to color matching rows
 
                             For colorRow = 0 To dgMaterials.RowCount - 1
 
-                                If .Item(rowsCount).Item("MatCode").ToString.ToUpper = dgMaterials.Item("MatCode", colorRow).Value.ToString.ToUpper Or .Item(rowsCount).Item("MatDesc").ToString.ToUpper = dgMaterials.Item("MatDesc", colorRow).Value.ToString.ToUpper Then
+                                If .Item(outerRow).Item("MatCode").ToString.ToUpper = dgMaterials.Item("MatCode", colorRow).Value.ToString.ToUpper Or .Item(outerRow).Item("MatDesc").ToString.ToUpper = dgMaterials.Item("MatDesc", colorRow).Value.ToString.ToUpper Then
                                     dgMaterials.Rows(colorRow).DefaultCellStyle.BackColor = Color.Yellow
                                 End If
 
@@ -609,21 +609,21 @@ Public Class frmMaterials
 
                     Else
 
-                        ' Grid row rowsCount is taken to be view row rowsCount, which holds only
+                        ' Grid row outerRow is taken to be view row outerRow, which holds only
                         ' with the sort from LoadDgMaterials and an empty filter. The bound check
                         ' skips view rows the grid does not have.
                         ' A row that has already matched twice keeps its yellow.
-                        If rowsCount < dgMaterials.RowCount AndAlso currentRow < 2 Then
-                            dgMaterials.Rows(rowsCount).DefaultCellStyle.BackColor = Color.White
+                        If outerRow < dgMaterials.RowCount AndAlso matchCount < 2 Then
+                            dgMaterials.Rows(outerRow).DefaultCellStyle.BackColor = Color.White
                         End If
 
 
                     End If
 
 
-                Next innerRowCount
+                Next innerRow
 
-            Next rowsCount
+            Next outerRow
             ' Leaves the shared view unfiltered for the next lookup by index.
             .RowFilter = ""
         End With
