@@ -1820,14 +1820,14 @@ Public Class clsPackNGo
         ' Create the Recordset columns by copying
         ' the columns from the incoming DataTable schema
         With newRecordset.Fields
-            Dim colCounter As DataColumnCollection = inTable.Columns
+            Dim colColumns As DataColumnCollection = inTable.Columns
             ' Columns are taken by position. Only the first intColumnCount columns are copied, so
             ' the table must have at least that many, and their order decides which fields are
             ' exported. A count of 2, for example, exports only the first two layer columns.
             For intCount = 0 To intColumnCount - 1
-                newRecordset.Fields.Append(colCounter(intCount).ColumnName, _
-                  TranslateType(colCounter(intCount).DataType), _
-                  colCounter(intCount).MaxLength, _
+                newRecordset.Fields.Append(colColumns(intCount).ColumnName, _
+                  TranslateType(colColumns(intCount).DataType), _
+                  colColumns(intCount).MaxLength, _
                   ADODB.FieldAttributeEnum.adFldIsNullable)
                 newRecordset.Fields.Refresh()
             Next
