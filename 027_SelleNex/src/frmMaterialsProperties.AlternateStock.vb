@@ -8,7 +8,7 @@ Partial Public Class frmMaterialsProperties
     End Structure
 
     Private Sub dgvAlternateStock_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvAlternateStock.CellValidated
-        Dim iNumCharAfterDecPt As Byte
+        Dim iDecPtPos As Byte
         Dim sStr As String()
 
         With dgvAlternateStock
@@ -21,8 +21,8 @@ Partial Public Class frmMaterialsProperties
                 If .Columns(e.ColumnIndex).Name = "XDim" Then
                     ' InStr is 1-based and returns 0 when the text has no decimal point, so 0
                     ' means a whole number.
-                    iNumCharAfterDecPt = InStr(1, CStr(.Item("XDim", e.RowIndex).Value), ".")
-                    If iNumCharAfterDecPt = 0 Then
+                    iDecPtPos = InStr(1, CStr(.Item("XDim", e.RowIndex).Value), ".")
+                    If iDecPtPos = 0 Then
                         ' A whole number gets the full suffix, for example "12" becomes "12.0000".
                         .Item("XDim", e.RowIndex).Value &= ".0000"
                     Else
@@ -48,8 +48,8 @@ Partial Public Class frmMaterialsProperties
                     Data.dvScraps.Item(0).Item("XDim") = .Item("XDim", e.RowIndex).Value
                 ElseIf .Columns(e.ColumnIndex).Name = "YDim" Then
                     ' Same padding rule as XDim, so both dimensions are stored with four decimals.
-                    iNumCharAfterDecPt = InStr(1, CStr(.Item("YDim", e.RowIndex).Value), ".")
-                    If iNumCharAfterDecPt = 0 Then
+                    iDecPtPos = InStr(1, CStr(.Item("YDim", e.RowIndex).Value), ".")
+                    If iDecPtPos = 0 Then
                         .Item("YDim", e.RowIndex).Value &= ".0000"
                     Else
                         ' enforce 4 digits after the decimal point.

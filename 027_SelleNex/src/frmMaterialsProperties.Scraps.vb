@@ -209,7 +209,7 @@ Partial Public Class frmMaterialsProperties
     End Sub
 
     Private Sub dgScraps_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgScraps.CellValidated
-        Dim intLenDec As Byte
+        Dim intDecPtPos As Byte
         Dim strArr() As String
 
         With dgScraps
@@ -221,9 +221,9 @@ Partial Public Class frmMaterialsProperties
                     ' Missing decimals are padded to four places. For example, 5 becomes 5.0000,
                     ' 5. becomes 5.0000 and 5.2 becomes 5.2000. Five or more decimals are left
                     ' unchanged.
-                    intLenDec = InStr(1, .Item("XDim", e.RowIndex).Value, ".")
+                    intDecPtPos = InStr(1, .Item("XDim", e.RowIndex).Value, ".")
                     'Ensure 4 decimal places if user enters something like "5", enter 5.0000
-                    If intLenDec = 0 Then
+                    If intDecPtPos = 0 Then
                         .Item("XDim", e.RowIndex).Value = .Item("XDim", e.RowIndex).Value & ".0000"
                     Else
                         'Pad the part after the "." to four decimal places
@@ -245,9 +245,9 @@ Partial Public Class frmMaterialsProperties
                     ' the same value.
                     Data.dvScraps.Item(0).Item("XDim") = .Item("XDim", e.RowIndex).Value
                 ElseIf .Columns.Item(e.ColumnIndex).Name = "YDim" Then
-                    intLenDec = InStr(1, .Item("YDim", e.RowIndex).Value, ".")
+                    intDecPtPos = InStr(1, .Item("YDim", e.RowIndex).Value, ".")
                     'Ensure 4 decimal places if user enters something like "5", enter 5.0000
-                    If intLenDec = 0 Then
+                    If intDecPtPos = 0 Then
                         .Item("YDim", e.RowIndex).Value = .Item("YDim", e.RowIndex).Value & ".0000"
                     Else
                         'Pad the part after the "." to four decimal places
