@@ -7,10 +7,7 @@ Public Class clsDesignPro
     Dim ConnectionString As String
     Dim dBaseConnection As OleDbConnection
     Dim dBaseCommand As OleDbCommand
-    Dim dBaseDataReader As OleDbDataReader
 
-    Dim dBaseCommand_Txt As OleDbCommand
-    Dim dBaseDataReader_Txt As OleDbDataReader
 
     Private Sub OpenLabelDBF(ByVal psPath As String)
         Try

@@ -14,10 +14,6 @@ Public Class clsEncryption
     ' Maybe used for other encryption algorigths
     ' ----- </summary>
 
-    Private strFileToEncrypt As String
-    Private strFileToDecrypt As String
-    Private strOutputEncrypt As String
-    Private strOutputDecrypt As String
     Dim fsInput As System.IO.FileStream
     Dim fsOutput As System.IO.FileStream
     Private bLastOperationSucceeded As Boolean

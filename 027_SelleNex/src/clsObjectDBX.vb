@@ -9,9 +9,7 @@ Public Class clsObjectDBX
     Private oDoc As Object
     Private strOrigPath As String
     Private strTempPath As String
-    Private strExt As String
     Private bReadOnly As Boolean = False
-    Private thisdrawing As Object
     Private mACADPrinter As String
     Private mHeight As Long, mWidth As Long
     ''' <summary>

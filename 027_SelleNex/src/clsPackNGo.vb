@@ -29,7 +29,6 @@ Public Class clsPackNGo
     Private StartupDWG As rcIWPackAndGo.clsGenericStrings
     Private InQueueFiles As rcIWPackAndGo.clsGenericStrings
     Private JobOutputFiles As rcIWPackAndGo.clsGenericStrings
-    Private RegEntries As rcIWPackAndGo.clsGenericStrings
     Private sTempJobName As String
     Private nTaggedCount As Integer
 

@@ -22,11 +22,8 @@ Public Class clsPackNGo_2006
     Dim StartupDWG As rcIWPackAndGo.clsGenericStrings
     Dim InQueueFiles As rcIWPackAndGo.clsGenericStrings
     Dim JobOutputFiles As rcIWPackAndGo.clsGenericStrings
-    Dim RegEntries As rcIWPackAndGo.clsGenericStrings
-    Dim sTempJobName As String
     Dim nTaggedCount As Integer
     Dim rsPackingList As ADODB.Recordset
-    Dim rsMaterialsForJob As ADODB.Recordset
 
 
     Public Sub Pack(ByVal psGUID As String)

@@ -8,12 +8,8 @@ Public Class clsSCNPreview
     Private oFile As System.IO.StreamWriter
     Private Const MODULE_NAME As String = "clsSCNPreview"
 
-    Private AcadScript As Integer
-    Private PreviewFile As Integer
-    Private PreviewDYNFile As Integer
     Private bSuccess As Boolean
     Private GenPrn As rcFileGen.clsGenPRN
-    Private blnDone As Boolean
     Private PREVIEW_DIR As String
     Private PREVIEW_JOB As String
     Private PREVIEW_DYN As String
@@ -113,7 +109,6 @@ Public Class clsSCNPreview
         Dim i As Integer
         Try
 
-            PreviewDYNFile = FreeFile()
             oFile = New System.IO.StreamWriter(PREVIEW_DIR & PREVIEW_DYN)
 
             With Data.dvDynVars

@@ -10,18 +10,7 @@ Public Class frmAutoArchive
 
     Public sPath As String
     Public sDate As String
-    Private nFileCount As Integer
-    Private bFirstFileStatus As Boolean
     Private Const MODULE_NAME As String = "frmAutoArchive"
-
-
-    Private _maximum As Integer
-    Private _minimum As Integer
-    Private _value As Integer
-    Private _useGradient As Boolean
-    Private _fillColor As Color
-    Private _progressLeftColor As Color
-    Private _progressRightColor As Color
 
 
     ''' <summary>

@@ -17,7 +17,6 @@ Public Class frmFileOpen
     Dim bRefreshDataTable As Boolean
     Dim dt As DataTable
     Dim dvFiles As DataView
-    Dim arDriveList As New ArrayList
 
     Private Sub frmFileOpen_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Must be True for the first load, since dvFiles exists only after a scan.

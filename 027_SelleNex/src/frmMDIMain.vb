@@ -1,7 +1,5 @@
 Public Class frmMDIMain
 
-    Private m_ChildFormNumber As Integer = 0
-
     Private Sub frmMDIMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Disposes the child form that Load creates.
         newFrmMain.Dispose()

@@ -94,7 +94,6 @@ Partial Public Class frmPartProperties
     Dim mbNestRotationChanged As Boolean
     Dim mbFillerQtyChanged As Boolean
     Dim mbMirrorAxisChanged As Boolean
-    Dim mbFromItemSelectionChanged As Boolean
     ''' <summary>The quantity shown before "Maximize parts" was ticked, given back when it is unticked.</summary>
     Dim msQtyBeforeMax As String
 

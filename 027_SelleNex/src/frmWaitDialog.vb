@@ -7,7 +7,6 @@ Public Class frmWaitDialog
 #Region "Inits"
     Private Const MODULE_NAME As String = "frmWaitDialog"
     Private bLoaded As Boolean
-    Private t As System.Threading.Thread
 
 #End Region
 
