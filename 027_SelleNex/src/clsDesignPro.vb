@@ -23,7 +23,6 @@ Public Class clsDesignPro
     End Sub
     Sub ImportLabel(ByVal ImportFile As String)
 
-        Dim IFile As String = ImportFile
         Dim sFile As StreamReader
         Dim sInput As String
 
@@ -31,14 +30,14 @@ Public Class clsDesignPro
         Dim insertSql As String
         Dim selectSql As String
 
-        sFile = New StreamReader(IFile & "\label.txt")
+        sFile = New StreamReader(ImportFile & "\label.txt")
 
         Dim FieldArray(20) As String
 
         Dim dataAdapter As OleDbDataAdapter = New OleDbDataAdapter()
 
         dataAdapter.SelectCommand = New OleDbCommand()
-        dataAdapter.SelectCommand.Connection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & IFile & ";" & "Extended Properties=dBASE III")
+        dataAdapter.SelectCommand.Connection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & ImportFile & ";" & "Extended Properties=dBASE III")
         dataAdapter.SelectCommand.CommandText = "DELETE * FROM label.dbf"
         dataAdapter.SelectCommand.CommandType = CommandType.Text
 
