@@ -1909,11 +1909,11 @@ Public Class frmMaterials
 
     Private Sub tsbDeleteAllScrap_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbDeleteAllScrap.Click
         'Delete all scraps for all materials.
-        Dim mresult As Integer
+        Dim nResult As Integer
 
-        mresult = MessageBox.Show("Are you sure you want to delete scrap for all materials?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+        nResult = MessageBox.Show("Are you sure you want to delete scrap for all materials?", MSGBOX_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
-        If mresult = Windows.Forms.DialogResult.Yes Then
+        If nResult = Windows.Forms.DialogResult.Yes Then
 
             Cursor.Current = Cursors.WaitCursor
 
