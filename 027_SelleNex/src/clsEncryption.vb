@@ -173,7 +173,6 @@ Public Class clsEncryption
     Function EncryptFile(ByVal psInputFileName As String, ByVal psOutputFileName As String) As Boolean
         Dim bytIV() As Byte
         Dim bytKey() As Byte
-        Dim bReturn As Boolean = False
         bytKey = CreateKey("<ENCRYPTION_PASSWORD>")
         bytIV = CreateIV("<ENCRYPTION_PASSWORD>")
 
@@ -182,8 +181,7 @@ Public Class clsEncryption
               bytKey, _
               bytIV, _
               CryptoAction.ActionEncrypt)
-        bReturn = bLastOperationSucceeded
-        Return bReturn
+        Return bLastOperationSucceeded
     End Function
     ' ----- <summary>
     ' Function to decrypt files.
@@ -191,7 +189,6 @@ Public Class clsEncryption
     Function DecryptFile(ByVal psInputFileName As String, ByVal psOutputFileName As String) As Boolean
         Dim bytIV() As Byte
         Dim bytKey() As Byte
-        Dim bReturn As Boolean = False
         bytKey = CreateKey("<ENCRYPTION_PASSWORD>")
         bytIV = CreateIV("<ENCRYPTION_PASSWORD>")
 
@@ -200,8 +197,7 @@ Public Class clsEncryption
               bytKey, _
               bytIV, _
               CryptoAction.ActionDecrypt)
-        bReturn = bLastOperationSucceeded
-        Return bReturn
+        Return bLastOperationSucceeded
 
     End Function
 

@@ -261,7 +261,6 @@ Partial Public Class frmMaterialsProperties
     ''' On the first failure it shows a message and returns False.
     ''' </summary>
     Private Function VerifyMatDescMatCode() As Boolean
-        Dim blnReturn As Boolean = False
 
         If txtMatDesc.Text.Trim = "" Then
             Select Case Data.Defaults.LanguageId
@@ -350,7 +349,6 @@ Partial Public Class frmMaterialsProperties
             Exit Function
         End If
 
-        blnReturn = True
-        Return blnReturn
+        Return True
     End Function
 End Class
