@@ -142,7 +142,6 @@ Public Class clsObjectDBX
                     lRetval = Acad2012.GetVariable(psString)
             End Select
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
         Return lRetval
@@ -166,7 +165,6 @@ Public Class clsObjectDBX
                     Acad2012.ActiveDocSendCommand(psSend)
             End Select
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -462,7 +460,6 @@ Public Class clsObjectDBX
         Catch ex As System.Exception
             ' The catch only releases ObjectDBX. The error is not shown and the result stays
             ' False.
-            Dim nErr As Int32 = Err.Number
             Select Case Data.Defaults.AcadVersion
                 Case 5
                 Case 6
@@ -587,7 +584,6 @@ Public Class clsObjectDBX
 
             GetSecKnow = True
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ReleaseDBX()
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
@@ -622,7 +618,6 @@ Public Class clsObjectDBX
             End Select
             '-----------------------------------------------------------------------
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ReleaseDBX()
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
@@ -660,7 +655,6 @@ Public Class clsObjectDBX
             '------------------------------------------------------------------------
             GetPost = sTmp
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ReleaseDBX()
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
@@ -825,7 +819,6 @@ Public Class clsObjectDBX
             End Select
 
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
 
@@ -1615,7 +1608,6 @@ Public Class clsObjectDBX
         Try
             ARXLoaded(AppName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1623,7 +1615,6 @@ Public Class clsObjectDBX
         Try
             ARXUnloaded(AppName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1631,7 +1622,6 @@ Public Class clsObjectDBX
         Try
             BeginCommand(CommandName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1639,7 +1629,6 @@ Public Class clsObjectDBX
         Try
             BeginLisp(FirstLine)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1651,7 +1640,6 @@ Public Class clsObjectDBX
         Try
             BeginQuit(Cancel, 6)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1659,7 +1647,6 @@ Public Class clsObjectDBX
 
         Try
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1670,7 +1657,6 @@ Public Class clsObjectDBX
         Try
             EndCommand(CommandName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
 
@@ -1680,7 +1666,6 @@ Public Class clsObjectDBX
         Try
             ARXLoaded(AppName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1688,7 +1673,6 @@ Public Class clsObjectDBX
         Try
             ARXUnloaded(AppName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
 
@@ -1697,7 +1681,6 @@ Public Class clsObjectDBX
         Try
             BeginCommand(CommandName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1705,7 +1688,6 @@ Public Class clsObjectDBX
         Try
             BeginLisp(FirstLine)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1713,14 +1695,12 @@ Public Class clsObjectDBX
         Try
             BeginQuit(Cancel, 7)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
     Private Sub Acad2009_BeginOpen(ByRef FileName As String) Handles Acad2009.BeginOpen
         Try
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1730,7 +1710,6 @@ Public Class clsObjectDBX
         Try
             EndCommand(CommandName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
 
@@ -1740,7 +1719,6 @@ Public Class clsObjectDBX
         Try
             ARXLoaded(AppName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1748,7 +1726,6 @@ Public Class clsObjectDBX
         Try
             ARXUnloaded(AppName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
 
@@ -1757,7 +1734,6 @@ Public Class clsObjectDBX
         Try
             BeginCommand(CommandName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1765,7 +1741,6 @@ Public Class clsObjectDBX
         Try
             BeginLisp(FirstLine)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1773,14 +1748,12 @@ Public Class clsObjectDBX
         Try
             BeginQuit(Cancel, 8)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
     Private Sub Acad2010_BeginOpen(ByRef FileName As String) Handles Acad2010.BeginOpen
         Try
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1790,7 +1763,6 @@ Public Class clsObjectDBX
         Try
             EndCommand(CommandName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
 
@@ -1799,7 +1771,6 @@ Public Class clsObjectDBX
         Try
             ARXLoaded(AppName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1807,7 +1778,6 @@ Public Class clsObjectDBX
         Try
             ARXUnloaded(AppName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
 
@@ -1816,7 +1786,6 @@ Public Class clsObjectDBX
         Try
             BeginCommand(CommandName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1824,7 +1793,6 @@ Public Class clsObjectDBX
         Try
             BeginLisp(FirstLine)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1832,14 +1800,12 @@ Public Class clsObjectDBX
         Try
             BeginQuit(Cancel, 9)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
     Private Sub Acad2011_BeginOpen(ByRef FileName As String) Handles Acad2011.BeginOpen
         Try
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1849,7 +1815,6 @@ Public Class clsObjectDBX
         Try
             EndCommand(CommandName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
 
@@ -1859,7 +1824,6 @@ Public Class clsObjectDBX
         Try
             ARXLoaded(AppName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1867,7 +1831,6 @@ Public Class clsObjectDBX
         Try
             ARXUnloaded(AppName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
 
@@ -1876,7 +1839,6 @@ Public Class clsObjectDBX
         Try
             BeginCommand(CommandName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1884,7 +1846,6 @@ Public Class clsObjectDBX
         Try
             BeginLisp(FirstLine)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1892,14 +1853,12 @@ Public Class clsObjectDBX
         Try
             BeginQuit(Cancel, 10)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
     Private Sub Acad2012_BeginOpen(ByRef FileName As String) Handles Acad2012.BeginOpen
         Try
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -1909,7 +1868,6 @@ Public Class clsObjectDBX
         Try
             EndCommand(CommandName)
         Catch ex As System.Exception
-            Dim nErr As Int32 = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodInfo.GetCurrentMethod.Name, "", "")
         End Try
 

@@ -86,8 +86,6 @@ Public Class frmRestoreArchivedDB
 
         Exit Sub
 LoadDates_ErrorHandler:
-        Dim lngErrNum As Integer
-        lngErrNum = Err.Number
         MessageBox.Show(Err.Description)
         Exit Sub
     End Sub
@@ -127,8 +125,6 @@ LoadDates_ErrorHandler:
 
         Exit Sub
 lvDates_ItemSelectionChanged_ErrorHandler:
-        Dim lngErrNum As Integer
-        lngErrNum = Err.Number
         MessageBox.Show(Err.Description)
         Exit Sub
     End Sub

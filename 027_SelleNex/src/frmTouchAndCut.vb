@@ -145,8 +145,6 @@ Public Class frmTouchAndCut
             sw.WriteLine(psDOITFile)
             sw.Close()
         Catch ex As Exception
-            Dim lngError As Integer
-            lngError = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
@@ -178,8 +176,6 @@ Public Class frmTouchAndCut
             End Select
 
         Catch ex As Exception
-            Dim lngError As Integer
-            lngError = Err.Number
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name, "", "")
         End Try
     End Sub
