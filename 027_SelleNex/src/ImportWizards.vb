@@ -1,5 +1,5 @@
-' Import wizards that the Import Wizards menu names and that no part of the repo holds under
-' their own names.
+' Import wizards that the Import Wizards menu names and that no other part holds under their own
+' names.
 
 Namespace Global.rcIWCVis
 
@@ -21,8 +21,7 @@ End Namespace
 Namespace Global.rcIWKCDw
 
     ''' <summary>
-    ''' KCDw import. Nothing in the repo says what file it reads or what it makes of it, so the
-    ''' call ends in the menu handler's error report.
+    ''' KCDw import. The call ends in the menu handler's error report.
     ''' </summary>
     Public Class clsKCDwMain
         Public Function KCDwmain() As rcIWDataCollection.clsDataCollection
@@ -35,8 +34,7 @@ End Namespace
 Namespace Global.rcIWEltaVexSS
 
     ''' <summary>
-    ''' EltaVex import. Nothing in the repo says what file it reads or what it makes of it, so the
-    ''' call ends in the menu handler's error report.
+    ''' EltaVex import. The call ends in the menu handler's error report.
     ''' </summary>
     Public Class clsIWEltaVexMain
         Public Function JWmain() As rcIWDataCollection.clsDataCollection

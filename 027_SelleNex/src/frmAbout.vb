@@ -1,5 +1,5 @@
 ''' <summary>
-''' Help, About: the product name, its version and build. Nothing in the repo asks more of it.
+''' Help, About: the product name, its version and build.
 ''' </summary>
 Public Class frmAbout
 

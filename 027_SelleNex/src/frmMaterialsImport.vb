@@ -4,8 +4,7 @@ Imports Microsoft.VisualBasic.FileIO
 ''' Materials, Import from a CSV: a comma-separated file whose first line names Materials columns
 ''' (MatDesc and MatCode at least; any other column of the table may follow, e.g. Thickness, XDim,
 ''' YDim). As the .mtl import does, a row comes in only when both its code and its description are
-''' new; the materials are then saved. Nothing in the repo describes the spreadsheet set-up the
-''' menu's comment names (frmMaterialDefaults), so the file's own header is its layout.
+''' new; the materials are then saved. The file's own header is its layout.
 ''' </summary>
 Public Class frmMaterialsImport
 

@@ -2,9 +2,8 @@ Imports System.IO
 
 ''' <summary>
 ''' The Mironex door import (Tools, Test): ShowMe gets its files as one comma-separated list and
-''' shows each with whether it is there. Nothing in the repo says what these files hold or what
-''' jobs they make, so no import is made: the form says so, and the caller's job-library refresh
-''' finds nothing new.
+''' shows each with whether it is there. No import is made: the form says so, and the caller's
+''' job-library refresh finds nothing new.
 ''' </summary>
 Public Class frmSSMironex
 

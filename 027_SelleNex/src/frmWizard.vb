@@ -2,8 +2,7 @@ Namespace CNCWizard
 
     ''' <summary>
     ''' Job Wizard: the new job the toolbar just added (ShowMe(JobGUID)) gets its name, knowledge
-    ''' drawing, DOIT file and post in one step; Finish saves them to the job record. Nothing in the
-    ''' repo says more about the wizard's pages, so this is its plainest form.
+    ''' drawing, DOIT file and post in one step; Finish saves them to the job record.
     ''' </summary>
     Public Class frmWizard
 
