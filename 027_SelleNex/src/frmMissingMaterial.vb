@@ -12,7 +12,7 @@ Public Class frmMissingMaterial
     Const MODULE_NAME As String = "frmMissingMaterial"
 
     Private Sub ReloadCombo()
-        Dim s As Integer
+        Dim i As Integer
         Dim dv As DataView
 
         Call cboMaterials.Items.Clear()
@@ -20,8 +20,8 @@ Public Class frmMissingMaterial
         ' Clear any filter left on the view so every material is listed, sorted by description.
         dv.RowFilter = ""
         dv.Sort = "MatDesc ASC"
-        For s = 0 To dv.Count - 1
-            Call cboMaterials.Items.Add(dv(s).Item("MatDesc"))
+        For i = 0 To dv.Count - 1
+            Call cboMaterials.Items.Add(dv(i).Item("MatDesc"))
         Next
 
         dv = Nothing
