@@ -13,7 +13,7 @@ Public Class frmDataIntegrityCheck
     End Sub
 
     Private Sub DrawOutput(ByVal g As Graphics)
-        Dim stfOutputString As String
+        Dim strOutputString As String
         Dim Line As Long
         Dim boolFlag As Boolean
 
@@ -29,7 +29,7 @@ Public Class frmDataIntegrityCheck
         ' a new line, so lines run past 80 until a space comes, and a run without spaces is never
         ' split.
         Line = 0
-        stfOutputString = ""
+        strOutputString = ""
         For i = 0 To Me.txtErrorList.Text.Length - 1
             If Me.txtErrorList.Text(i) = "5" Then
                 Debug.Print("sdf")
@@ -38,7 +38,7 @@ Public Class frmDataIntegrityCheck
             ' A carriage return resets the count; a line feed right after it is skipped, since the
             ' break is already written.
             If Asc(Me.txtErrorList.Text(i)) = 13 Then
-                stfOutputString = stfOutputString + Chr(13) + Chr(10)
+                strOutputString = strOutputString + Chr(13) + Chr(10)
                 boolFlag = False
                 Line = 0
             ElseIf Asc(Me.txtErrorList.Text(i)) = 10 AndAlso i > 0 AndAlso Asc(Me.txtErrorList.Text(i - 1)) = 13 Then
@@ -49,27 +49,27 @@ Public Class frmDataIntegrityCheck
                     ' The space that triggers the break is still appended, so the wrapped line
                     ' starts with it.
                     If Asc(Me.txtErrorList.Text(i)) = 32 Or Asc(Me.txtErrorList.Text(i)) = 13 Then
-                        stfOutputString = stfOutputString + Chr(13) + Chr(10)
+                        strOutputString = strOutputString + Chr(13) + Chr(10)
                         boolFlag = False
                         Line = 0
                     End If
-                    stfOutputString = stfOutputString + Me.txtErrorList.Text(i)
+                    strOutputString = strOutputString + Me.txtErrorList.Text(i)
                 Else
                     If boolFlag = True Then
                         If Asc(Me.txtErrorList.Text(i)) = 32 Or Asc(Me.txtErrorList.Text(i)) = 13 Then
-                            stfOutputString = stfOutputString + Chr(13) + Chr(10)
+                            strOutputString = strOutputString + Chr(13) + Chr(10)
                             boolFlag = False
                             Line = 0
                         End If
                     End If
-                    stfOutputString = stfOutputString + Me.txtErrorList.Text(i)
+                    strOutputString = strOutputString + Me.txtErrorList.Text(i)
                 End If
             End If
             Line = Line + 1
 
         Next
         ' All text goes on one page below the header, since HasMorePages is never set.
-        g.DrawString(stfOutputString, font2, _
+        g.DrawString(strOutputString, font2, _
                             Brushes.Black, 60, 80)
         font1.Dispose()
         font2.Dispose()
