@@ -18,13 +18,13 @@ Public Class frmWaitDialog
 #Region "Private Subs and Functions"
 
     Private Sub RunLSPRoutine()
-        Dim LogAs As String
+        Dim sMarkerFile As String
         Try
 
-            LogAs = "C:\Router-SELTEVIA\Automation\updatePreview.txt"
+            sMarkerFile = "C:\Router-SELTEVIA\Automation\updatePreview.txt"
             ' Opening the writer creates the file, or truncates an existing one, and it is closed
             ' at once, so the file is left empty.
-            Dim objStream As New System.IO.StreamWriter(LogAs)
+            Dim objStream As New System.IO.StreamWriter(sMarkerFile)
             objStream.Close()
 
             ' Process.Start does not wait for the program to exit, so the dialog stays open
