@@ -3,7 +3,7 @@ Imports Microsoft.Win32
 ''' The layer names of the wizard and the reading of the CabnetWare DXF files: each field of a part
 ''' is the TEXT that the drawing holds on the layer named for that field.
 ''' </summary>
-Module Module2
+Module modDXF
     Public Structure CbWareDXF
         Dim DXFPartName As String
         Dim DXFMaterial As String

@@ -2,7 +2,7 @@ Imports Microsoft.Win32
 Imports System.IO
 Imports System.Drawing
 Imports System.Windows.Forms
-Module Module2
+Module modDXF
     Public Const BIG = 1.0E+30
     Public Structure Coord
         Dim x As Double
