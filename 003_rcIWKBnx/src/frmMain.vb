@@ -109,7 +109,7 @@ Friend Class frmMain
                     DestinationType = "0"
                 End If
 
-                ColDescription = "Cabinet No." & ColDescription
+                ColDescription = "Cabinet No."
                 ' Part drawing paths are relative to the folder of the job file.
                 CabinetFileLocation = FilePath & CabinetFileLocation
 

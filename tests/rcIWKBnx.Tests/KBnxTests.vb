@@ -41,7 +41,7 @@ Public Class KBnxTests
         Assert.Equal(d.Replace("/", "\") & "\CAB01.dxf", p1.PartName)
         Assert.Equal(d.Replace("/", "\") & "\CAB02.dxf", p2.PartName)
         Assert.Equal({"MEL34", "2", "Maple", "2", "Cabinet No.", "Smith Kitchen 42", "90", "True"}, {p1.PartMaterial, p1.Qty, p1.Description, p1.Backside, p1.LabelInfo1, p1.LabelInfo2, p1.RotateAngle, CStr(p1.ShapeDone)})
-        Assert.Equal({"MEL58", "3", "Oak", "0"}, {p2.PartMaterial, p2.Qty, p2.Description, p2.Backside})
+        Assert.Equal({"MEL58", "3", "Oak", "0", "Cabinet No."}, {p2.PartMaterial, p2.Qty, p2.Description, p2.Backside, p2.LabelInfo1})
 
         ' a record cut short: nothing is kept and the user is told
         File.WriteAllLines(f, {"^JOB HEADER    X", "CAB01,Maple,F1,T1,H1,MEL34,30,2,1,18,B", "CAB02,Oak,F2"})
