@@ -422,8 +422,8 @@ Public Class clsACAD2011
                             On Error GoTo 0
                     End Select
                 Next acadBlk
+                oDBXDoc.SaveAs(strFileName)
             End If
-            oDBXDoc.SaveAs(strFileName)
         Next strFileName
         KillObjectDBX()
         'Kill DBX

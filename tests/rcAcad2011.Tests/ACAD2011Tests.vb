@@ -29,6 +29,19 @@ Public Class ACAD2011Tests
     End Sub
 
     <Fact>
+    Public Sub WashNestBlocks_SavesOnlyTheFilesThatExist()
+        Dim acad As New rcAcad2011.clsACAD2011
+        acad.InitACAD()
+        Dim dwg = NewDrawing(), missing = Path.Combine(Path.GetTempPath(), "rcAcad2011_" & Guid.NewGuid.ToString("N") & ".dwg")
+        Dim files As New Collection
+        files.Add(dwg)
+        files.Add(missing)
+        acad.WashNestBlocks(files)
+        Assert.Equal(New Byte() {65, 67, 49, 48, 50, 49}, File.ReadAllBytes(dwg))
+        Assert.False(File.Exists(missing))
+    End Sub
+
+    <Fact>
     Public Sub WindowRules()
         ' The 2012 wrapper that 027 names is this class under its own name.
         Dim acad As New rcAcad2012.clsACAD2012
