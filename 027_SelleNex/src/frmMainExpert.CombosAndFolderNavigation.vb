@@ -30,7 +30,7 @@ Partial Public Class frmMainExpert
                 If IsDBNull(.Item("PrimaryDrawing")) Then
                     .Item("DefaultQty") = Data.dvJobDefaults.Item(0).Item("DefaultQty")
                     cboPrimaryKnows.Text = Data.dvJobDefaults.Item(0).Item("PrimaryDrawing")
-                    cboSecondaryKnows.Text = Data.dvJobRecords.Item(0).Item("SecondaryDrawing")
+                    cboSecondaryKnows.Text = Data.dvJobDefaults.Item(0).Item("SecondaryDrawing")
                     .Item("SecondaryDrawing") = Data.dvJobDefaults.Item(0).Item("SecondaryDrawing")
                     If My.Computer.FileSystem.FileExists(Data.dvJobDefaults.Item(0).Item("PrimaryPost")) Then
                         cboPrimaryPosts.Text = Data.dvJobDefaults.Item(0).Item("PrimaryPost")
