@@ -164,6 +164,25 @@ Public Class EngineTests
         Assert.False(Directory.Exists("C:\JalreMex\Queues\LblJobArc"))
     End Sub
 
+    ' A batch run whose static queue cannot be cleared (here the folder is missing): the run
+    ' stops at the message, with no batch folder made.
+    <Fact>
+    Public Sub ABatchStopsWhenTheStaticQueueCannotBeCleared()
+        Dim job As String = NewJob("QueueJob")
+        Data.dvSystemDefaults(0)("DefaultStaticQueue") = mRoot & "\Static"
+        Dim batch As New rcIWPackAndGo.clsGenericStrings
+        batch.Add(job, "QueueJob")
+
+        Dim texts = RunUi(Sub()
+                              Using f As New frmLSPEngine With {.bBatch = True, .sBatchList = batch}
+                                  f.ShowDialog()
+                              End Using
+                          End Sub, New List(Of String))
+
+        Assert.Equal({"An error occurred while attempting to delete ."}, texts.Select(Function(t) t.Split(CChar(vbCr))(0)))
+        Assert.False(Directory.Exists(mRoot & "\GCode"))
+    End Sub
+
     <Fact>
     Public Sub OrganizeSortsDrawingsAndReportsAsTheSettingsSay()
         Dim job As String = NewJob("OrgJob")
