@@ -1,4 +1,4 @@
-' Behind the gate: the materials properties window (Materials > New).
+' Behind the gate: the materials properties window (Materials > New) and File > Restore Archived Database.
 Imports System.IO
 Imports Xunit
 
@@ -35,6 +35,39 @@ Public Class FormFindsTests
         Finally
             Exec("DELETE FROM Scrap WHERE MaterialCode = @g", "P" & tag)
             Exec("DELETE FROM Materials WHERE MatDesc LIKE @g", "%" & tag & "%")
+        End Try
+    End Sub
+
+    ' Choosing an archive's date lists the databases the archive holds.
+    <Fact>
+    Public Sub ChoosingAnArchiveDateListsItsDatabases()
+        Const Name As String = "ZALRELIODatabaseBackup_2031-07-09"
+        Dim src As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(src)
+        Directory.CreateDirectory("C:\ZALRELIOArchive")
+        File.WriteAllText(src & "/Shop.mdb", "db")
+        File.WriteAllText(src & "/notes.txt", "notes")
+        Dim zip As New rcZip.ZipFile("C:\ZALRELIOArchive\" & Name & ".zip", True, True)
+        zip.Add(src & "/Shop.mdb", False)
+        zip.Add(src & "/notes.txt", False)
+        zip.Close()
+        Dim listed As New List(Of String)
+        Try
+            Dim texts = RunMain(Sub(main)
+                                    AnswerDialog("frmRestoreArchivedDB", Sub(f)
+                                                                             Dim lvDates As ListView = CType(Member(f, "lvDates"), ListView)
+                                                                             lvDates.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = Name & ".zip").Selected = True
+                                                                             listed.AddRange(CType(Member(f, "lvDatabases"), ListView).Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                                                                             CType(Member(f, "btnCancel"), Button).PerformClick()
+                                                                         End Sub)
+                                    CType(Member(main, "mnuFile_RestoreArchivedDatabase"), ToolStripMenuItem).PerformClick()
+                                End Sub)
+            Assert.Empty(texts)
+            Assert.Equal({"Shop.mdb"}, listed)
+        Finally
+            Directory.Delete(src, True)
+            File.Delete("C:\ZALRELIOArchive\" & Name & ".zip")
+            If Directory.Exists("C:\ZALRELIOArchive\" & Name) Then Directory.Delete("C:\ZALRELIOArchive\" & Name, True)
         End Try
     End Sub
 
