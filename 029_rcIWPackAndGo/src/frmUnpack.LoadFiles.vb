@@ -260,14 +260,14 @@ Partial Public Class frmUnpack
 
             If bXMLFormat = True Then
                 Dim dt As DataTable = dtPackingList(PackingListIndex)
-                Dim strExpression As String = "'DF'"
+                Dim strExpression As String = "'IQ'"
                 Dim strFileName As String
 
                 'Delete Row
                 'Need to do this in reverse.
                 'You can not delete a record you are currently on when iterating through a collection
                 For r As Int32 = (dt.Rows.Count - 1) To 0 Step -1
-                    If dt.Rows(r).Item("FileType") = "DF" And objCommonSettings.CheckNull(dt.Rows(r).Item("Extract"), clsGlobalEnums.nVarType.vt_Boolean, Nothing) Then
+                    If dt.Rows(r).Item("FileType") = "IQ" And objCommonSettings.CheckNull(dt.Rows(r).Item("Extract"), clsGlobalEnums.nVarType.vt_Boolean, Nothing) Then
                         strFileName = Path.GetFileName(dt.Rows(r).Item(1))
                         If My.Computer.FileSystem.FileExists(sTempFolder(TempFolderIndex) & Mid(dt.Rows(r).Item(1), 3)) Then
                             My.Computer.FileSystem.CopyFile(sTempFolder(TempFolderIndex) & Mid(dt.Rows(r).Item(1), 3), dbData.SysDef.RcimLoc & "\Automation\PackAndGo\InQueue\" & Path.GetFileNameWithoutExtension(strFileName) & "\" & strFileName, True)

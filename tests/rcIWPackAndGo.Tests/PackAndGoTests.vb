@@ -56,7 +56,7 @@ Public Class PackAndGoTests
     ''' drawings, every file stored with its path less the drive, PackingList.xml/.xsd at the root.
     ''' The drawings are then removed, as on the machine the package goes to.
     ''' </summary>
-    Private Function Pack(d As alraLio.clsData, job As JobRecord, pag As String) As String
+    Private Function Pack(d As alraLio.clsData, job As JobRecord, pag As String, Optional extra As (File As String, Type As String)() = Nothing) As String
         Dim temp As String = "C:\Router-SELTEVIA\Automation\_~" & NewTag()
         Directory.CreateDirectory(temp)
         Dim list As New DataTable("dtPackingList")
@@ -86,6 +86,9 @@ Public Class PackAndGoTests
         For Each r As DataRow In parts
             files.Add(CStr(r("PartName"))) : list.Rows.Add(Nothing, r("PartName"), "PF")
             files.Add(Know & CStr(r("KnowDrawPrim"))) : list.Rows.Add(Nothing, Know & CStr(r("KnowDrawPrim")), "KD")
+        Next
+        For Each e In If(extra, {})
+            files.Add(e.File) : list.Rows.Add(Nothing, e.File, e.Type)
         Next
         Dim zip As New rcZip.ZipFile(pag, True, True)
         For Each f As String In files

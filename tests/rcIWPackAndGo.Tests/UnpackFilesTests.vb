@@ -33,4 +33,25 @@ Partial Public Class PackAndGoTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub OnlyTheTickedInQueueFilesOfAPackageGoToTheInQueueFolder()
+        Dim src As New alraLio.clsData()
+        Dim root As String = "C:\RS" & t, q As String = "C:\Router-SELTEVIA\Queues\In\Q" & t & ".txt"
+        Directory.CreateDirectory("C:\Router-SELTEVIA\Queues\In")
+        File.WriteAllText(q, "queued " & t)
+        src.ds.Tables("SystemDefaults").Rows(0)("RcimLoc") = root   ' not the folder whose in-queue the unpack empties when done
+        Dim pag As String = Pack(src, MakeJob(src, t), PagDir & "J" & t & ".pag", {(q, "IQ")})
+        src.CloseConn()
+        File.Delete(q)
+        Dim saved As Object = Registry.GetValue(AppKey, "importPAGDefaultValues", Nothing)
+        Registry.SetValue(AppKey, "importPAGDefaultValues", (1434623 And Not 2) Or (1 << 11))   ' in-queue files ticked, knowledge drawings not
+        Try
+            InEmptyDatabase(Sub() StartWizard(pag))
+            Assert.Equal({"Q" & t & "\Q" & t & ".txt"}, Directory.GetFiles(root & "\Automation\PackAndGo\InQueue", "*", SearchOption.AllDirectories).Select(Function(f) Path.GetFileName(Path.GetDirectoryName(f)) & "\" & Path.GetFileName(f)).ToArray)
+        Finally
+            Registry.SetValue(AppKey, "importPAGDefaultValues", If(saved, 1434623))
+            If Directory.Exists(root) Then Directory.Delete(root, True)
+        End Try
+    End Sub
+
 End Class
