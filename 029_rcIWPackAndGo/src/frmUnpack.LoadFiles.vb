@@ -279,7 +279,7 @@ Partial Public Class frmUnpack
                 dt = Nothing
             Else
                 With rsPackingList
-                    Dim strExpression As String = "'DF'"
+                    Dim strExpression As String = "'IQ'"
                     Dim strFileName As String
                     .Filter = "FileType=" & strExpression & " and Extract=True"
                     If .RecordCount > 0 Then

@@ -54,4 +54,32 @@ Partial Public Class PackAndGoTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AnOldFormatPackagesInQueueFileGoesToTheInQueueFolder()
+        Dim src As New alraLio.clsData()
+        Dim root As String = "C:\RS" & t, q As String = "C:\Router-SELTEVIA\Queues\In\Q" & t & ".txt", temp As String = PagDir & "_~" & t
+        Directory.CreateDirectory(temp) : Directory.CreateDirectory("C:\Router-SELTEVIA\Queues\In")
+        File.WriteAllText(q, "queued " & t)
+        Dim sd As DataTable = src.ds.Tables("SystemDefaults")
+        sd.Rows(0)("RcimLoc") = root   ' not the folder whose in-queue the unpack empties when done
+        Dim list As ADODB.Recordset = NewPackingList()
+        PackRecordset(sd.Select(), sd.Columns.Count, temp & "\SystemDefault.drs", "SD", list)
+        src.CloseConn()
+        list.AddNew() : list.Fields("FileName").Value = q : list.Fields("FileType").Value = "IQ" : list.Fields("Delete").Value = False : list.Update()
+        list.Save(temp & "\PackingList.drs", ADODB.PersistFormatEnum.adPersistADTG)
+        Dim zip As New rcZip.ZipFile(PagDir & "J" & t & ".pag", True, True)
+        zip.Add(q, True) : zip.Add(temp & "\SystemDefault.drs", True) : zip.Add(temp & "\PackingList.drs", False)
+        zip.Close()
+        File.Delete(q)
+        Dim saved As Object = Registry.GetValue(AppKey, "importPAGDefaultValues", Nothing)
+        Registry.SetValue(AppKey, "importPAGDefaultValues", 1434623 Or (1 << 11))   ' in-queue files ticked
+        Try
+            InEmptyDatabase(Sub() StartWizard(PagDir & "J" & t & ".pag"))
+            Assert.Equal({"Q" & t & "\Q" & t & ".txt"}, Directory.GetFiles(root & "\Automation\PackAndGo\InQueue", "*", SearchOption.AllDirectories).Select(Function(f) Path.GetFileName(Path.GetDirectoryName(f)) & "\" & Path.GetFileName(f)).ToArray)
+        Finally
+            Registry.SetValue(AppKey, "importPAGDefaultValues", If(saved, 1434623))
+            If Directory.Exists(root) Then Directory.Delete(root, True)
+        End Try
+    End Sub
+
 End Class
