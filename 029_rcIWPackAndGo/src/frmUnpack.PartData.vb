@@ -252,13 +252,17 @@ Partial Public Class frmUnpack
                         Dim objPart = New PartRecord()
                         GetPartRecordFromDataRow(objPart, rsPartData.Fields)
 
-                        ' In this format the material lookup is applied only when it succeeds, and
-                        ' importMaterialMap is not consulted.
+                        ' In this format the material lookup is applied only when it succeeds;
+                        ' otherwise a message is shown and the part keeps its imported values.
+                        ' importMaterialMap is not consulted, as LoadMaterialData fills it for XML
+                        ' packages only.
                         Dim objMaterial = bsPublicVariables.dbData.Material_Function_GetEntity_Using_BothCodeAndDesc(objPart.PartMaterial)
                         If objMaterial.ReturnStatus Then
                             objPart.MaterialID = objMaterial.MaterialID
 
                             objPart.PartMaterial = objMaterial.MatDesc
+                        Else
+                            MessageBox.Show("Part Material " & objPart.PartMaterial & " not found. Could not match to original MaterialID -" & objPart.MaterialID)
                         End If
 
 

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports Microsoft.Win32
 Imports rcNewDataLayer
 Imports Xunit
@@ -127,8 +128,8 @@ Public Class PackAndGoTests
         End Try
     End Sub
 
-    ''' <summary>027's join: New clsPackAndGo, .Data = Data, StartWizard; Automate unpacks Filename without the dialog, else onShown works the wizard.</summary>
-    Private Function StartWizard(pag As String, Optional onShown As Action(Of rcIWPackAndGo.frmUnpack) = Nothing) As String
+    ''' <summary>027's join: New clsPackAndGo, .Data = Data, StartWizard; Automate unpacks Filename without the dialog, else onShown works the wizard. Other windows must be the dialogs expected.</summary>
+    Private Function StartWizard(pag As String, Optional onShown As Action(Of rcIWPackAndGo.frmUnpack) = Nothing, Optional dialogsExpected As String() = Nothing) As String
         Dim target As New alraLio.clsData()
         Dim pang As New rcIWPackAndGo.clsPackAndGo()
         pang.Data = target
@@ -142,7 +143,7 @@ Public Class PackAndGoTests
                                            onShown = Nothing
                                            act(DirectCast(f, rcIWPackAndGo.frmUnpack))
                                        ElseIf Not TypeOf f Is rcIWPackAndGo.frmUnpack Then
-                                           Dialogs.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                           Dialogs.Add(f.Text & ": " & If(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f), String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text))))
                                            f.Close()
                                        End If
                                    Next
@@ -155,7 +156,7 @@ Public Class PackAndGoTests
         Directory.SetCurrentDirectory(cwd)
         guard.Dispose()
         target.CloseConn()
-        Assert.Empty(Dialogs)
+        Assert.Equal(If(dialogsExpected, {}), Dialogs)
         Assert.Equal("", rcGlobalExceptionHandler.clsExceptionHandler.LastReport)
         Return sJobGUID
     End Function
@@ -275,7 +276,7 @@ Public Class PackAndGoTests
     End Sub
 
     <Fact>
-    Public Sub AnOldFormatPackageBringsPartsWhoseMaterialIsNotInTheDatabaseAndKeepsAUncPartPath()
+    Public Sub AnOldFormatPackageBringsPartsWhoseMaterialIsNotInTheDatabaseSayingSoAndKeepsAUncPartPath()
         Dim src As New alraLio.clsData()
         Dim job As JobRecord = MakeJob(src, t)
         Dim temp As String = "C:\Router-SELTEVIA\Automation\_~" & NewTag(), g As String = job.JobGUID
@@ -294,7 +295,8 @@ Public Class PackAndGoTests
         Dim saved As Object = Registry.GetValue(AppKey, "importPAGDefaultValues", Nothing)
         Try
             InEmptyDatabase(Sub()   ' the target has no oak
-                                Dim sJobGUID As String = StartWizard(PagDir & "J" & t & ".pag")
+                                Dim msg As String = ": Part Material Oak " & t & " not found. Could not match to original MaterialID -"   ' the 61 columns end before MaterialID
+                                Dim sJobGUID As String = StartWizard(PagDir & "J" & t & ".pag", Nothing, {msg, msg})
                                 Dim r As New alraLio.clsData()
                                 Assert.Equal({"C:\parts\J" & t & "_1.dxf|Oak " & t, "C:\srv\share\J" & t & "_2.dxf|Oak " & t},
                                              r.PartRecord_Function_GetAllPartsByJobGUID_InCartKeyOrder(sJobGUID, "PartNum").Select(Function(p) p.PartName & "|" & p.PartMaterial).ToArray)
