@@ -304,6 +304,7 @@ Public Class frmDBMaintenance
 
     Private Sub tsbConvert_Click(sender As Object, e As EventArgs) Handles tsbConvert.Click
         Dim frmMigrate As New frmMigration
+        frmMigrate.ShowDialog()
         Me.Close()
     End Sub
 

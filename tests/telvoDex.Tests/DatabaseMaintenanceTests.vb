@@ -156,6 +156,18 @@ Public Class DatabaseMaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub ConvertToSqlOpensTheMigrationForm()
+        Dim opened As Boolean = False
+        RunWindow(Sub(w) Click(w, "tsbConvert"),
+                  Sub(f)
+                      If Not TypeOf f Is telvoDex.frmMigration Then Return
+                      opened = True
+                      CType(f.Controls.Find("btnCancel", True)(0), Button).PerformClick()
+                  End Sub)
+        Assert.True(opened)
+    End Sub
+
+    <Fact>
     Public Sub BackUpSelectedAndAllWriteABakFilePerDatabase()
         Dim before As New HashSet(Of String)(Directory.GetDirectories(SqlFixture.Backups))
         Assert.Equal(3S, RunWindow(Sub(w)
