@@ -398,13 +398,13 @@ Public Class frmDBMaintenance
     End Function
 
     ''' <summary>
-    ''' The check rejects only more than one selected row. SelectedRows(0) is read below, so exactly
-    ''' one row must be selected. Rows match on both Database and Server, so the same name on two
+    ''' The check rejects anything but exactly one selected row, because SelectedRows(0) is read
+    ''' below. Rows match on both Database and Server, so the same name on two
     ''' servers stays distinct. The flag is stored as the text "True" or "False".
     ''' </summary>
     Private Sub tsbSetAsDefault_Click(sender As Object, e As EventArgs) Handles tsbSetAsDefault.Click
         'The current database is selected in the database grid view
-        If dgvDatabases.SelectedRows.Count > 1 Then
+        If dgvDatabases.SelectedRows.Count <> 1 Then
             MessageBox.Show("Only one database can be selected.", "Router-SELTEVIA Automation", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return
         End If

@@ -156,6 +156,16 @@ Public Class DatabaseMaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub SetAsCurrentWithNoRowSelectedLeavesTheDefault()
+        Assert.Equal(0S, RunWindow(Sub(w)
+                                       Grid(w).ClearSelection()
+                                       Click(w, "tsbSetAsDefault")
+                                   End Sub))
+        Assert.Contains("Only one database can be selected.", mMessages)
+        Assert.Equal("True", Row("Automation")("IsDefaultDatabase"))
+    End Sub
+
+    <Fact>
     Public Sub ConvertToSqlOpensTheMigrationForm()
         Dim opened As Boolean = False
         RunWindow(Sub(w) Click(w, "tsbConvert"),
