@@ -49,6 +49,10 @@ Public Class frmFileOpen
             ' The result is the folder text plus the file name, so the folder text must end in
             ' "\"; every navigation path below leaves it that way.
             ShowMe = cboLocalDrives.Text & txtFileName.Text
+            ' With several files selected, each one's path is returned, separated by "|", a
+            ' character no Windows file name holds.
+            Dim sFiles = From itm In lvLocalDrawings.SelectedItems.Cast(Of ListViewItem)() Where itm.SubItems(1).Text = "File" Select cboLocalDrives.Text & itm.Text
+            If sFiles.Count > 1 Then ShowMe = String.Join("|", sFiles)
         Else
             ShowMe = ""
         End If
