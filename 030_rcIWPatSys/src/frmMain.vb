@@ -141,7 +141,7 @@ Friend Class frmMain
                 End Select
                 If Not Mid(strMatDesc, 1, 10) = "DO NOT CUT" Then
                     DataCollection.ImpDataItems.Add(strOptFile, strMatDesc, strXDim, strZDim, strThickness, _
-                        strNumOfBlks, strPartNum, "", strSheetZrot, strSliceQty, strQty, strTotSlices, strLabelFld2, _
+                        strNumOfBlks, strPartNum, "", strSheetZrot, strQty, strSliceQty, strTotSlices, strLabelFld2, _
                         "", "", "", "", "", "", "", "", "", "", _
                         "", "", "", "", "", "", "", "", "", "", _
                         strGrain, "90", _

@@ -50,7 +50,8 @@ Public Class PatSysTests
         Dim f = Path.GetTempFileName()
         File.WriteAllLines(f, {"""PANEL2"",""MELAMINE 0.625"",1,3,4,6"})
         Dim dc = RunWizard(f.Replace("/", "\"), True)
-        Assert.Equal({"PANEL2.dxf", "MELAMINE 0.625", Nothing, Nothing, "0.625", "3", Nothing, "0", "4", "6", Nothing, Nothing, Nothing, "90"}, Fields(dc.ImpDataItems(1)))
+        ' quantity 6 and slice quantity 4 take the same places as in the version 5 call
+        Assert.Equal({"PANEL2.dxf", "MELAMINE 0.625", Nothing, Nothing, "0.625", "3", Nothing, "0", "6", "4", Nothing, Nothing, Nothing, "90"}, Fields(dc.ImpDataItems(1)))
         ' a version 5 record cut short
         File.WriteAllLines(f, {"""PANEL1"",2,""MDF 0.75"",12,24,""O1"",""C1"",""P100"",5,""LF1"",1,""M1"",""V1"",0.75"})
         Assert.Equal(0, RunWizard(f.Replace("/", "\"), False).ImpDataItems.Count)
