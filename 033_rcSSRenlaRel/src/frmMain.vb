@@ -156,8 +156,8 @@ Public Class frmMain
         ProgressBar1.Value = 0
         ProgressBar1.Visible = True
 
-        ' With a one-line file RowMax is 1, so the range 0 to -1 adds no rows.
-        For nCounter = 0 To CType(RowMax - 2, Int16)
+        ' Every line, the first included, becomes a grid row.
+        For nCounter = 0 To CType(RowMax - 1, Int16)
             ' Fields are split on every comma and all double quotes are removed, so a quoted field
             ' cannot hold a comma.
             sFields = RenlaRelFileReader.ReadLine.Split(New Char() {","c})

@@ -17,8 +17,8 @@ Public Class RenlaRelTests
         Dim blank = String.Join(",", Enumerable.Repeat("x", 20))
         File.WriteAllLines(root & "\CAB1\SIDE.scn", {"PANEL,a,b,c,d,e,f,g,h,i,j,5," & blank, "VAR,W,X*2,48,TAGGED,f,g,h,i,j,k,1," & blank})
         Dim csv = Path.Combine(root, "ORDER7.txt")
-        ' the wizard reads every line but the last (the export's closing empty line)
-        File.WriteAllLines(csv, {"""CAB1"",DOOR.dxf,2,MEL34,Smith,3,1/5/2024,PO9,1", "CAB1,SIDE.scn,1,MEL58,Jones,1,1/6/2024,PO9,0", "CAB1,TOP,4,MEL34,Smith,4,1/5/2024,PO9,2", ""})
+        ' every line is a part, the last one included
+        File.WriteAllLines(csv, {"""CAB1"",DOOR.dxf,2,MEL34,Smith,3,1/5/2024,PO9,1", "CAB1,SIDE.scn,1,MEL58,Jones,1,1/6/2024,PO9,0", "CAB1,TOP,4,MEL34,Smith,4,1/5/2024,PO9,2"})
         ' the folder the user browsed to last time is the default path; labels: "3" = Qty, "45" = material and customer
         Registry.SetValue(AppKey, "RenlaRel1LastSelectedPath", root)
         Registry.SetValue(AppKey, "DefaultsDefaultExt", "dxf")
