@@ -40,13 +40,13 @@ Public Class clsLimitEvent
     End Property
 
     ''' <summary>
-    ''' Stored as Short, so line numbers above 32767 cannot be held.
+    ''' Stored as Integer, so line numbers above 32767 are held too.
     ''' </summary>
-    Public Property LineNumber() As Short
+    Public Property LineNumber() As Integer
         Get
             LineNumber = mvarLineNumber
         End Get
-        Set(ByVal Value As Short)
+        Set(ByVal Value As Integer)
             mvarLineNumber = Value
         End Set
     End Property
@@ -70,7 +70,7 @@ Public Class clsLimitEvent
     End Property
 
     Private mvarNCCodeFile As String
-    Private mvarLineNumber As Short
+    Private mvarLineNumber As Integer
     Private mvarAxis As String
     ''' <summary>
     ''' A real coordinate of -999999 cannot be told apart from the "no value" sentinel used by the

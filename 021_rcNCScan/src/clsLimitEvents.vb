@@ -46,7 +46,7 @@ Public Class clsLimitEvents
     ''' The upper limit comes before the lower, and sKey before JobName, so positional callers must
     ''' keep that order.
     ''' </summary>
-    Public Function Add(ByRef NCCodeFile As String, ByRef LineNumber As Short, ByRef Axis As String, ByRef AxisValue As Double, ByRef AxisUpperLimit As Double, ByRef AxisLowerLimt As Double, Optional ByRef sKey As String = "", Optional ByRef JobName As String = "") As clsLimitEvent
+    Public Function Add(ByRef NCCodeFile As String, ByRef LineNumber As Integer, ByRef Axis As String, ByRef AxisValue As Double, ByRef AxisUpperLimit As Double, ByRef AxisLowerLimt As Double, Optional ByRef sKey As String = "", Optional ByRef JobName As String = "") As clsLimitEvent
         'create a new object
         Dim objNewMember As clsLimitEvent
         objNewMember = New clsLimitEvent

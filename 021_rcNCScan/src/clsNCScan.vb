@@ -68,7 +68,7 @@ Public Class clsNCScan
 
         Dim sreader As System.IO.StreamReader
         Dim sLine As String
-        Dim nLinenumber As Short
+        Dim nLinenumber As Integer
 
         ' A missing program file is skipped without a finding.
         If Not My.Computer.FileSystem.FileExists(psFileName) Then Exit Function
@@ -95,7 +95,7 @@ Public Class clsNCScan
     ''' <summary>
     ''' Only the first occurrence of each axis letter in the line is checked.
     ''' </summary>
-    Private Sub ProcessLine(ByVal psFileName As String, ByVal psLine As String, ByRef psScanParms As ScanParameters, ByRef psLinenumber As Short, ByVal psJobName As String)
+    Private Sub ProcessLine(ByVal psFileName As String, ByVal psLine As String, ByRef psScanParms As ScanParameters, ByRef psLinenumber As Integer, ByVal psJobName As String)
 
         Dim nXValue As Double
         Dim nYValue As Double

@@ -46,6 +46,19 @@ Public Class NCScanTests
     End Sub
 
     <Fact>
+    Public Sub ProgramLongerThan32767LinesIsScannedToTheEnd()
+        Directory.CreateDirectory(Dir)
+        Dim lines = Enumerable.Repeat("G1X10Y10Z1", 40000).ToArray()
+        lines(39999) = "G1X-5Y10Z1"
+        File.WriteAllLines(Path.Combine(Dir, "long.nc"), lines)
+        File.WriteAllLines(Path.Combine(Dir, "schedule_file.sch"), {"""S1"",""long.nc"",""MDF"",1,2,3"})
+        Dim ev = New clsNCScan().ProcessNCCodeFiles(Dir.Replace("/", "\") & "\schedule_file.sch", Parms(3), "Job1")
+        Directory.Delete(Dir, True)
+        Assert.Equal(1, ev.Count)
+        Assert.Equal(40000, ev(1).LineNumber)
+    End Sub
+
+    <Fact>
     Public Sub MissingScheduleGivesNoEvents()
         Assert.Equal(0, New clsNCScan().ProcessNCCodeFiles("\nowhere\schedule_file.sch", Parms(3), "Job1").Count)
     End Sub
