@@ -32,7 +32,7 @@ Partial Public Class frmMainExpert
                     cboPrimaryKnows.Text = Data.dvJobDefaults.Item(0).Item("PrimaryDrawing")
                     cboSecondaryKnows.Text = Data.dvJobDefaults.Item(0).Item("SecondaryDrawing")
                     .Item("SecondaryDrawing") = Data.dvJobDefaults.Item(0).Item("SecondaryDrawing")
-                    If My.Computer.FileSystem.FileExists(Data.dvJobDefaults.Item(0).Item("PrimaryPost")) Then
+                    If My.Computer.FileSystem.FileExists(Data.dvSystemDefaults(0).Item("RcimLoc") & "\ncpost\" & Data.dvJobDefaults.Item(0).Item("PrimaryPost")) Then
                         cboPrimaryPosts.Text = Data.dvJobDefaults.Item(0).Item("PrimaryPost")
                         .Item("PrimaryPost") = Data.dvJobDefaults.Item(0).Item("PrimaryPost")
                     Else
