@@ -53,8 +53,9 @@ Partial Public Class frmMainExpert
                 strMergeJobGUID = NewJob(True)
 
                 ' This counts earlier merged jobs named after this folder at the current folder
-                ' level. A count above 0 is the new name's suffix.
-                Data.dvJobRecords.RowFilter() = "JobName like 'MergedJob_" & strSelectItemCaption & "%' AND FolderGUID = '" & arrayFolderLevels(mintArrayIndex) & "'"
+                ' level. A count above 0 is the new name's suffix. In the name, an apostrophe is
+                ' doubled and [, ], * and % are bracketed so that they match as plain text.
+                Data.dvJobRecords.RowFilter() = "JobName like 'MergedJob_" & System.Text.RegularExpressions.Regex.Replace(strSelectItemCaption.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' AND FolderGUID = '" & arrayFolderLevels(mintArrayIndex) & "'"
                 intJobCount = Data.dvJobRecords.Count
 
                 ' The view is narrowed to the new job so that Item(0) below is the new job's row.

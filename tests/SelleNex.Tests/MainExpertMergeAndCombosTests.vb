@@ -28,6 +28,21 @@ Public Class MainExpertMergeAndCombosTests
         Assert.DoesNotContain(texts, Function(t) t.StartsWith("Specified Post Processor Does Not Exist.  Setting Primary"))
     End Sub
 
+    <Fact>
+    Public Sub MergingAFolderWithAnApostropheBracketsAndAPercentInItsNameTwiceNamesBothJobs()
+        Dim top As String = AddFolder("Mrg" & mTag, "")
+        Dim name As String = "Bob's [2] 10% " & mTag
+        mJobs.Add(InsertDefaultJob("J" & mTag, AddFolder(name, top)))
+        Dim texts = RunMain(Sub(main)
+                                Choose(main, "Mrg" & mTag, "cmnu_Open")
+                                Choose(main, name, "cmnu_MergeJobs")
+                                Choose(main, name, "cmnu_MergeJobs")
+                            End Sub)
+        ' The new jobs take the blank post and DOIT file of the job defaults, which their load notes.
+        Assert.Empty(texts.Where(Function(t) Not t.StartsWith("Specified ")))
+        Assert.Equal({"MergedJob_" & name, "MergedJob_" & name & "_1"}, Query("SELECT JobName FROM JobRecord WHERE FolderGUID = @g ORDER BY JobName", top))
+    End Sub
+
     Private Function AddFolder(ByVal name As String, ByVal parent As String) As String
         Dim g As String = Guid.NewGuid.ToString
         Exec("INSERT INTO FolderStructure (FolderGUID, FolderName, FolderDesc, CreateDate, SubordinateTo, [Level]) VALUES (@g, @h, '', GETDATE(), @i, 1)", g, name, parent)
