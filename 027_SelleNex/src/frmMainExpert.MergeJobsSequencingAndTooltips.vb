@@ -98,9 +98,9 @@ Partial Public Class frmMainExpert
                             strMergePartGUId = Utilities.ReturnGUID()
 
                             If Data.dvJobRecords.Count > 0 Then
-                                ' The merged part takes the source job's name, default material
-                                ' and GUID. The same number is passed twice. The other values come
-                                ' from the first job-defaults row.
+                                ' The merged part takes the source job's name, default material,
+                                ' GUID and filler quantity. The same number is passed twice. The
+                                ' other values come from the first job-defaults row.
                                 Data.AddPart(strMergePartGUId, strMergeJobGUID, Data.dvJobRecords.Item(intJobCntr).Item("JobName"), _
                                         Data.dvJobRecords.Item(intJobCntr).Item("DefaultMaterial"), _
                                         Data.ReturnMaterialId(Data.dvJobRecords.Item(intJobCntr).Item("DefaultMaterial")), "", _
@@ -115,7 +115,7 @@ Partial Public Class frmMainExpert
                                         False, 90, intMergePartNumber, intMergePartNumber, _
                                         "", "", "", False, False, False, True, CBool(Data.dvJobDefaults.Item(0).Item("StartPointLong")), _
                                         False, "", True, True, True, True, True, True, "Same as Material", _
-                                        Data.dvJobRecords.Item(0).Item("DefaultFillerQty"), False, "0")
+                                        Data.dvJobRecords.Item(intJobCntr).Item("DefaultFillerQty"), False, "0")
 
                                 ' Each dynamic variable of the source job is copied onto the new
                                 ' part as a tagged variable. Its value is passed as both the value

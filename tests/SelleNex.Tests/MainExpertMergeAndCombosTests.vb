@@ -43,6 +43,21 @@ Public Class MainExpertMergeAndCombosTests
         Assert.Equal({"MergedJob_" & name, "MergedJob_" & name & "_1"}, Query("SELECT JobName FROM JobRecord WHERE FolderGUID = @g ORDER BY JobName", top))
     End Sub
 
+    <Fact>
+    Public Sub EachMergedPartTakesItsOwnJobsFillerQuantity()
+        Dim top As String = AddFolder("Mrg" & mTag, "")
+        Dim inner As String = AddFolder("Fill" & mTag, top)
+        mJobs.Add(InsertDefaultJob("A" & mTag, inner, "DefaultFillerQty", 2))
+        mJobs.Add(InsertDefaultJob("B" & mTag, inner, "DefaultFillerQty", 5))
+        Dim texts = RunMain(Sub(main)
+                                Choose(main, "Mrg" & mTag, "cmnu_Open")
+                                Choose(main, "Fill" & mTag, "cmnu_MergeJobs")
+                            End Sub)
+        Assert.Empty(texts.Where(Function(t) Not t.StartsWith("Specified ")))
+        Assert.Equal({"A" & mTag & " 2", "B" & mTag & " 5"},
+                     Query("SELECT p.PartName, p.FillerQty FROM PartRecord p JOIN JobRecord j ON j.JobGUID = p.JobGUID WHERE j.FolderGUID = @g ORDER BY p.PartName", top))
+    End Sub
+
     Private Function AddFolder(ByVal name As String, ByVal parent As String) As String
         Dim g As String = Guid.NewGuid.ToString
         Exec("INSERT INTO FolderStructure (FolderGUID, FolderName, FolderDesc, CreateDate, SubordinateTo, [Level]) VALUES (@g, @h, '', GETDATE(), @i, 1)", g, name, parent)
