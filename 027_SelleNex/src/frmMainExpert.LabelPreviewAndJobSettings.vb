@@ -365,6 +365,9 @@ Partial Public Class frmMainExpert
                 txtMinCornerOffset.Text = Data.dvJobRecords(0)("MinCornerOffset")
                 MessageBox.Show("Minimum Corner Offset must be a whole number.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
+        ElseIf txtMinCornerOffset.Text.Trim <> "" Then
+            txtMinCornerOffset.Text = Data.dvJobRecords(0)("MinCornerOffset")
+            MessageBox.Show("Minimum Corner Offset must be a whole number.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
         ' A dot found after the first character means a decimal, which reverts the box.
         If txtMinCornerOffset.Text.IndexOf(".") > 0 Then
@@ -388,6 +391,9 @@ Partial Public Class frmMainExpert
                 txtMinBridgeAngle.Text = Data.dvJobRecords(0)("MinAngle")
                 MessageBox.Show("Minimum Bridge Angle must be a whole number.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
+        ElseIf txtMinBridgeAngle.Text.Trim <> "" Then
+            txtMinBridgeAngle.Text = Data.dvJobRecords(0)("MinAngle")
+            MessageBox.Show("Minimum Bridge Angle must be a whole number.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
         If txtMinBridgeAngle.Text.IndexOf(".") > 0 Then
             txtMinBridgeAngle.Text = Data.dvJobRecords(0)("MinAngle")
@@ -414,6 +420,9 @@ Partial Public Class frmMainExpert
                 txtMaxBridgesPerPart.Text = Data.dvJobRecords(0)("MinBridgePerPart")
                 MessageBox.Show("Maximum Bridges per Part must be a whole number.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
+        ElseIf txtMaxBridgesPerPart.Text.Trim <> "" Then
+            txtMaxBridgesPerPart.Text = Data.dvJobRecords(0)("MinBridgePerPart")
+            MessageBox.Show("Maximum Bridges per Part must be a whole number.", MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
         If txtMaxBridgesPerPart.Text.IndexOf(".") > 0 Then
