@@ -154,14 +154,15 @@ Partial Public Class frmMainExpert
 
     ''' <summary>
     ''' Both dimensions are passed on every edit, so changing one box also reapplies the other. The
-    ''' text boxes are converted implicitly to Double, and text that isn't numeric throws here.
+    ''' text boxes are converted implicitly to Double, so while either is blank or not a number the
+    ''' panel keeps its size.
     ''' </summary>
     Private Sub txtLabelHeight_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtLabelHeight.Validated
-        ResizeLabel(txtLabelWidth.Text, txtLabelHeight.Text)
+        If IsNumeric(txtLabelWidth.Text) AndAlso IsNumeric(txtLabelHeight.Text) Then ResizeLabel(txtLabelWidth.Text, txtLabelHeight.Text)
     End Sub
 
     Private Sub txtLabelWidth_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtLabelWidth.Validated
-        ResizeLabel(txtLabelWidth.Text, txtLabelHeight.Text)
+        If IsNumeric(txtLabelWidth.Text) AndAlso IsNumeric(txtLabelHeight.Text) Then ResizeLabel(txtLabelWidth.Text, txtLabelHeight.Text)
     End Sub
 
     ''' <summary>
