@@ -341,8 +341,8 @@ Partial Public Class frmMainExpert
 
     Private Sub txtBridgeWidth_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtBridgeWidth.KeyUp
         ' Skips text that is only part of a number (".", "-", "-.") or blank, so typing "-.5"
-        ' stores only "-.5". Other text is stored as typed.
-        If txtBridgeWidth.Text <> "." And txtBridgeWidth.Text <> "-." And txtBridgeWidth.Text <> "-" And txtBridgeWidth.Text.Trim() <> "" Then
+        ' stores only "-.5". Other text is stored as typed only when it is a number.
+        If txtBridgeWidth.Text <> "." And txtBridgeWidth.Text <> "-." And txtBridgeWidth.Text <> "-" And txtBridgeWidth.Text.Trim() <> "" AndAlso IsNumeric(txtBridgeWidth.Text) Then
             Data.dvJobRecords(0)("BridgeWidth") = txtBridgeWidth.Text
         End If
     End Sub
