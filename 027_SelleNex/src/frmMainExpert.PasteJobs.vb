@@ -49,7 +49,7 @@ Partial Public Class frmMainExpert
                                         AddToBatchJob(lvItems(iCnt).Text, lvItems(iCnt).SubItems(3).Text)
                                         Exit Try
                                     End If
-                                    ' With a single entry selected, its GUID becomes the job's
+                                    ' With a single folder selected, its GUID becomes the job's
                                     ' folder. The job then no longer belongs to the open listing,
                                     ' so its entry is removed.
                                     .Item(0)("FolderGUID") = lvJobs.SelectedItems(0).SubItems(3).Text
