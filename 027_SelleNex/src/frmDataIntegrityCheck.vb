@@ -12,7 +12,10 @@ Public Class frmDataIntegrityCheck
         Me.Close()
     End Sub
 
-    Private Sub DrawOutput(ByVal g As Graphics)
+    ' Line of the wrapped error list that the next printed page starts with.
+    Private intPrintLine As Integer
+
+    Private Sub DrawOutput(ByVal g As Graphics, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         Dim strOutputString As String
         Dim Line As Long
         Dim boolFlag As Boolean
@@ -68,15 +71,21 @@ Public Class frmDataIntegrityCheck
             Line = Line + 1
 
         Next
-        ' All text goes on one page below the header, since HasMorePages is never set.
-        g.DrawString(strOutputString, font2, _
+        ' Below the header go the lines from intPrintLine on that fit above the bottom margin;
+        ' while lines are left, HasMorePages asks for another page, which starts with the next one.
+        Dim strLines() As String = strOutputString.Split(New String() {Chr(13) & Chr(10)}, StringSplitOptions.None)
+        Dim intCount As Integer = Math.Max(1, Math.Min(CInt(Int((e.MarginBounds.Bottom - 80) / font2.GetHeight(g))), strLines.Length - intPrintLine))
+        g.DrawString(String.Join(Chr(13) & Chr(10), strLines, intPrintLine, intCount), font2, _
                             Brushes.Black, 60, 80)
+        intPrintLine = intPrintLine + intCount
+        e.HasMorePages = intPrintLine < strLines.Length
+        If Not e.HasMorePages Then intPrintLine = 0
         font1.Dispose()
         font2.Dispose()
     End Sub
 
     Private Sub pd_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-        DrawOutput(e.Graphics)
+        DrawOutput(e.Graphics, e)
     End Sub
 
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
