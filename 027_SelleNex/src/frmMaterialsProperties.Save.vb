@@ -390,10 +390,13 @@ Partial Public Class frmMaterialsProperties
 
             End If
         Catch ex As Exception
-            ' The save in the Finally runs after this report too, so any fields written before the
-            ' failure are still persisted.
+            ' After this report the fields written before the failure are put back, so the save in
+            ' the Finally keeps no half-written material, and as on a failed check above the form
+            ' stays open.
             ErrorWrapper(ex.Message, ex.GetBaseException.ToString, ex.ToString, System.Reflection.MethodBase.GetCurrentMethod.Name, "",
                 "There was an error while saving the material(s).")
+            Data.ds.Tables("Materials").RejectChanges()
+            Exit Sub
 
         Finally
 
