@@ -454,9 +454,9 @@ Partial Public Class clsData
     End Sub
 
     ''' <summary>
-    ''' Follows the same pattern as SaveTagVars, but it neither clears RowFilter nor reloads. Rows
-    ''' hidden by a filter on dvUserButtons are skipped, and an added button keeps its local
-    ''' ButtonsID after AcceptChanges.
+    ''' Follows the same pattern as SaveTagVars, but it does not clear RowFilter. Rows hidden by a
+    ''' filter on dvUserButtons are skipped. The table is reloaded afterwards, so an added button
+    ''' holds the ButtonsID the database gave it.
     ''' </summary>
     Public Sub SaveUserButtons()
         dvUserButtons.RowStateFilter = DataViewRowState.ModifiedCurrent
@@ -528,5 +528,14 @@ Partial Public Class clsData
         End Try
         dvUserButtons.RowStateFilter = DataViewRowState.CurrentRows
         ds.Tables("UserButtons").AcceptChanges()
+
+        'need to reload tbl so IDs in the datatable are correct
+        ds.Tables("UserButtons").Clear()
+        With da.SelectCommand
+            .CommandText = "spGetUserButtons"
+            .CommandType = CommandType.StoredProcedure
+            .Parameters.Clear()
+        End With
+        da.Fill(ds, "UserButtons")
     End Sub
 End Class

@@ -1,0 +1,49 @@
+Imports System.Data.SqlClient
+Imports Xunit
+
+<Collection("sql")>
+Public Class SaveFindsTests
+    Public Sub New(fx As SqlFixture)
+    End Sub
+
+    Private Shared ReadOnly Automation As String = SqlFixture.Master.Replace("initial catalog=master", "initial catalog=Automation")
+
+    Private Shared Function Scalar(sql As String, value As String) As Integer
+        Using cn As New SqlConnection(Automation)
+            cn.Open()
+            Dim cmd As New SqlCommand(sql, cn)
+            cmd.Parameters.AddWithValue("@v", value)
+            Return CInt(cmd.ExecuteScalar())
+        End Using
+    End Function
+
+    Private Shared Sub Exec(sql As String, Optional value As String = "")
+        Using cn As New SqlConnection(Automation)
+            cn.Open()
+            Dim cmd As New SqlCommand(sql, cn)
+            cmd.Parameters.AddWithValue("@v", value)
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AButtonSavedThenEditedAndDeletedInOneSessionReachesItsDatabaseRow()
+        Dim desc As String = "B" & Guid.NewGuid().ToString.Substring(0, 8)
+        Dim d As New alraLio.clsData()
+        Try
+            Dim row As DataRow = d.ds.Tables("UserButtons").NewRow
+            row("Description") = desc : row("Path") = "C:\Jobs"
+            d.ds.Tables("UserButtons").Rows.Add(row)
+            d.SaveUserButtons()
+            d.ds.Tables("UserButtons").Select("Description = '" & desc & "'")(0)("Path") = "C:\Parts"
+            d.SaveUserButtons()
+            Assert.Equal(1, Scalar("SELECT COUNT(*) FROM UserButtons WHERE Description = @v AND Path = 'C:\Parts'", desc))
+            d.ds.Tables("UserButtons").Select("Description = '" & desc & "'")(0).Delete()
+            d.SaveUserButtons()
+            Assert.Equal(0, Scalar("SELECT COUNT(*) FROM UserButtons WHERE Description = @v", desc))
+        Finally
+            d.CloseConn()
+            Exec("DELETE FROM UserButtons WHERE Description = @v", desc)
+        End Try
+    End Sub
+End Class
