@@ -143,10 +143,11 @@ Partial Public Class clsData
                 cmd1.Connection.Open()
             Catch ex1
             End Try
-            ' Any failure of the insert is caught below and not rethrown, so the caller gets no
-            ' sign that the row was not written.
+            ' Any failure of the insert is rethrown below, so the caller learns the row was not
+            ' written.
             cmd1.ExecuteNonQuery()
         Catch ex2
+            Throw
         Finally
             ' Clearing the parameters here keeps the material parameters off the next
             ' stored-procedure call that uses da.SelectCommand.

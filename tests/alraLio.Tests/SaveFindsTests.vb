@@ -46,4 +46,19 @@ Public Class SaveFindsTests
             Exec("DELETE FROM UserButtons WHERE Description = @v", desc)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub AMaterialInsertThatFailsTellsTheCaller()
+        Dim d As New alraLio.clsData()
+        Dim cn As SqlConnection = d.da.SelectCommand.Connection
+        Dim given As String = cn.ConnectionString
+        ' the database the data layer was opened on is no longer there
+        cn.ConnectionString = SqlFixture.Master.Replace("initial catalog=master", "initial catalog=NoSuchDatabase")
+        Try
+            Assert.ThrowsAny(Of Exception)(Sub() d.InsertMaterial("Ply", "P1", 0.75, 0, 96, 48, 0.125, 0, "ALL", "", "", "", "", "", False, ""))
+        Finally
+            cn.ConnectionString = given
+            d.CloseConn()
+        End Try
+    End Sub
 End Class
