@@ -9,7 +9,8 @@ Partial Public Class clsData
 
     ''' <summary>
     ''' Sends modified, added and deleted reserved words to their stored procedures in that order
-    ''' over one connection. strConn, cmdQuery and ds must be set first.
+    ''' over one connection and one transaction, committed only when every call has succeeded.
+    ''' strConn, cmdQuery and ds must be set first.
     ''' </summary>
     Public Sub SaveReservedWords()
         Dim i As Integer
@@ -22,6 +23,7 @@ Partial Public Class clsData
         cmdQuery.Connection.Open()
 
         Try
+        cmdQuery.Transaction = cmdQuery.Connection.BeginTransaction()
         For i = 0 To dvReservedWords.Count - 1
             cmdQuery.CommandType = CommandType.StoredProcedure
             cmdQuery.CommandText = "spUpdateReservedWords"
@@ -73,9 +75,11 @@ Partial Public Class clsData
 
             cmdQuery.ExecuteNonQuery()
         Next
+        cmdQuery.Transaction.Commit()
 
         Finally
         ' The connection is closed only after all three passes have used it.
+        cmdQuery.Transaction = Nothing
         cmdQuery.Connection.Close()
         cmdQuery.Connection.Dispose()
         End Try
@@ -107,6 +111,7 @@ Partial Public Class clsData
         Dim e1, e2, e3 As Exception
 
         Try
+        cmdQuery.Transaction = cmdQuery.Connection.BeginTransaction()
 
         For i = 0 To dvScraps.Count - 1
             'Update the changed data
@@ -223,8 +228,10 @@ Partial Public Class clsData
 
             cmdQuery.ExecuteNonQuery()
         Next
+        cmdQuery.Transaction.Commit()
 
         Finally
+        cmdQuery.Transaction = Nothing
         cmdQuery.Connection.Close()
         cmdQuery.Connection.Dispose()
         End Try

@@ -61,4 +61,27 @@ Public Class SaveFindsTests
             d.CloseConn()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ReservedWordsOfASaveThatFailedPartwayAreWrittenOnceByTheNextSave()
+        Dim tag As String = Guid.NewGuid().ToString.Substring(0, 8), first As String = "A" & tag, taken As String = "B" & tag
+        ' reserved words are unique here, so a word already stored makes its insert fail
+        Exec("CREATE UNIQUE INDEX IX_SaveFindsWord ON ReservedWords (Word)")
+        Dim d As New alraLio.clsData()
+        Try
+            Exec("INSERT INTO ReservedWords (Word) VALUES (@v)", taken)
+            Dim t As DataTable = d.ds.Tables("ReservedWords")
+            Dim a As DataRow = t.NewRow, b As DataRow = t.NewRow
+            a("Word") = first : b("Word") = taken
+            t.Rows.Add(a) : t.Rows.Add(b)
+            Assert.ThrowsAny(Of Exception)(Sub() d.SaveReservedWords())
+            b.Delete()
+            d.SaveReservedWords()
+            Assert.Equal(1, Scalar("SELECT COUNT(*) FROM ReservedWords WHERE Word = @v", first))
+        Finally
+            d.CloseConn()
+            Exec("DROP INDEX IX_SaveFindsWord ON ReservedWords")
+            Exec("DELETE FROM ReservedWords WHERE Word LIKE '%' + @v", tag)
+        End Try
+    End Sub
 End Class
