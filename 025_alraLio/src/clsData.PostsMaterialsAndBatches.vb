@@ -551,6 +551,7 @@ Partial Public Class clsData
 
         Dim i As Int32
 
+        dvExcLayers.RowFilter = ""
         dvExcLayers.RowStateFilter = DataViewRowState.ModifiedCurrent
         cmdQuery.Connection = New SqlClient.SqlConnection(strConn)
         cmdQuery.Connection.Open()

@@ -107,6 +107,7 @@ Partial Public Class clsData
     ''' </summary>
     Public Sub SaveOutsideLayer()
         Dim i As Int32
+        dvOutsideLayers.RowFilter = ""
         dvOutsideLayers.RowStateFilter = DataViewRowState.ModifiedCurrent
         cmdQuery.Connection = New SqlConnection(strConn)
         cmdQuery.Connection.Open()

@@ -36,6 +36,7 @@ Public Class SaveFindsTests
             d.ds.Tables("UserButtons").Rows.Add(row)
             d.SaveUserButtons()
             d.ds.Tables("UserButtons").Select("Description = '" & desc & "'")(0)("Path") = "C:\Parts"
+            d.dvUserButtons.RowFilter = "Description <> '" & desc & "'"
             d.SaveUserButtons()
             Assert.Equal(1, Scalar("SELECT COUNT(*) FROM UserButtons WHERE Description = @v AND Path = 'C:\Parts'", desc))
             d.ds.Tables("UserButtons").Select("Description = '" & desc & "'")(0).Delete()
@@ -82,6 +83,28 @@ Public Class SaveFindsTests
             d.CloseConn()
             Exec("DROP INDEX IX_SaveFindsWord ON ReservedWords")
             Exec("DELETE FROM ReservedWords WHERE Word LIKE '%' + @v", tag)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ChangedLayersHiddenByTheViewsFilterAreSaved()
+        Dim exc As String = Guid.NewGuid().ToString, outside As String = Guid.NewGuid().ToString
+        Dim d As New alraLio.clsData()
+        Try
+            Dim e As DataRow = d.ds.Tables("ExcLayers").NewRow, o As DataRow = d.ds.Tables("OutsideLayers").NewRow
+            e("ExcLayerGUID") = exc : e("LayerName") = "HOLES"
+            o("OutsideLayerGUID") = outside : o("LayerName") = "CUT" : o("Priority") = 0
+            d.ds.Tables("ExcLayers").Rows.Add(e) : d.ds.Tables("OutsideLayers").Rows.Add(o)
+            d.dvExcLayers.RowFilter = "LayerName = 'OTHER'"
+            d.dvOutsideLayers.RowFilter = "LayerName = 'OTHER'"
+            d.SaveExcLayer()
+            d.SaveOutsideLayer()
+            Assert.Equal(1, Scalar("SELECT COUNT(*) FROM ExcLayer WHERE ExcLayerGUID = @v", exc))
+            Assert.Equal(1, Scalar("SELECT COUNT(*) FROM OutsideLayers WHERE OutsideLayerGUID = @v", outside))
+        Finally
+            d.CloseConn()
+            Exec("DELETE FROM ExcLayer WHERE ExcLayerGUID = @v", exc)
+            Exec("DELETE FROM OutsideLayers WHERE OutsideLayerGUID = @v", outside)
         End Try
     End Sub
 End Class
