@@ -454,12 +454,11 @@ Partial Public Class clsData
     End Sub
 
     ''' <summary>
-    ''' Follows the same pattern as SaveTagVars: it clears RowFilter, so rows hidden from the user are
-    ''' still saved, and reloads the table afterwards, so an added button holds the ButtonsID the
-    ''' database gave it.
+    ''' Follows the same pattern as SaveTagVars, but it does not clear RowFilter: rows hidden by a
+    ''' filter on dvUserButtons are skipped. It reloads the table afterwards, so an added button holds
+    ''' the ButtonsID the database gave it.
     ''' </summary>
     Public Sub SaveUserButtons()
-        dvUserButtons.RowFilter = ""
         dvUserButtons.RowStateFilter = DataViewRowState.ModifiedCurrent
 
         cmdQuery.Connection = New SqlClient.SqlConnection(strConn)

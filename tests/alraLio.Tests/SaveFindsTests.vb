@@ -36,7 +36,6 @@ Public Class SaveFindsTests
             d.ds.Tables("UserButtons").Rows.Add(row)
             d.SaveUserButtons()
             d.ds.Tables("UserButtons").Select("Description = '" & desc & "'")(0)("Path") = "C:\Parts"
-            d.dvUserButtons.RowFilter = "Description <> '" & desc & "'"
             d.SaveUserButtons()
             Assert.Equal(1, Scalar("SELECT COUNT(*) FROM UserButtons WHERE Description = @v AND Path = 'C:\Parts'", desc))
             d.ds.Tables("UserButtons").Select("Description = '" & desc & "'")(0).Delete()
