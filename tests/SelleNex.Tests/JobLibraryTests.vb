@@ -96,18 +96,36 @@ Public Class JobLibraryTests
     <Fact>
     Public Sub MergingTheSameFolderAThirdTimeGivesANewName()
         Dim top As String = AddFolder("Mrg" & mTag, "")
-        AddJob("M" & mTag, AddFolder("Drawers" & mTag, top), 1, "PM1")
+        ' An apostrophe, brackets and a percent sign in the folder's name are plain text in the merged job's name.
+        Dim name As String = "Bob's [2] 10% Drawers" & mTag
+        AddJob("M" & mTag, AddFolder(name, top), 1, "PM1")
         Dim texts = RunMain(Sub(main)
                                 Choose(main, "Mrg" & mTag, "cmnu_Open")
                                 For i As Integer = 1 To 3
-                                    Choose(main, "Drawers" & mTag, "cmnu_MergeJobs")
+                                    Choose(main, name, "cmnu_MergeJobs")
                                 Next
                             End Sub)
         mJobs.AddRange(Query("SELECT JobGUID FROM JobRecord WHERE FolderGUID = @g", top))
         ' The new job takes the blank post and DOIT file of the job defaults, which its load notes.
         Assert.Empty(texts.Where(Function(t) Not t.StartsWith("Specified ")))
-        Assert.Equal({"MergedJob_Drawers" & mTag, "MergedJob_Drawers" & mTag & "_1", "MergedJob_Drawers" & mTag & "_2"},
+        Assert.Equal({"MergedJob_" & name, "MergedJob_" & name & "_1", "MergedJob_" & name & "_2"},
                      Query("SELECT JobName FROM JobRecord WHERE FolderGUID = @g ORDER BY JobName", top))
+    End Sub
+
+    <Fact>
+    Public Sub EachMergedPartTakesItsOwnJobsFillerQuantity()
+        Dim top As String = AddFolder("Mrg" & mTag, "")
+        Dim inner As String = AddFolder("Fill" & mTag, top)
+        mJobs.Add(InsertDefaultJob("A" & mTag, inner, "DefaultFillerQty", 2))
+        mJobs.Add(InsertDefaultJob("B" & mTag, inner, "DefaultFillerQty", 5))
+        Dim texts = RunMain(Sub(main)
+                                Choose(main, "Mrg" & mTag, "cmnu_Open")
+                                Choose(main, "Fill" & mTag, "cmnu_MergeJobs")
+                            End Sub)
+        mJobs.AddRange(Query("SELECT JobGUID FROM JobRecord WHERE FolderGUID = @g", top))
+        Assert.Empty(texts.Where(Function(t) Not t.StartsWith("Specified ")))
+        Assert.Equal({"A" & mTag & " 2", "B" & mTag & " 5"},
+                     Query("SELECT p.PartName, p.FillerQty FROM PartRecord p JOIN JobRecord j ON j.JobGUID = p.JobGUID WHERE j.FolderGUID = @g ORDER BY p.PartName", top))
     End Sub
 
     <Fact>
