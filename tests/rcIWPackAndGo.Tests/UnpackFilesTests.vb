@@ -43,15 +43,7 @@ Partial Public Class PackAndGoTests
         Dim pag As String = Pack(src, MakeJob(src, t), PagDir & "J" & t & ".pag", {(q, "IQ")})
         src.CloseConn()
         File.Delete(q)
-        Dim saved As Object = Registry.GetValue(AppKey, "importPAGDefaultValues", Nothing)
-        Registry.SetValue(AppKey, "importPAGDefaultValues", (1434623 And Not 2) Or (1 << 11))   ' in-queue files ticked, knowledge drawings not
-        Try
-            InEmptyDatabase(Sub() StartWizard(pag))
-            Assert.Equal({"Q" & t & "\Q" & t & ".txt"}, Directory.GetFiles(root & "\Automation\PackAndGo\InQueue", "*", SearchOption.AllDirectories).Select(Function(f) Path.GetFileName(Path.GetDirectoryName(f)) & "\" & Path.GetFileName(f)).ToArray)
-        Finally
-            Registry.SetValue(AppKey, "importPAGDefaultValues", If(saved, 1434623))
-            If Directory.Exists(root) Then Directory.Delete(root, True)
-        End Try
+        UnpacksIntoTheInQueue(pag, root, (1434623 And Not 2) Or (1 << 11))   ' in-queue files ticked, knowledge drawings not
     End Sub
 
     <Fact>
@@ -71,10 +63,15 @@ Partial Public Class PackAndGoTests
         zip.Add(q, True) : zip.Add(temp & "\SystemDefault.drs", True) : zip.Add(temp & "\PackingList.drs", False)
         zip.Close()
         File.Delete(q)
+        UnpacksIntoTheInQueue(PagDir & "J" & t & ".pag", root, 1434623 Or (1 << 11))   ' in-queue files ticked
+    End Sub
+
+    ' Unpacks the package with these wizard defaults and finds only the queued file in root's in-queue folder.
+    Private Sub UnpacksIntoTheInQueue(ByVal pag As String, ByVal root As String, ByVal defaults As Integer)
         Dim saved As Object = Registry.GetValue(AppKey, "importPAGDefaultValues", Nothing)
-        Registry.SetValue(AppKey, "importPAGDefaultValues", 1434623 Or (1 << 11))   ' in-queue files ticked
+        Registry.SetValue(AppKey, "importPAGDefaultValues", defaults)
         Try
-            InEmptyDatabase(Sub() StartWizard(PagDir & "J" & t & ".pag"))
+            InEmptyDatabase(Sub() StartWizard(pag))
             Assert.Equal({"Q" & t & "\Q" & t & ".txt"}, Directory.GetFiles(root & "\Automation\PackAndGo\InQueue", "*", SearchOption.AllDirectories).Select(Function(f) Path.GetFileName(Path.GetDirectoryName(f)) & "\" & Path.GetFileName(f)).ToArray)
         Finally
             Registry.SetValue(AppKey, "importPAGDefaultValues", If(saved, 1434623))
