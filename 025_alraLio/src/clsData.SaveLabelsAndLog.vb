@@ -84,7 +84,8 @@ Partial Public Class clsData
             .RowStateFilter = DataViewRowState.Added
             For i As Integer = 0 To dvLabelCaptions.Count - 1
                 cmdQuery.CommandType = CommandType.StoredProcedure
-                ' No @id is sent on insert. The local row's id is not read back here.
+                ' No @id is sent on insert. The table is reloaded after the save, so the row then
+                ' holds the id the database gave it.
                 cmdQuery.CommandText = "spInsertLabelCaptions"
                 cmdQuery.Parameters.Clear()
                 param = New SqlParameter("@PartName", SqlDbType.VarChar)
@@ -160,6 +161,15 @@ Partial Public Class clsData
             ' filters, and the deletes would never reach the database.
             ds.Tables("LabelCaptions").AcceptChanges()
         End With
+
+        'need to reload tbl so IDs in the datatable are correct
+        ds.Tables("LabelCaptions").Clear()
+        With da.SelectCommand
+            .CommandText = "spGetLabelCaptions"
+            .CommandType = CommandType.StoredProcedure
+            .Parameters.Clear()
+        End With
+        da.Fill(ds, "LabelCaptions")
     End Sub
 
     ''' <summary>

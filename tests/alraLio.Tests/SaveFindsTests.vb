@@ -48,6 +48,27 @@ Public Class SaveFindsTests
     End Sub
 
     <Fact>
+    Public Sub ACaptionSavedThenEditedAndDeletedInOneSessionReachesItsDatabaseRow()
+        Dim name As String = "C" & Guid.NewGuid().ToString.Substring(0, 8)
+        Dim d As New alraLio.clsData()
+        Try
+            Dim t As DataTable = d.ds.Tables("LabelCaptions"), row As DataRow = t.NewRow
+            row("PartName") = name : row("Quantity") = "Qty"
+            t.Rows.Add(row)
+            d.SaveLabelCaptions()
+            t.Select("PartName = '" & name & "'")(0)("Quantity") = "Count"
+            d.SaveLabelCaptions()
+            Assert.Equal(1, Scalar("SELECT COUNT(*) FROM LabelCaptions WHERE PartName = @v AND Quantity = 'Count'", name))
+            t.Select("PartName = '" & name & "'")(0).Delete()
+            d.SaveLabelCaptions()
+            Assert.Equal(0, Scalar("SELECT COUNT(*) FROM LabelCaptions WHERE PartName = @v", name))
+        Finally
+            d.CloseConn()
+            Exec("DELETE FROM LabelCaptions WHERE PartName = @v", name)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AMaterialInsertThatFailsTellsTheCaller()
         Dim d As New alraLio.clsData()
         Dim cn As SqlConnection = d.da.SelectCommand.Connection
