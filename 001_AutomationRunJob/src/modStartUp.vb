@@ -404,8 +404,8 @@ Module modStartUp
   '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
   Public Function LoadACADList() As System.Data.DataTable
 
-    ' Builds the table of AutoCAD releases and also adds it to Data.ds. Because a dataset cannot
-    ' hold two tables named Acad, call this once per dataset.
+    ' Builds the table of AutoCAD releases and also adds it to Data.ds. A dataset cannot hold two
+    ' tables named Acad, so an earlier one is removed first.
     Dim dr As DataRow
     Dim dt As New DataTable
 
@@ -416,6 +416,7 @@ Module modStartUp
       .Columns.Add("Id", GetType(System.String))
     End With
 
+    If Data.ds.Tables.Contains("Acad") Then Data.ds.Tables.Remove("Acad")
     Data.ds.Tables.Add(dt)
 
     ' Check for ACAD 2006
