@@ -26,45 +26,31 @@ Public Class SaveFindsTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub AButtonSavedThenEditedAndDeletedInOneSessionReachesItsDatabaseRow()
-        Dim desc As String = "B" & Guid.NewGuid().ToString.Substring(0, 8)
-        Dim d As New alraLio.clsData()
-        Try
-            Dim row As DataRow = d.ds.Tables("UserButtons").NewRow
-            row("Description") = desc : row("Path") = "C:\Jobs"
-            d.ds.Tables("UserButtons").Rows.Add(row)
-            d.SaveUserButtons()
-            d.ds.Tables("UserButtons").Select("Description = '" & desc & "'")(0)("Path") = "C:\Parts"
-            d.SaveUserButtons()
-            Assert.Equal(1, Scalar("SELECT COUNT(*) FROM UserButtons WHERE Description = @v AND Path = 'C:\Parts'", desc))
-            d.ds.Tables("UserButtons").Select("Description = '" & desc & "'")(0).Delete()
-            d.SaveUserButtons()
-            Assert.Equal(0, Scalar("SELECT COUNT(*) FROM UserButtons WHERE Description = @v", desc))
-        Finally
-            d.CloseConn()
-            Exec("DELETE FROM UserButtons WHERE Description = @v", desc)
-        End Try
+    ' A row added and saved, then edited and deleted in the same session, must reach its database row.
+    Private Shared Sub AddEditAndDelete(ByVal t As DataTable, ByVal save As Action, ByVal key As String, ByVal value As String, ByVal field As String, ByVal first As String, ByVal second As String)
+        Dim row As DataRow = t.NewRow
+        row(key) = value : row(field) = first
+        t.Rows.Add(row)
+        save()
+        t.Select(key & " = '" & value & "'")(0)(field) = second
+        save()
+        Assert.Equal(1, Scalar("SELECT COUNT(*) FROM " & t.TableName & " WHERE " & key & " = @v AND " & field & " = '" & second & "'", value))
+        t.Select(key & " = '" & value & "'")(0).Delete()
+        save()
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM " & t.TableName & " WHERE " & key & " = @v", value))
     End Sub
 
     <Fact>
-    Public Sub ACaptionSavedThenEditedAndDeletedInOneSessionReachesItsDatabaseRow()
-        Dim name As String = "C" & Guid.NewGuid().ToString.Substring(0, 8)
+    Public Sub AButtonOrCaptionSavedThenEditedAndDeletedInOneSessionReachesItsDatabaseRow()
+        Dim tag As String = Guid.NewGuid().ToString.Substring(0, 8)
         Dim d As New alraLio.clsData()
         Try
-            Dim t As DataTable = d.ds.Tables("LabelCaptions"), row As DataRow = t.NewRow
-            row("PartName") = name : row("Quantity") = "Qty"
-            t.Rows.Add(row)
-            d.SaveLabelCaptions()
-            t.Select("PartName = '" & name & "'")(0)("Quantity") = "Count"
-            d.SaveLabelCaptions()
-            Assert.Equal(1, Scalar("SELECT COUNT(*) FROM LabelCaptions WHERE PartName = @v AND Quantity = 'Count'", name))
-            t.Select("PartName = '" & name & "'")(0).Delete()
-            d.SaveLabelCaptions()
-            Assert.Equal(0, Scalar("SELECT COUNT(*) FROM LabelCaptions WHERE PartName = @v", name))
+            AddEditAndDelete(d.ds.Tables("UserButtons"), AddressOf d.SaveUserButtons, "Description", "B" & tag, "Path", "C:\Jobs", "C:\Parts")
+            AddEditAndDelete(d.ds.Tables("LabelCaptions"), AddressOf d.SaveLabelCaptions, "PartName", "C" & tag, "Quantity", "Qty", "Count")
         Finally
             d.CloseConn()
-            Exec("DELETE FROM LabelCaptions WHERE PartName = @v", name)
+            Exec("DELETE FROM UserButtons WHERE Description = @v", "B" & tag)
+            Exec("DELETE FROM LabelCaptions WHERE PartName = @v", "C" & tag)
         End Try
     End Sub
 
