@@ -156,7 +156,7 @@ Public Class frmMain
         ProgressBar1.Value = 0
         ProgressBar1.Visible = True
 
-        ' Every line, the first included, becomes a grid row.
+        ' Every line, the last included, becomes a grid row.
         For nCounter = 0 To CType(RowMax - 1, Int16)
             ' Fields are split on every comma and all double quotes are removed, so a quoted field
             ' cannot hold a comma.
